@@ -1,0 +1,788 @@
+Imports System.Drawing.Drawing2D
+Imports System.IO
+Imports System.Security.Cryptography
+Imports System.Text
+Imports System.Runtime.InteropServices
+Imports System.Security.AccessControl
+Imports Microsoft.Win32
+Imports System.Security.Cryptography.X509Certificates
+Imports System.Threading
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    'Scanning Tanımların Alanı
+
+    ''' <summary>
+    ''' Collects files from the Windows, system, startup, program menu, program files and temp
+    ''' folders into scannerlist, then starts scanner on a new thread.
+    ''' </summary>
+    Private Sub fullscan()
+        Dim scanpry As String
+        Dim scanprylev As String
+        On Error Resume Next
+        Dim resourcepath As String
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
+        ' Only files directly in each root and one level below are gathered. For example, Program
+        ' Files\App\bin\x.dll is not included.
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.SystemX86)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.Startup)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.Programs)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        resourcepath = My.Computer.FileSystem.SpecialDirectories.Temp
+        For Each p As String In Directory.GetFiles(resourcepath)
+            scannerlist.Add(p)
+        Next
+        For Each d As String In Directory.GetDirectories(resourcepath)
+            For Each f As String In Directory.GetFiles(d)
+                scannerlist.Add(f)
+            Next
+        Next
+        scannerThread = New Thread(AddressOf scanner)
+        ' As a background thread, the scan does not keep the process alive once the form closes.
+        scannerThread.IsBackground = True
+        Invoke(Sub()
+                   scanpry = My.Settings.scanpry
+               End Sub)
+        Invoke(Sub()
+                   scanprylev = My.Settings.scanprylev
+               End Sub)
+        Invoke(Sub()
+                   ToolStripComboBox7.Enabled = False
+                   TextBox3.Enabled = False
+                   CheckBox6.Enabled = False
+                   ProgressBar1.Style = ProgressBarStyle.Marquee
+                   Button3.Enabled = True
+                   Button3.Visible = True
+                   Button2.Enabled = False
+                   Button2.Visible = False
+                   Button4.Enabled = False
+                   Button5.Enabled = False
+                   Label15.Text = scannerlist.Count.ToString
+                   Timer1.Start()
+                   watch.Start()
+               End Sub)
+        ' scanprylev must equal one of the five level fields to change the priority. Otherwise the
+        ' thread keeps the default Normal priority.
+        If scanpry = True Then
+            If scanprylev = HighestP Then
+                scannerThread.Priority = ThreadPriority.Highest
+            ElseIf scanprylev = HighP Then
+                scannerThread.Priority = ThreadPriority.AboveNormal
+            ElseIf scanprylev = NormalP Then
+                scannerThread.Priority = ThreadPriority.Normal
+            ElseIf scanprylev = LowP Then
+                scannerThread.Priority = ThreadPriority.BelowNormal
+            ElseIf scanprylev = LowestP Then
+                scannerThread.Priority = ThreadPriority.Lowest
+            End If
+        End If
+        ' scannerList must be complete before this start, since scanner enumerates it from the
+        ' first line.
+        scannerThread.Start()
+        Invoke(Sub()
+                   isscanning = True
+                   Label19.Text = translate("language", My.Settings.language, "Value")
+                   loadregdb()
+                   Label16.Text = translate("language", My.Settings.language, "Value")
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Gathers every file under the folder chosen in FolderBrowserDialog1 and starts scanner the
+    ''' same way fullscan does.
+    ''' </summary>
+    Private Sub customscan()
+        Try
+            For Each file As String In Directory.GetFiles(FolderBrowserDialog1.SelectedPath, "*", SearchOption.AllDirectories)
+                Dim filer As New FileInfo(file)
+                scannerlist.Add(filer.FullName)
+            Next
+        Catch ex As Exception
+            ' GetFiles with AllDirectories fails as a whole if any subfolder cannot be listed. The
+            ' fallback then takes only the top-level files that are not already listed.
+            Try
+                For Each file As String In Directory.GetFiles(FolderBrowserDialog1.SelectedPath, "*", SearchOption.TopDirectoryOnly)
+                    Dim filer As New FileInfo(file)
+                    If scannerlist.Contains(filer.FullName) = False Then
+                        scannerlist.Add(filer.FullName)
+                    End If
+                Next
+            Catch ex2 As Exception
+            End Try
+        End Try
+        Try
+            Dim scanpry As String
+            Dim scanprylev As String
+            scannerThread = New Thread(AddressOf scanner)
+            scannerThread.IsBackground = True
+            Invoke(Sub()
+                       scanpry = My.Settings.scanpry
+                   End Sub)
+            Invoke(Sub()
+                       scanprylev = My.Settings.scanprylev
+                   End Sub)
+            Invoke(Sub()
+                       ToolStripComboBox7.Enabled = False
+                       CheckBox6.Enabled = False
+                       TextBox3.Enabled = False
+                       ProgressBar1.Style = ProgressBarStyle.Marquee
+                       Button3.Enabled = True
+                       Button3.Visible = True
+                       Button2.Enabled = False
+                       Button2.Visible = False
+                       Button4.Enabled = False
+                       Button5.Enabled = False
+                       Label15.Text = scannerlist.Count.ToString
+                       Timer1.Start()
+                       watch.Start()
+                   End Sub)
+            If scanpry = True Then
+                If scanprylev = HighestP Then
+                    scannerThread.Priority = ThreadPriority.Highest
+                ElseIf scanprylev = HighP Then
+                    scannerThread.Priority = ThreadPriority.AboveNormal
+                ElseIf scanprylev = NormalP Then
+                    scannerThread.Priority = ThreadPriority.Normal
+                ElseIf scanprylev = LowP Then
+                    scannerThread.Priority = ThreadPriority.BelowNormal
+                ElseIf scanprylev = LowestP Then
+                    scannerThread.Priority = ThreadPriority.Lowest
+                End If
+            End If
+            scannerThread.Start()
+            Invoke(Sub()
+                       isscanning = True
+                       Label19.Text = translate("language", My.Settings.language, "Value")
+                       loadregdb()
+                   End Sub)
+        Catch ex As Exception
+            Return
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same as customscan, but rooted at deviceletter, which is passed straight to
+    ''' Directory.GetFiles.
+    ''' </summary>
+    Public Sub usbscan2(ByVal deviceletter As String)
+        Try
+            For Each file As String In Directory.GetFiles(deviceletter, "*", SearchOption.AllDirectories)
+                Dim filer As New FileInfo(file)
+                scannerlist.Add(filer.FullName)
+            Next
+        Catch ex As Exception
+            Try
+                For Each file As String In Directory.GetFiles(deviceletter, "*", SearchOption.TopDirectoryOnly)
+                    Dim filer As New FileInfo(file)
+                    If scannerlist.Contains(filer.FullName) = False Then
+                        scannerlist.Add(filer.FullName)
+                    End If
+                Next
+            Catch ex2 As Exception
+            End Try
+        End Try
+        Try
+            Dim scanpry As String
+            Dim scanprylev As String
+            scannerThread = New Thread(AddressOf scanner)
+            scannerThread.IsBackground = True
+            Invoke(Sub()
+                       scanpry = My.Settings.scanpry
+                   End Sub)
+            Invoke(Sub()
+                       scanprylev = My.Settings.scanprylev
+                   End Sub)
+            Invoke(Sub()
+                       ToolStripComboBox7.Enabled = False
+                       CheckBox6.Enabled = False
+                       TextBox3.Enabled = False
+                       ProgressBar1.Style = ProgressBarStyle.Marquee
+                       Button3.Enabled = True
+                       Button3.Visible = True
+                       Button2.Enabled = False
+                       Button2.Visible = False
+                       Button4.Enabled = False
+                       Button5.Enabled = False
+                       Label15.Text = scannerlist.Count.ToString
+                       Timer1.Start()
+                       watch.Start()
+                   End Sub)
+            If scanpry = True Then
+                If scanprylev = HighestP Then
+                    scannerThread.Priority = ThreadPriority.Highest
+                ElseIf scanprylev = HighP Then
+                    scannerThread.Priority = ThreadPriority.AboveNormal
+                ElseIf scanprylev = NormalP Then
+                    scannerThread.Priority = ThreadPriority.Normal
+                ElseIf scanprylev = LowP Then
+                    scannerThread.Priority = ThreadPriority.BelowNormal
+                ElseIf scanprylev = LowestP Then
+                    scannerThread.Priority = ThreadPriority.Lowest
+                End If
+            End If
+            scannerThread.Start()
+            Invoke(Sub()
+                       Timer1.Start()
+                       isscanning = True
+                       Label19.Text = translate("language", My.Settings.language, "Value")
+                       loadregdb()
+                   End Sub)
+        Catch ex As Exception
+            Return
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs on scannerThread and walks scannerlist. Each file goes through these stages in order:
+    ''' local whitelist, size limit, optional byte dump, MD5 whitelist, signer check, MD5 database,
+    ''' byte patterns, then clean or list. Every control change goes through Invoke.
+    ''' </summary>
+    Private Sub scanner()
+        ' On Error Resume Next applies to the whole scan loop. A failing statement is skipped and
+        ' execution goes on with the next one, so a file that cannot be opened, read or hashed
+        ' does not end the run. When the failure is inside an If condition, VB continues with the
+        ' first statement inside that If.
+        On Error Resume Next
+        ' customsca set to True skips regscan for this run only. It is reset so the next run calls
+        ' regscan again.
+        If customsca <> True Then
+            regscan()
+        Else
+            customsca = False
+        End If
+        Invoke(Sub()
+                   Label16.Text = translate("language", My.Settings.language, "Value")
+               End Sub)
+        For Each filepath As String In scannerlist
+            Dim virusname As String
+            viruss = filepath
+            Dim Processor As Boolean = False
+            Dim infected As Boolean = False
+            Dim certificate As Integer = 0
+            Dim blm As Integer = 0
+            Dim virus As Boolean = False
+            Dim extension As String = Path.GetExtension(filepath).ToLower
+            ' scanned is a String used as a counter, converted to a number and back on each add.
+            scanned = scanned + 1
+            ' An exact path match in localwhitelist skips the file before any reading.
+            If localwhitelist.Contains(filepath) Then
+                Continue For
+            End If
+            ' Each local whitelist entry other than a three-character one such as D:\ gets a
+            ' trailing backslash. For example, C:\Tools then excludes C:\Tools\a.exe but not
+            ' C:\Toolsbox\a.exe.
+            For Each locall As String In localwhitelist
+                If locall <> "" Then
+                    If locall.Length <> 3 Then
+                        locall = locall & "\"
+                    End If
+                    If filepath.StartsWith(locall) Then
+                        blm = 1
+                    End If
+                End If
+            Next
+            If blm = 1 Then
+                Continue For
+            End If
+            ' Path.GetExtension returns ".infected" for names like a..infected, so files already
+            ' renamed that way are not scanned again.
+            If extension = ".infected" Then
+                Continue For
+            End If
+            Dim finfo As New FileInfo(filepath)
+            Dim size As Long = finfo.Length
+            ' fsize holds the length as text, and the comparisons below convert it back to a
+            ' number.
+            Dim fsize As String = size.ToString
+            'File Size Scan
+            If My.Settings.scansizet = True Then
+                ' The limits are binary megabytes: 5MB is 5×1024×1024 = 5242880 bytes, and 10, 25,
+                ' 50 and 100 MB scale the same way. A file at or above the chosen limit is
+                ' skipped. An unrecognised scansize value leaves Processor False, and the file
+                ' goes on without a byte read.
+                If My.Settings.scansize = "5MB" Then
+                    If fsize < 5242880 Then
+                        Processor = True
+                    Else
+                        Continue For
+                    End If
+                ElseIf My.Settings.scansize = "10MB" Then
+                    If fsize < 10485760 Then
+                        Processor = True
+                    Else
+                        Continue For
+                    End If
+                ElseIf My.Settings.scansize = "25MB" Then
+                    If fsize < 26214400 Then
+                        Processor = True
+                    Else
+                        Continue For
+                    End If
+                ElseIf My.Settings.scansize = "50MB" Then
+                    If fsize < 52428800 Then
+                        Processor = True
+                    Else
+                        Continue For
+                    End If
+                ElseIf My.Settings.scansize = "100MB" Then
+                    If fsize < 104857600 Then
+                        Processor = True
+                    Else
+                        Continue For
+                    End If
+                End If
+            Else
+                ' With the size limit switched off, 26214400 (25 MB) still decides whether the
+                ' file is read into bytes. Larger files are not skipped; they are only hashed.
+                If fsize < 26214400 Then
+                    Processor = True
+                End If
+            End If
+            If File.Exists(filepath) = False Then
+                Continue For
+            End If
+            If Processor = True Then
+                Dim bytelen As New FileInfo(filepath)
+                Dim numBytes As Long = bytelen.Length
+                Dim fsr As New FileStream(filepath, FileMode.Open, FileAccess.Read, FileShare.Read)
+                Dim br As New BinaryReader(fsr)
+                Dim bin() As Byte = br.ReadBytes(numBytes)
+                ' BitConverter.ToString gives uppercase hex pairs joined by hyphens, for example
+                ' bytes 4D 5A 90 become "4D-5A-90". A file of n bytes gives 3n-1 characters, about
+                ' 15.7 million for 5 MB. bytelist patterns and the prefix checks must use this
+                ' form.
+                bytes = (BitConverter.ToString(bin))
+                br.Close()
+                fsr.Close()
+                If My.Settings.scanexe = True Then
+                    ' With scanexe on, a file whose first two bytes are not 4D 5A is dropped
+                    ' before hashing.
+                    If bytes.StartsWith("4D-5A") = False Then
+                        bytes = ""
+                        Continue For
+                    End If
+                Else
+                    ' With scanexe off, such a file is still hashed and signer-checked, but it
+                    ' skips the byte-pattern stage.
+                    If bytes.StartsWith("4D-5A") = False Then
+                        Processor = False
+                    End If
+                End If
+            Else
+                ' Files over the size limit are never read into bytes. With scanexe on, they are
+                ' kept only when the extension is .exe, .dll or .scr, and they are then hashed.
+                If My.Settings.scanexe = True Then
+                    If extension <> ".exe" And extension <> ".dll" And extension <> ".scr" Then
+                        Continue For
+                    End If
+                End If
+            End If
+            Dim MD5CSP As New MD5CryptoServiceProvider
+            Dim stream As New FileStream(filepath, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
+            MD5CSP.ComputeHash(stream)
+            Dim bytehash() As Byte
+            bytehash = MD5CSP.Hash
+            Dim strBuilder As New System.Text.StringBuilder
+            For Each by As Byte In bytehash
+                ' Format X2 gives two uppercase hex digits per byte, so the hash is 32 characters,
+                ' for example 0A FF becomes "0AFF". whitelist and md5s must hold uppercase hex to
+                ' match.
+                strBuilder.Append(String.Format("{0:X2}", by))
+            Next
+            stream.Close()
+            ' The whitelist check comes before the signer check and the hash check, so a
+            ' whitelisted hash skips every later stage.
+            If whitelist.Contains(strBuilder.ToString) Then
+                bytes = ""
+                Continue For
+            End If
+            ' Only when checkfile returns True is the file's signer subject compared with each
+            ' malvendor line. Each line is "subject text|name". array(0) only has to occur
+            ' somewhere in the subject name. The first matching line wins.
+            If checkfile(filepath) = True Then
+                For i As Integer = 0 To malvendor.Count - 1
+                    Dim s As String = malvendor(i)
+                    Dim array() As String = s.Split(New Char() {"|"c})
+                    Dim ca As X509Certificate = X509Certificate.CreateFromSignedFile(filepath)
+                    Dim certt As X509Certificate2 = New X509Certificate2(ca)
+                    Dim ctrue As String
+                    ctrue = certt.SubjectName.Name
+                    If ctrue.Contains(array(0)) Then
+                        certificate = 1
+                        virusname = array(1)
+                        Exit For
+                    End If
+                Next
+            End If
+            ' The md5s lookup runs only when no malvendor line matched.
+            If certificate = 0 Then
+                If md5s.Contains(strBuilder.ToString) Then
+                    infected = True
+                End If
+            End If
+            ' A signer match is only listed. infected stays False, so such a file is never cleaned
+            ' or quarantined.
+            If certificate = 1 Then
+                Invoke(Sub()
+                           ListBox1.Items.Add(filepath & "|" & virusname)
+                       End Sub)
+                Invoke(Sub()
+                           Label17.Text = translate("label", My.Settings.language, "Text10")
+                       End Sub)
+            End If
+            Dim num As String
+            If certificate = 0 Then
+                If My.Settings.scanheur = True Then
+                    ' This fixed hyphenated byte sequence is searched for in the dumped file
+                    ' content. A file that contains it skips the whole byte-pattern stage, so only
+                    ' the hash and signer results apply to it.
+                    If bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") = False Then
+                        If Processor = True Then
+                            If File.Exists(filepath) Then
+                                num = 0
+                                ' Each bytelist line is "pattern,name", with the pattern in the
+                                ' same hyphenated hex form as bytes. num counts the patterns
+                                ' matched so far, in bytelist order. The file is reported once num
+                                ' passes the level's threshold: Low needs 3 matches, Medium needs
+                                ' 2, and any other scanhlevel value needs 1. The name reported is
+                                ' the one on the entry that reached the threshold.
+                                For f As Integer = 0 To bytelist.Count - 1
+                                    Dim s As String = bytelist(f)
+                                    Dim array() As String = s.Split(New Char() {","c})
+                                    If bytes.Contains(array(0)) Then
+                                        num = num + 1
+                                        ' A matching entry with an empty name still raises num but
+                                        ' is never reported.
+                                        If array(1) <> "" Then
+                                            If bytelist(f).ToLower.Contains("adware") Then
+                                                ' For a file whose MD5 is already in md5s, entries
+                                                ' whose line contains "heuristics" or "susp" are
+                                                ' counted but not reported.
+                                                If infected Then
+                                                    If bytelist(f).ToLower.Contains("heuristics") = False Then
+                                                        If bytelist(f).ToLower.Contains("susp") = False Then
+                                                            If My.Settings.scanhlevel = "Low" Then
+                                                                If num > 2 Then
+                                                                    Invoke(Sub()
+                                                                               ListBox3.Items.Add(filepath & "|" & array(1))
+                                                                           End Sub)
+                                                                    Invoke(Sub()
+                                                                               Button1.Visible = True
+                                                                               ListBox3.Visible = True
+                                                                           End Sub)
+                                                                    ' virus is set only on this hash-matched path. A
+                                                                    ' hash-matched file reported here therefore skips
+                                                                    ' the clean/quarantine step after the loop and
+                                                                    ' appears only in the adware list.
+                                                                    virus = True
+                                                                    Exit For
+                                                                End If
+                                                            ElseIf My.Settings.scanhlevel = "Medium" Then
+                                                                If num > 1 Then
+                                                                    Invoke(Sub()
+                                                                               ListBox3.Items.Add(filepath & "|" & array(1))
+                                                                           End Sub)
+                                                                    Invoke(Sub()
+                                                                               Button1.Visible = True
+                                                                               ListBox3.Visible = True
+                                                                           End Sub)
+                                                                    virus = True
+                                                                    Exit For
+                                                                End If
+                                                            Else
+                                                                Invoke(Sub()
+                                                                           ListBox3.Items.Add(filepath & "|" & array(1))
+                                                                       End Sub)
+                                                                Invoke(Sub()
+                                                                           Button1.Visible = True
+                                                                           ListBox3.Visible = True
+                                                                       End Sub)
+                                                                virus = True
+                                                                Exit For
+                                                            End If
+                                                        End If
+                                                    End If
+                                                Else
+                                                    ' Reports for files without a hash match do not set
+                                                    ' virus, so they only add a list entry.
+                                                    If My.Settings.scanhlevel = "Low" Then
+                                                        If num > 2 Then
+                                                            Invoke(Sub()
+                                                                       ListBox3.Items.Add(filepath & "|" & array(1))
+                                                                   End Sub)
+                                                            Invoke(Sub()
+                                                                       Button1.Visible = True
+                                                                       ListBox3.Visible = True
+                                                                   End Sub)
+                                                            Exit For
+                                                        End If
+                                                    ElseIf My.Settings.scanhlevel = "Medium" Then
+                                                        If num > 1 Then
+                                                            Invoke(Sub()
+                                                                       ListBox3.Items.Add(filepath & "|" & array(1))
+                                                                   End Sub)
+                                                            Invoke(Sub()
+                                                                       Button1.Visible = True
+                                                                       ListBox3.Visible = True
+                                                                   End Sub)
+                                                            Exit For
+                                                        End If
+                                                    Else
+                                                        Invoke(Sub()
+                                                                   ListBox3.Items.Add(filepath & "|" & array(1))
+                                                               End Sub)
+                                                        Invoke(Sub()
+                                                                   Button1.Visible = True
+                                                                   ListBox3.Visible = True
+                                                               End Sub)
+                                                        Exit For
+                                                    End If
+                                                End If
+                                            Else
+                                                ' Entries without "adware" in the line are reported
+                                                ' as threats only when checkfile returns False for
+                                                ' the file.
+                                                If checkfile(filepath) = False Then
+                                                    If infected Then
+                                                        If bytelist(f).ToLower.Contains("heuristics") = False Then
+                                                            If bytelist(f).ToLower.Contains("susp") = False Then
+                                                                If My.Settings.scanhlevel = "Low" Then
+                                                                    If num > 2 Then
+                                                                        Invoke(Sub()
+                                                                                   ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                               End Sub)
+                                                                        Invoke(Sub()
+                                                                                   Button1.Visible = True
+                                                                                   ListBox2.Visible = True
+                                                                               End Sub)
+                                                                        virus = True
+                                                                        Exit For
+                                                                    End If
+                                                                ElseIf My.Settings.scanhlevel = "Medium" Then
+                                                                    If num > 1 Then
+                                                                        Invoke(Sub()
+                                                                                   ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                               End Sub)
+                                                                        Invoke(Sub()
+                                                                                   Button1.Visible = True
+                                                                                   ListBox2.Visible = True
+                                                                               End Sub)
+                                                                        virus = True
+                                                                        Exit For
+                                                                    End If
+                                                                Else
+                                                                    Invoke(Sub()
+                                                                               ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                           End Sub)
+                                                                    Invoke(Sub()
+                                                                               Button1.Visible = True
+                                                                               ListBox2.Visible = True
+                                                                           End Sub)
+                                                                    virus = True
+                                                                    Exit For
+                                                                End If
+                                                            End If
+                                                        End If
+                                                    Else
+                                                        If My.Settings.scanhlevel = "Low" Then
+                                                            If num > 2 Then
+                                                                Invoke(Sub()
+                                                                           ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                       End Sub)
+                                                                Invoke(Sub()
+                                                                           Button1.Visible = True
+                                                                           ListBox2.Visible = True
+                                                                       End Sub)
+                                                                Exit For
+                                                            End If
+                                                        ElseIf My.Settings.scanhlevel = "Medium" Then
+                                                            If num > 1 Then
+                                                                Invoke(Sub()
+                                                                           ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                       End Sub)
+                                                                Invoke(Sub()
+                                                                           Button1.Visible = True
+                                                                           ListBox2.Visible = True
+                                                                       End Sub)
+                                                                Exit For
+                                                            End If
+                                                        Else
+                                                            Invoke(Sub()
+                                                                       ListBox2.Items.Add(filepath & "|" & array(1))
+                                                                   End Sub)
+                                                            Invoke(Sub()
+                                                                       Button1.Visible = True
+                                                                       ListBox2.Visible = True
+                                                                   End Sub)
+                                                            Exit For
+                                                        End If
+                                                    End If
+                                                End If
+                                            End If
+                                        End If
+                                    End If
+                                Next
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+            If virus Then
+                Continue For
+            End If
+            If infected Then
+                If My.Settings.cleanauto = True Then
+                    dela(filepath)
+                    Thread.Sleep(400)
+                    Invoke(Sub()
+                               Label17.Text = translate("delvirusagain", My.Settings.language, "Value")
+                           End Sub)
+                    Invoke(Sub()
+                               ' The listed target is built here, not taken from dela. Example:
+                               ' C:\x\a.exe is shown with Temp\File-Guard\a..infected, because "."
+                               ' and ".infected" are both appended.
+                               ListBox4.Items.Add(filepath & "|" & My.Computer.FileSystem.SpecialDirectories.Temp & "\File-Guard\" & Path.GetFileNameWithoutExtension(filepath) & "." & ".infected")
+                           End Sub)
+                Else
+                    Invoke(Sub()
+                               ListBox5.Items.Add(filepath)
+                           End Sub)
+                    Invoke(Sub()
+                               Label17.Text = translate("delvirusagain", My.Settings.language, "Value")
+                           End Sub)
+                End If
+                bytes = ""
+            End If
+        Next
+        My.Settings.lastscan = DateTime.Now
+        Invoke(Sub()
+                   Label17.Text = translate("label", My.Settings.language, "Text10")
+               End Sub)
+        Invoke(Sub()
+                   GroupBox3.Visible = True
+                   GroupBox1.Visible = False
+               End Sub)
+        Invoke(Sub()
+                   Label13.Text = Label1.Text
+               End Sub)
+        Invoke(Sub()
+                   Button4.Enabled = True
+                   Button5.Enabled = True
+               End Sub)
+        Invoke(Sub()
+                   TextBox3.Enabled = True
+                   CheckBox6.Enabled = True
+                   ToolStripComboBox7.Enabled = True
+               End Sub)
+        Invoke(Sub()
+                   Button3.Enabled = False
+                   Button3.Visible = False
+               End Sub)
+        Invoke(Sub()
+                   Button2.Enabled = True
+                   Button2.Visible = True
+               End Sub)
+        ' The gathering methods only append to scannerlist, so it must be emptied here or the next
+        ' run would rescan these files. Nothing may add to it while this loop enumerates it.
+        scannerlist.Clear()
+        Timer1.Stop()
+        watch.Stop()
+        watch.Reset()
+        Invoke(Sub()
+                   ProgressBar1.Style = ProgressBarStyle.Blocks
+                   Label2.Text = "100%"
+               End Sub)
+        ' The count logged is ListBox5's, which only receives hash matches that were not cleaned
+        ' automatically.
+        If My.Settings.scanlog = True Then
+            Invoke(Sub()
+                       TextBox2.Text = TextBox2.Text & vbCrLf & vbCrLf & ListBox5.Items.Count & " " & translate("scanresult", My.Settings.language, "Items") & ">>>>>>>>>>>>>>>>>>>>>" & vbCrLf & vbCrLf & TextBox2.Text
+                   End Sub)
+        End If
+        isscanning = False
+        Invoke(Sub()
+                   Label19.Text = translate("label", My.Settings.language, "Text2")
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Reads reglist.db from the program folder, one entry per line. If the file cannot be opened,
+    ''' the exception happens before Clear, so reglist keeps its previous contents.
+    ''' </summary>
+    Private Sub loadregdb()
+        Try
+            Dim regdbp As String = Application.StartupPath & "\reglist.db"
+            Dim strr As String
+            Using streader As StreamReader = New StreamReader(regdbp)
+                reglist.Clear()
+                Do
+                    strr = streader.ReadLine
+                    If strr Is Nothing = False Then
+                        reglist.Add(strr)
+                    End If
+                Loop Until strr Is Nothing
+            End Using
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,430 @@
+Imports System.IO
+Imports System.Threading
+Imports Microsoft.Win32
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub loaddb()
+        Try
+            Dim dbpath As String = Application.StartupPath & "\viruslist.db"
+            Using sr As New StreamReader(dbpath)
+                Dim line As String
+                ' Clear runs only after the file has opened. A missing or locked viruslist.db
+                ' leaves md5s as it was, and the error is not reported. The other lists below
+                ' follow the same pattern.
+                md5s.Clear()
+                ' ReadLine returns Nothing at end of file. Every line is stored as it stands,
+                ' including blank lines and duplicates.
+                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
+                    Dim currentline As String = line
+                    md5s.Add(currentline)
+                End While
+            End Using
+        Catch ex As Exception
+        End Try
+        ' This list is appended to md5s without clearing, so it must be read after viruslist.db,
+        ' whose Clear empties md5s first. Reading it first or twice would lose or duplicate the
+        ' daily entries.
+        Try 'load update db(daily)
+            Dim ddbpath As String = Application.StartupPath & "\dailylist.db"
+            Using sr As New StreamReader(ddbpath)
+                Dim line As String
+                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
+                    Dim currentline As String = line
+                    md5s.Add(currentline)
+                End While
+            End Using
+        Catch ex As Exception
+        End Try
+        Try
+            Dim whitepath As String = Application.StartupPath & "\whitelist.db"
+            Using sr As New StreamReader(whitepath)
+                Dim line As String
+                whitelist.Clear()
+                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
+                    Dim currentline As String = line
+                    whitelist.Add(currentline)
+                End While
+            End Using
+        Catch ex As Exception
+        End Try
+        Try
+            Dim bytepath As String = Application.StartupPath & "\heurlist.db"
+            Using sr As New StreamReader(bytepath)
+                Dim line As String
+                bytelist.Clear()
+                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
+                    Dim currentline As String = line
+                    bytelist.Add(currentline)
+                End While
+            End Using
+        Catch ex As Exception
+        End Try
+        Try
+            Dim vendorpath As String = Application.StartupPath & "\malvendor.db"
+            Using sr As New StreamReader(vendorpath)
+                Dim line As String
+                malvendor.Clear()
+                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
+                    Dim currentline As String = line
+                    malvendor.Add(currentline)
+                End While
+            End Using
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub prepproc()
+        ' On a first run the flag is cleared, and the initial scan runs only if initialscan.exe is
+        ' still present. Deleting that file keeps the scan from being started again. In this
+        ' branch the file guard thread is not started and FileSystemWatcher1 is left as it is.
+        If My.Settings.first = True Then
+            My.Settings.first = False
+            If File.Exists(Application.StartupPath + "\initialscan.exe") Then
+                File.Delete(Application.StartupPath + "\initialscan.exe")
+                Dim starinitial As Thread
+                For Each RunnningProc As Process In Process.GetProcesses
+                    ' MainModule throws for processes this program cannot open, such as system
+                    ' processes. On Error Resume Next keeps the loop going and stays in effect for
+                    ' the rest of the sub, so later failures are also passed over.
+                    On Error Resume Next
+                    If Not RunnningProc.MainModule.FileName = Nothing Then
+                        If Not rtpdb.Contains(RunnningProc.MainModule.FileName) Then
+                            rtpdb.Add(RunnningProc.MainModule.FileName)
+                        End If
+                    End If
+                Next
+                starinitial = New Thread(AddressOf initialscana)
+                starinitial.IsBackground = True
+                starinitial.Priority = ThreadPriority.Normal
+                starinitial.Start()
+                initialscan.Show()
+            End If
+        Else
+            If My.Settings.fileguard = True Then
+                FileSystemWatcher1.EnableRaisingEvents = True
+            Else
+                FileSystemWatcher1.EnableRaisingEvents = False
+            End If
+            ' On every later run the file guard thread starts whatever the setting says. Only
+            ' FileSystemWatcher1 follows My.Settings.fileguard.
+            fileguard = New Thread(AddressOf rtpthread)
+            fileguard.IsBackground = True
+            fileguard.Priority = ThreadPriority.Normal
+            fileguard.Start()
+        End If
+    End Sub
+
+    Private Sub loadbh()
+        For Each RunnningProc As Process In Process.GetProcesses
+            ' As in prepproc, On Error Resume Next also covers the FileSystemWatcher2 lines after
+            ' the loop.
+            On Error Resume Next
+            If Not RunnningProc.MainModule.FileName = Nothing Then
+                If Not behdb.Contains(RunnningProc.MainModule.FileName) Then
+                    behdb.Add(RunnningProc.MainModule.FileName)
+                End If
+            End If
+        Next
+        If My.Settings.bgdrivers = True Then
+            FileSystemWatcher2.EnableRaisingEvents = True
+        Else
+            FileSystemWatcher2.EnableRaisingEvents = False
+        End If
+    End Sub
+
+    Private Sub prepreg()
+        ' loadbh must run first. It puts running programs into behdb and applies the drive-watcher
+        ' setting before the startup entries are added and the behavior thread starts.
+        loadbh()
+        Dim i As Integer
+        Dim hklm As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+        Dim hkcu As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+        ' Despite their names, hklmX86 and hkcuX86 hold the RunOnce keys, not a 32-bit view.
+        Dim hklmX86 As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
+        Dim hkcuX86 As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
+        ' OpenSubKey returns Nothing when the key does not exist. The jump skips both the loop and
+        ' Close for that key, so Close only runs on keys that opened.
+        If hklm Is Nothing Then
+            GoTo eksehklm
+        End If
+
+        For i = 0 To hklm.ValueCount - 1
+            ' Only the value names are read, not their data. For example, the name
+            ' "C:\Tools\a.exe" /s loses its quotes, and the split at the first "/" leaves
+            ' C:\Tools\a.exe with its trailing space still attached.
+            Dim hklmarray As String = CStr(hklm.GetValueNames().GetValue(i))
+            If hklmarray.Contains("""") Then
+                hklmarray = hklmarray.Replace("""", "")
+            End If
+            If hklmarray.Contains("/") Then
+                Dim split As String() = hklmarray.Split("/")
+                hklmarray = split(0)
+            End If
+            If behdb.Contains(hklmarray) Then
+            Else
+                behdb.Add(hklmarray)
+            End If
+        Next
+        i = 0
+        hklm.Close()
+eksehklm:
+        If hkcu Is Nothing Then
+            GoTo eksehkcu
+        End If
+        For i = 0 To hkcu.ValueCount - 1
+            Dim hkcuarray As String = CStr(hkcu.GetValueNames().GetValue(i))
+            If hkcuarray.Contains("""") Then
+                hkcuarray = hkcuarray.Replace("""", "")
+            End If
+            If hkcuarray.Contains("/") Then
+                Dim split As String() = hkcuarray.Split("/")
+                hkcuarray = split(0)
+            End If
+            If behdb.Contains(hkcuarray) Then
+            Else
+                behdb.Add(hkcuarray)
+            End If
+        Next
+        i = 0
+        hkcu.Close()
+eksehkcu:
+        If hklmX86 Is Nothing Then
+            GoTo eksehklmx86
+        End If
+        For i = 0 To hklmX86.ValueCount - 1
+            Dim hklmx86array As String = CStr(hklmX86.GetValueNames().GetValue(i))
+            If hklmx86array.Contains("""") Then
+                hklmx86array = hklmx86array.Replace("""", "")
+            End If
+            If hklmx86array.Contains("/") Then
+                Dim split As String() = hklmx86array.Split("/")
+                hklmx86array = split(0)
+            End If
+            If behdb.Contains(hklmx86array) Then
+            Else
+                behdb.Add(hklmx86array)
+            End If
+        Next
+        i = 0
+        hklmX86.Close()
+eksehklmx86:
+        If hkcuX86 Is Nothing Then
+            GoTo ekse
+        End If
+        For i = 0 To hkcuX86.ValueCount - 1
+            Dim hkcux86array As String = CStr(hkcuX86.GetValueNames().GetValue(i))
+            If hkcux86array.Contains("""") Then
+                hkcux86array = hkcux86array.Replace("""", "")
+            End If
+            If hkcux86array.Contains("/") Then
+                Dim split As String() = hkcux86array.Split("/")
+                hkcux86array = split(0)
+            End If
+            If behdb.Contains(hkcux86array) Then
+            Else
+                behdb.Add(hkcux86array)
+            End If
+        Next
+        hkcuX86.Close()
+ekse:
+        ' The behavior thread starts even when none of the four keys could be opened.
+        Try
+            behaviorguard = New System.Threading.Thread(AddressOf behaviorthread)
+            behaviorguard.IsBackground = True
+            behaviorguard.Priority = ThreadPriority.BelowNormal
+            behaviorguard.Start()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub usbload()
+        Try
+            Dim drives() As IO.DriveInfo = IO.DriveInfo.GetDrives
+            For Each d As IO.DriveInfo In drives
+                ' Only ready removable drives are recorded, by root path such as E:\. An empty
+                ' card reader reports not ready and is skipped.
+                If d.IsReady AndAlso d.DriveType = IO.DriveType.Removable Then
+                    If usbdb.Contains(d.RootDirectory.ToString) Then
+                    Else
+                        usbdb.Add(d.RootDirectory.ToString)
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+        End Try
+        Try
+            ' Timer2 runs only when the USB guard is on. Drives already present are recorded
+            ' beforehand either way.
+            If My.Settings.usbguard Then
+                Timer2.Start()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Label11_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label11.Click
+        About.Show()
+    End Sub
+
+    Private Sub Panel22_Paint_1(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel22.Paint
+        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, Color.FromArgb(25, 25, 25), ButtonBorderStyle.Solid)
+    End Sub
+
+    Private Sub Label14_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label14.Click
+        quarantine.Show()
+    End Sub
+
+    Private Sub SCANTAB_click()
+        ' The status color follows whichever of the three texts Label10 matches. If none match,
+        ' Panel11 keeps its color. If two status strings were equal, the later check would win.
+        If Label10.Text = partial1 Then
+            Panel11.BackColor = Color.FromArgb(230, 130, 0)
+        End If
+        If Label10.Text = secure Then
+            Panel11.BackColor = Color.FromArgb(28, 147, 64)
+        End If
+        If Label10.Text = unsecure Then
+            Panel11.BackColor = Color.FromArgb(226, 63, 63)
+        End If
+        Panel9.BackColor = Color.Transparent
+        Panel13.BackColor = Color.Transparent
+        Panel15.BackColor = Color.Transparent
+        Panel17.BackColor = Color.Transparent
+        Panel7.BackColor = Color.Transparent
+        Label58.Text = Label35.Text
+        Label54.Text = Label33.Text
+        ' Double.Parse uses the current culture and throws on an empty or non-numeric setting.
+        ' Nothing here catches that, so the tab switch stops at this line.
+        Dim dbnu1 As Double = Double.Parse(My.Settings.maindb)
+        Dim dbnu2 As Double = Double.Parse(My.Settings.dailydb)
+        Dim dbnu3 As Double = Double.Parse(My.Settings.heurlist)
+        Dim dbnu4 As Double = Double.Parse(My.Settings.whitelist)
+        Dim dbnu5 As Double = Double.Parse(My.Settings.reglist)
+        Dim dbnu6 As Double = Double.Parse(My.Settings.malvendor)
+        ' The label shows the sum of the six counts. For example, 1000 + 50 + 20 + 10 + 5 + 3
+        ' shows 1088.
+        Label56.Text = dbnu1 + dbnu2 + dbnu3 + dbnu4 + dbnu5 + dbnu6
+        If showscanner = True Then
+            scannertab.BringToFront()
+        Else
+            scantab.BringToFront()
+        End If
+    End Sub
+
+    Private Sub Panel10_MouseEnter()
+        Panel10.BackColor = Color.FromArgb(25, 25, 25)
+    End Sub
+    Private Sub Panel10_MouseLeave()
+        Panel10.BackColor = Color.FromArgb(45, 45, 45)
+    End Sub
+
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox1.CheckedChanged
+        ' loadset stops the startup and context-menu boxes from writing the registry while saved
+        ' settings are put on screen. The game mode, cloud and update boxes have no such check, so
+        ' they save settings whenever their state changes.
+        If loadset = False Then
+            If CheckBox1.Checked = True Then
+                My.Settings.startup = True
+                ' The value name must match the one removed below. DeleteValue with False does not
+                ' throw when the value is already gone.
+                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Xvirusstart", Application.StartupPath + "\Xvirusstart.exe")
+            Else
+                My.Settings.startup = False
+                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue("Xvirusstart", False)
+            End If
+            My.Settings.Save()
+        End If
+    End Sub
+
+
+    Private Sub CheckBox2_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox2.CheckedChanged
+        If loadset = False Then
+            If CheckBox2.Checked = False Then
+                Timer5.Stop()
+                My.Settings.rightclickscan = False
+                ' The keys are always named telvevik_context. contextmenuitem is only the label
+                ' shown in the menu.
+                My.Computer.Registry.ClassesRoot.DeleteSubKeyTree("*\shell\telvevik_context", False)
+                My.Computer.Registry.ClassesRoot.DeleteSubKeyTree("Folder\shell\telvevik_context", False)
+            Else
+                ' Timer5 runs only while the context menu is enabled.
+                Timer5.Start()
+                My.Settings.rightclickscan = True
+                Dim regkey As RegistryKey
+                regkey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\", True)
+                ' A leftover key named after the label is removed first. CreateSubKey opens
+                ' telvevik_context if it exists, so enabling again overwrites its values.
+                If Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\" & contextmenuitem) IsNot Nothing Then
+                    regkey.DeleteSubKeyTree(contextmenuitem)
+                End If
+                regkey.CreateSubKey("telvevik_context")
+                regkey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context", True)
+                regkey.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
+                regkey.SetValue("MUIVerb", contextmenuitem)
+                regkey.CreateSubKey("Command")
+                regkey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
+                ' The Command key's default value is the command line. The shell puts the clicked
+                ' folder's path in place of %1.
+                regkey.SetValue("", Application.StartupPath + "\shellfolder.exe %1")
+                regkey.Close()
+
+                Dim regkey1 As RegistryKey
+                regkey1 = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\", True)
+                If Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\" & contextmenuitem) IsNot Nothing Then
+                    regkey1.DeleteSubKeyTree(contextmenuitem)
+                End If
+                regkey1.CreateSubKey("telvevik_context")
+                regkey1 = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context", True)
+                regkey1.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
+                regkey1.SetValue("MUIVerb", contextmenuitem)
+                regkey1.CreateSubKey("Command")
+                regkey1 = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
+                ' The * key applies the entry to every file type, using shellfile.exe instead of
+                ' shellfolder.exe.
+                regkey1.SetValue("", Application.StartupPath + "\shellfile.exe %1")
+                regkey1.Close()
+            End If
+            My.Settings.Save()
+        End If
+    End Sub
+
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox3.CheckedChanged
+        If CheckBox3.Checked = True Then
+            My.Settings.gamemode = True
+        Else
+            My.Settings.gamemode = False
+        End If
+        My.Settings.Save()
+    End Sub
+
+    Private Sub CheckBox22_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox22.CheckedChanged
+        If CheckBox22.Checked = True Then
+            My.Settings.cloud = True
+
+        Else
+            My.Settings.cloud = False
+        End If
+        My.Settings.Save()
+    End Sub
+
+    Private Sub CheckBox4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox4.CheckedChanged
+        If CheckBox4.Checked = True Then
+            My.Settings.update = True
+            ' Timer6 runs only while updates are switched on.
+            Timer6.Start()
+        Else
+            My.Settings.update = False
+            Timer6.Stop()
+        End If
+        My.Settings.Save()
+    End Sub
+
+End Class

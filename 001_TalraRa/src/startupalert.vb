@@ -1,0 +1,304 @@
+Imports System.Runtime.InteropServices
+
+Public Class startupalert
+    ''' <summary>
+    ''' The slide-in starts at the bottom edge of the working area and moves up 2 pixels per tick.
+    ''' Timer1_Tick stops only on exact equality, so the form's Height must stay even or the timer
+    ''' never stops.
+    ''' </summary>
+    Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Height
+#Region "Movable Form"
+    Dim drag As Boolean
+    Dim mousex As Integer
+    Dim mousey As Integer
+
+    Private Sub FormMenu_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FormMenu.MouseDown
+
+        drag = True
+        ' The cursor offset from the form's corner is kept so the form moves with the grab point
+        ' instead of jumping its corner to the cursor.
+        mousex = Windows.Forms.Cursor.Position.X - Me.Left
+        mousey = Windows.Forms.Cursor.Position.Y - Me.Top
+
+    End Sub
+
+    Private Sub FormMenu_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FormMenu.MouseMove
+
+        If drag Then
+            Me.Top = Windows.Forms.Cursor.Position.Y - mousey
+            Me.Left = Windows.Forms.Cursor.Position.X - mousex
+        End If
+
+    End Sub
+
+    Private Sub FormMenu_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FormMenu.MouseUp
+
+        drag = False
+
+    End Sub
+#End Region
+
+#Region "Multilingual"
+    Public Sub load_lng()
+        ' The file is opened outside the Try, so a missing language file throws to the caller,
+        ' which swallows it.
+        Dim ndr As New IO.StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
+        Dim lngs As String = ndr.ReadToEnd
+        ndr.Close()
+        Try
+            For Each l As String In lngs.Split(CChar(vbCr))
+                ' Splitting on CR leaves each LF at the line start, and Trim removes it. A literal
+                ' \n in the file becomes a real line break.
+                l = l.Trim.Replace("\n", vbNewLine)
+                Dim bs, bp As String
+                If l.Length <> 0 Then
+                    If bs = 1 Then
+                    ElseIf l.Contains("[") Then
+                        If l.ToLower.Contains(Me.Name.ToLower) Then
+                            bs = 1
+                        Else
+                            bs = 0
+                        End If
+                    Else
+                        bs = 0
+                    End If
+                    If bp = 1 Then
+                    ElseIf l.Contains("[") Then
+                        If l.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
+                            bp = 1
+                            bs = 0
+                        Else
+                            bp = 0
+                        End If
+                    Else
+                        bp = 0
+                    End If
+                    If l.Contains("[") Then
+                        If l.ToLower.Contains(Me.Name.ToLower) Then
+                            bs = 1
+                        Else
+                            bs = 0
+                        End If
+                    End If
+                    If l.Contains("[") Then
+                        If l.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
+                            bp = 1
+                            bs = 0
+                        Else
+                            bp = 0
+                        End If
+                    End If
+                    If bp = 1 Then
+                        If l.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
+                            ' Placement lines are "ControlName=x,y". A line without "=" or a comma
+                            ' throws, and the Catch ends the whole loop, so no later lines are
+                            ' applied.
+                            Dim ms() As String = l.Split(CChar("="))
+                            Dim fs() As Control = Me.Controls.Find(ms(0), True)
+                            Dim ns() As String = ms(1).Split(CChar(","))
+                            If fs.Count = 1 Then
+                                fs(0).Location = New Point(CInt((ns(0))), CInt((ns(1))))
+                            End If
+                        End If
+                    End If
+                    If bs = 1 Then
+                        ' Text lines are "ControlName=text". A Label5 entry also sets the window
+                        ' title.
+                        Dim ms() As String = l.Split(CChar("="))
+                        Dim fs() As Control = Me.Controls.Find(ms(0), True)
+                        If fs.Count = 1 Then
+                            fs(0).Text = ms(1)
+                        End If
+                        If ms(0) = "Label5" Then
+                            Me.Text = ms(1)
+                        End If
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+#End Region
+
+    Public Sub startupalert_Load() Handles Me.Load
+        If Form1.Label10.Text = Form1.partial1 Then
+            Me.Icon = My.Resources.Xorange
+        End If
+        If Form1.Label10.Text = Form1.secure Then
+            Me.Icon = My.Resources.Xgreen
+        End If
+        If Form1.Label10.Text = Form1.unsecure Then
+            Me.Icon = My.Resources.Xred
+        End If
+        ' Quotes are removed because the path is compared exactly in killps and passed to file
+        ' calls.
+        If Label1.Text.Contains(ControlChars.Quote) Then
+            Label1.Text = Label1.Text.Replace(ControlChars.Quote, "")
+        End If
+        ' The form starts just below the visible working area, so it is off-screen until Timer1
+        ' lifts it.
+        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Timer1.Start()
+        TextBox1.Text = Label1.Text
+        ' An empty path closes the form, but only after Timer1 has already started.
+        If Label1.Text = "" Then
+            Me.Close()
+        Else
+            Dim ToolTip1 As New ToolTip()
+            ToolTip1.SetToolTip(Me.TextBox1, Me.TextBox1.Text)
+            Try
+                load_lng()
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+    Private Sub killps() ' make sure the process is terminate so that the file can delete
+        On Error Resume Next
+        Dim procProcess As Process
+        Dim intCounter As Integer
+        Dim procArray() As Process
+        Dim objFrames As ProcessModuleCollection
+        Dim frame As ProcessModule
+        'Get the array of the processes running on the machine
+        procArray = Process.GetProcesses
+        intCounter = 0
+
+        While intCounter < procArray.Length
+            'Get the process frame window
+            procProcess = procArray(intCounter)
+            'Get the process module collection from the targeted pid
+            objFrames = procProcess.Modules()
+            For Each frame In objFrames
+                If frame.FileName <> "" Then
+                    ' The comparison is exact and case-sensitive. Any process with this file
+                    ' loaded as a module is terminated, not just one whose main program is the
+                    ' file.
+                    If frame.FileName = Label1.Text Then
+                        ' The process is ended so the file is no longer locked when it is copied
+                        ' and deleted.
+                        ZwTerminateProcess(procProcess.Handle, 0)
+                        Exit For
+                    End If
+                End If
+            Next
+            intCounter = intCounter + 1
+        End While
+    End Sub
+    
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        'del from reg
+        If Label2.Text = "1" Then
+            Try
+                My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue(Label7.Text, False)
+            Catch ex As Exception
+            End Try
+        ElseIf Label2.Text = "2" Then
+            Try
+                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue(Label7.Text, False)
+            Catch ex As Exception
+            End Try
+        ElseIf Label2.Text = "3" Then
+            Try
+                My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True).DeleteValue(Label7.Text, False)
+            Catch ex As Exception
+            End Try
+        ElseIf Label2.Text = "4" Then
+            Try
+                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", True).DeleteValue(Label7.Text, False)
+            Catch ex As Exception
+            End Try
+        End If
+        'delete file
+        Try
+            killps()
+        Catch ex As Exception
+
+        End Try
+        Try
+            If System.IO.File.Exists(Label1.Text) Then
+                ' The name is the file name, then day-month-year, then a 12-hour h-mm-ss time,
+                ' then ".infected". If the same file is quarantined again at a matching name,
+                ' File.Copy throws and deletef deletes the file without keeping a copy.
+                Dim Currentpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+                System.IO.File.Copy(Label1.Text, Currentpath)
+                ' Each record is "original|quarantine copy|reason", appended one per line.
+                Dim lostdata As String = Label1.Text & "|" & Currentpath & "|Behav:StartupAdd"
+                Dim mystreamwriter As New System.IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
+                mystreamwriter.WriteLine(lostdata)
+                mystreamwriter.Close()
+                ' The delete runs only after the copy and the record are written. If it fails,
+                ' deletef retries and closes the form.
+                System.IO.File.Delete(Label1.Text)
+                Form1.startupalertb = False
+                Me.Close()
+            Else
+                Form1.startupalertb = False
+                Me.Close()
+            End If
+        Catch ex As Exception
+            deletef()
+        End Try
+        Try
+            ' The click is forwarded only when the quarantine form already has a window handle.
+            If quarantine.IsHandleCreated Then
+                quarantine.Button13.PerformClick()
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Function getfilenameonly(ByVal fullpath As String) As String
+        Dim filename As String = IO.Path.GetFileName(fullpath)
+        Return filename
+    End Function
+    Public Const MOVEFILE_DELAY_UNTIL_REBOOT As Integer = &H4
+    Public Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Int32) As Integer
+
+    <DllImport("ntdll.dll")> _
+    Public Shared Function ZwTerminateProcess(<[In]()> <[Optional]()> ByVal ProcessHandle As IntPtr, _
+    <[In]()> ByVal ExitStatus As Int32) As Int32
+    End Function
+    Private Sub deletef()
+        Try
+            If IO.File.Exists(Label1.Text) Then
+                IO.File.Delete(Label1.Text)
+            End If
+        Catch ex As Exception
+            If IO.File.Exists(Label1.Text) Then
+                ' A Nothing destination with this flag schedules the file for deletion at the next
+                ' reboot.
+                MoveFileEx(Label1.Text, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
+                rebootneed.Show()
+            End If
+        End Try
+        Form1.startupalertb = False
+        Me.Close()
+    End Sub
+    
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        y = y - 2
+        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
+        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+            If My.Settings.bgsound = True Then
+                My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
+            Else
+            End If
+            Timer1.Stop()
+        End If
+    End Sub
+    
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Form1.startupalertb = False
+        Me.Close()
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ' No duplicate check is made, so allowing the same path twice writes two lines.
+        Form1.localwhitelist.Add(Label1.Text)
+        Dim mystreamwriter As New System.IO.StreamWriter(Application.StartupPath & "\localwhitelist.db", True)
+        mystreamwriter.WriteLine(Label1.Text)
+        mystreamwriter.Close()
+        Form1.startupalertb = False
+        Me.Close()
+    End Sub
+End Class
