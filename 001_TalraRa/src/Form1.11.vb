@@ -5,10 +5,6 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Integer) As Integer
-    <DllImport("ntdll.dll")> _
-    Public Shared Function ZwTerminateProcess(<[In](), [Optional]()> ByVal ProcessHandle As IntPtr, <[In]()> ByVal ExitStatus As Integer) As Integer
-    End Function
 
     Private Sub rtpthread()
 

@@ -4,12 +4,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Flag 4 passed to this call defers the operation until the next reboot. With a new name the
-    ''' file is moved then. With vbNullString as the new name it is deleted then. The declaration
-    ''' binds the ANSI entry point, so paths are passed as ANSI strings.
-    ''' </summary>
-    Public Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Integer) As Integer
 
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
         If ListView1.CheckedItems.Count > 0 Then

@@ -9,7 +9,6 @@ Imports Microsoft.VisualBasic.FileIO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Integer) As Integer
 
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         If ListView1.SelectedItems.Count > 0 Then

@@ -3,7 +3,6 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim custom As Thread
 
     Private Sub regscan()
 
