@@ -435,8 +435,12 @@ Partial Public Class Form1
         loadset = False
     End Sub
 
-    Private Sub Form1_Load()
+    Private Sub Form1_Load() Handles MyBase.Load
 
+        ' Each setting is assigned once, so a Save writes its loaded value rather than a blank.
+        For Each p As System.Configuration.SettingsProperty In My.Settings.Properties
+            My.Settings(p.Name) = My.Settings(p.Name)
+        Next
         Dim args() As String = Environment.GetCommandLineArgs
         ' Element 0 of GetCommandLineArgs is the program path, so the scan starts at 1. "-boot"
         ' keeps the window hidden and out of the taskbar.

@@ -282,7 +282,7 @@ ekse:
         quarantine.Show()
     End Sub
 
-    Private Sub SCANTAB_click()
+    Private Sub SCANTAB_click() Handles Panel10.Click, Label5.Click, PictureBox3.Click, Panel11.Click
         ' The status color follows whichever of the three texts Label10 matches. If none match,
         ' Panel11 keeps its color. If two status strings were equal, the later check would win.
         If Label10.Text = partial1 Then
@@ -319,10 +319,10 @@ ekse:
         End If
     End Sub
 
-    Private Sub Panel10_MouseEnter()
+    Private Sub Panel10_MouseEnter() Handles Panel10.MouseEnter
         Panel10.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
-    Private Sub Panel10_MouseLeave()
+    Private Sub Panel10_MouseLeave() Handles Panel10.MouseLeave
         Panel10.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
 

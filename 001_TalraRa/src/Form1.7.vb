@@ -275,7 +275,7 @@ Partial Public Class Form1
     ''' when called, from Label9_Click, Label2_Click and Panel6_Click. It never changes Label18's
     ''' font, so callers make it bold themselves.
     ''' </summary>
-    Private Sub Label18_Click()
+    Private Sub Label18_Click() Handles Label18.Click
         ' A DarkGray ForeColor marks the selected sub-tab. The MouseLeave handlers test for it to
         ' keep that label bold.
         Label18.ForeColor = System.Drawing.Color.DarkGray
@@ -382,7 +382,7 @@ Partial Public Class Form1
     ''' Selects the general settings tab. It has no Handles clause and is called from Panel6_Click,
     ''' which makes Label12 bold afterwards.
     ''' </summary>
-    Private Sub Label12_Click()
+    Private Sub Label12_Click() Handles Label12.Click
         Label12.ForeColor = System.Drawing.Color.DarkGray
         Label9.ForeColor = System.Drawing.Color.WhiteSmoke
         Label2.ForeColor = System.Drawing.Color.WhiteSmoke
@@ -499,7 +499,7 @@ Partial Public Class Form1
     ''' Opens the settings page and resets it to the general tab, with the scan sub-tabs back on
     ''' their first page.
     ''' </summary>
-    Private Sub Panel6_Click()
+    Private Sub Panel6_Click() Handles Panel6.Click, Label3.Click, PictureBox7.Click, Panel7.Click
         Panel9.BackColor = Color.Transparent
         Panel11.BackColor = Color.Transparent
         Panel13.BackColor = Color.Transparent
@@ -567,7 +567,7 @@ Partial Public Class Form1
     ''' Opens the toolbox page with the same status-coloured bar as the settings menu entry, and
     ''' clears the bars of the other entries.
     ''' </summary>
-    Private Sub Panel16_Click()
+    Private Sub Panel16_Click() Handles Panel16.Click, Label8.Click, PictureBox6.Click, Panel17.Click
         If Label10.Text = partial1 Then
             Panel17.BackColor = Color.FromArgb(230, 130, 0)
         End If
@@ -586,12 +586,12 @@ Partial Public Class Form1
         toolboxtab.BringToFront()
 
     End Sub
-    Private Sub Panel16_MouseEnter()
+    Private Sub Panel16_MouseEnter() Handles Panel16.MouseEnter
 
         Panel16.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel16_MouseLeave()
+    Private Sub Panel16_MouseLeave() Handles Panel16.MouseLeave
 
         Panel16.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
@@ -615,11 +615,11 @@ Partial Public Class Form1
         Panel16.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
 
-    Private Sub Panel17_MouseEnter()
+    Private Sub Panel17_MouseEnter() Handles Panel17.MouseEnter
         Panel16.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel17_MouseLeave()
+    Private Sub Panel17_MouseLeave() Handles Panel17.MouseLeave
         Panel16.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
 

@@ -352,7 +352,7 @@ Partial Public Class Form1
     ''' This selects the shield tab. The other tab indicators are cleared first, so only Panel15
     ''' shows a colour when shieldstab comes to the front.
     ''' </summary>
-    Private Sub Panel14_Click()
+    Private Sub Panel14_Click() Handles Panel14.Click, Label7.Click, PictureBox5.Click, Panel15.Click
         Panel9.BackColor = Color.Transparent
         Panel11.BackColor = Color.Transparent
         Panel13.BackColor = Color.Transparent
@@ -373,11 +373,11 @@ Partial Public Class Form1
         shieldstab.BringToFront()
     End Sub
 
-    Private Sub Panel14_MouseEnter()
+    Private Sub Panel14_MouseEnter() Handles Panel14.MouseEnter
         Panel14.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel14_MouseLeave()
+    Private Sub Panel14_MouseLeave() Handles Panel14.MouseLeave
         Panel14.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
 
@@ -385,11 +385,11 @@ Partial Public Class Form1
     ''' Panel15 carries the status colour, so hovering it darkens Panel14 instead of overwriting
     ''' that colour.
     ''' </summary>
-    Private Sub Panel15_MouseEnter()
+    Private Sub Panel15_MouseEnter() Handles Panel15.MouseEnter
         Panel14.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel15_MouseLeave()
+    Private Sub Panel15_MouseLeave() Handles Panel15.MouseLeave
         Panel14.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
     '-- Settings FCR
