@@ -10,6 +10,25 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' The work the behaviour guard hands to the UI thread through Invoke.
+    ''' </summary>
+    Delegate Sub MessageReceivedDelegate()
+
+    ''' <summary>
+    ''' Path of the unknown program the behaviour guard has just ended, for startupalert2.
+    ''' </summary>
+    Private susppath As String
+
+    ''' <summary>
+    ''' Shows the unknown-program alert for the program in susppath. Runs on the UI thread.
+    ''' </summary>
+    Private Sub startupalert2()
+        Dim alert As New suspalert
+        alert.Label1.Text = susppath
+        alert.Show()
+    End Sub
+
+    ''' <summary>
     ''' Background guard loop that never returns and polls every two seconds. It runs off the UI
     ''' thread, so every form or alert action goes through Me.Invoke, which waits until the UI
     ''' thread has run it.
@@ -114,12 +133,14 @@ Partial Public Class Form1
                                                             If whitelist.Contains(pisb.ToString) = False Then
                                                                 Me.startupalertb = True
 
-                                                                ' Kill and Close are marshalled to the UI thread and
-                                                                ' finish before the path is recorded and the alert
-                                                                ' form is shown.
-                                                                Me.Invoke(New MessageReceivedDelegate(Sub() currentprocess.Kill()))
-                                                                Me.Invoke(New MessageReceivedDelegate(Sub() currentprocess.Close()))
-                                                                behdb.Add(currentprocess.MainModule.FileName)
+                                                                ' The path is taken first: after Close the process's
+                                                                ' MainModule can no longer be read. Kill and Close are
+                                                                ' marshalled to the UI thread and finish before the
+                                                                ' path is recorded and the alert form is shown.
+                                                                susppath = currentprocess.MainModule.FileName
+                                                                Me.Invoke(New MessageReceivedDelegate(AddressOf currentprocess.Kill))
+                                                                Me.Invoke(New MessageReceivedDelegate(AddressOf currentprocess.Close))
+                                                                behdb.Add(susppath)
                                                                 Me.Invoke(New MessageReceivedDelegate(AddressOf startupalert2))
                                                             Else
                                                                 behdb.Add(currentprocess.MainModule.FileName)
@@ -201,19 +222,19 @@ Partial Public Class Form1
                                                     Me.startupalertb = True
                                                     Dim alert As New startupalert
 
-                                                    ' The key must be assigned before Show and pathname
-                                                    ' run. Each later Invoke waits for the previous one,
-                                                    ' so value, description and untick run in this
-                                                    ' order.
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                              alert.key = key
-                                                                                              alert.Show()
-                                                                                              alert.pathname()
-                                                                                          End Sub))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.description()))
+                                                    ' The key and the value name are assigned and the path
+                                                    ' is set before Show, because the alert's Load closes
+                                                    ' it on an empty path. Each later Invoke waits for the
+                                                    ' previous one, so value, description and untick run
+                                                    ' in this order.
+                                                    alert.key = key
+                                                    alert.valuename = key.GetValueNames().GetValue(i)
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
 
 
                                                 Else
@@ -228,15 +249,14 @@ Partial Public Class Form1
                                                 Me.startupalertb = True
                                                 Dim alert As New startupalert
 
-                                                Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                          alert.key = key
-                                                                                          alert.Show()
-                                                                                          alert.pathname()
-                                                                                      End Sub))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.invalidreg()))
+                                                alert.key = key
+                                                alert.valuename = key.GetValueNames().GetValue(i)
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
 
 
                                             End If
@@ -291,15 +311,14 @@ Partial Public Class Form1
                                                     Me.startupalertb = True
                                                     Dim alert As New startupalert
 
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                              alert.key = key2
-                                                                                              alert.Show()
-                                                                                              alert.pathname()
-                                                                                          End Sub))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.description()))
+                                                    alert.key = key2
+                                                    alert.valuename = key2.GetValueNames().GetValue(i)
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -307,15 +326,14 @@ Partial Public Class Form1
                                                 Me.startupalertb = True
                                                 Dim alert As New startupalert
 
-                                                Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                          alert.key = key2
-                                                                                          alert.Show()
-                                                                                          alert.pathname()
-                                                                                      End Sub))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.invalidreg()))
+                                                alert.key = key2
+                                                alert.valuename = key2.GetValueNames().GetValue(i)
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                             End If
                                         End If
                                     End If
@@ -367,15 +385,14 @@ Partial Public Class Form1
                                                     Me.startupalertb = True
                                                     Dim alert As New startupalert
 
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                              alert.key = key3
-                                                                                              alert.Show()
-                                                                                              alert.pathname()
-                                                                                          End Sub))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.description()))
+                                                    alert.key = key3
+                                                    alert.valuename = key3.GetValueNames().GetValue(i)
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -384,15 +401,14 @@ Partial Public Class Form1
                                                 Me.startupalertb = True
                                                 Dim alert As New startupalert
 
-                                                Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                          alert.key = key3
-                                                                                          alert.Show()
-                                                                                          alert.pathname()
-                                                                                      End Sub))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.invalidreg()))
+                                                alert.key = key3
+                                                alert.valuename = key3.GetValueNames().GetValue(i)
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                             End If
 
 
@@ -446,15 +462,14 @@ Partial Public Class Form1
                                                     Me.startupalertb = True
                                                     Dim alert As New startupalert
 
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                              alert.key = key4
-                                                                                              alert.Show()
-                                                                                              alert.pathname()
-                                                                                          End Sub))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.description()))
+                                                    alert.key = key4
+                                                    alert.valuename = key4.GetValueNames().GetValue(i)
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -463,15 +478,14 @@ Partial Public Class Form1
                                                 Me.startupalertb = True
                                                 Dim alert As New startupalert
 
-                                                Me.Invoke(New MessageReceivedDelegate(Sub()
-                                                                                          alert.key = key4
-                                                                                          alert.Show()
-                                                                                          alert.pathname()
-                                                                                      End Sub))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.value()))
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.invalidreg()))
+                                                alert.key = key4
+                                                alert.valuename = key4.GetValueNames().GetValue(i)
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(Sub() alert.untick()))
+                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
                                             End If
                                         End If
                                     End If

@@ -34,6 +34,7 @@ leerer:
                         ' because removing them inside For Each would break the enumeration. Items
                         ' skipped with Continue For or GoTo are still removed.
                         rtpremove.Add(item)
+                        rtpfile = item
 
 
                         Dim exists As Boolean
@@ -203,21 +204,21 @@ leerer:
                                 ' In game mode the chosen action still runs but no alert is shown.
                                 ' "Ask the User" does nothing in game mode.
                                 If My.Settings.fgaction = "Clean" Or My.Settings.fgaction = "Quarantine" Or My.Settings.fgaction = "Remove" Then
-                                    Invoke(Sub() delab1(item))
+                                    Invoke(New Action(Of String)(AddressOf delab1), item)
 
                                     If Not My.Settings.gamemode Then
 
                                         rtpalert = True
-                                        Invoke(Sub() hitslog(Label1.Text))
-                                        Invoke(Sub() Me.beep())
+                                        Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                        Invoke(New MethodInvoker(AddressOf beep))
                                     End If
                                 ElseIf My.Settings.fgaction = "Ask the User" Then
 
 
                                     If Not My.Settings.gamemode Then
                                         rtpalert = True
-                                        Invoke(Sub() askuser(item))
-                                        Invoke(Sub() showalert())
+                                        Invoke(New Action(Of String)(AddressOf askuserfile), item)
+                                        Invoke(New MethodInvoker(AddressOf showalert))
                                     End If
                                 End If
 
@@ -264,9 +265,9 @@ leerer:
                                 sigdetect1 = 0
                                 rtpalert = True
 
-                                Invoke(Sub() detectadd(item))
-                                Invoke(Sub() hitslog(Label1.Text))
-                                Invoke(Sub() Me.beep())
+                                Invoke(New Action(Of String)(AddressOf detectadd), adwaredetection)
+                                Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                Invoke(New MethodInvoker(AddressOf beep))
 
                                 byt = ""
                             Else
@@ -312,18 +313,18 @@ leerer:
                                                                     If My.Settings.fghlevel = "Low" Then
                                                                         If heur > 2 Then
                                                                             rtpalert = True
-                                                                            Invoke(Sub() detectadd(wantsarr(1)))
-                                                                            Invoke(Sub() hitslog(Label1.Text))
-                                                                            Invoke(Sub() Me.beep())
+                                                                            Invoke(New Action(Of String)(AddressOf detectadd), wantsarr(1))
+                                                                            Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                                                            Invoke(New MethodInvoker(AddressOf beep))
                                                                             Exit For
                                                                         End If
                                                                     ElseIf My.Settings.fghlevel = "Medium" Then
                                                                         heurm = wantsarr(1)
                                                                     Else
                                                                         rtpalert = True
-                                                                        Invoke(Sub() detectadd(wantsarr(1)))
-                                                                        Invoke(Sub() hitslog(Label1.Text))
-                                                                        Invoke(Sub() Me.beep())
+                                                                        Invoke(New Action(Of String)(AddressOf detectadd), wantsarr(1))
+                                                                        Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                                                        Invoke(New MethodInvoker(AddressOf beep))
                                                                         Exit For
                                                                     End If
                                                                 End If
@@ -334,18 +335,20 @@ leerer:
                                                                     If My.Settings.fghlevel = "Low" Then
                                                                         If heur > 2 Then
                                                                             rtpalert = True
-                                                                            Invoke(Sub() heurdetectadd(Label1.Text))
-                                                                            Invoke(Sub() hitslog(Label1.Text))
-                                                                            Invoke(Sub() Me.beep())
+                                                                            adwaredetection = wantsarr(1)
+                                                                            Invoke(New Action(Of String)(AddressOf heurdetectadd), item)
+                                                                            Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                                                            Invoke(New MethodInvoker(AddressOf beep))
                                                                             Exit For
                                                                         End If
                                                                     ElseIf My.Settings.fghlevel = "Medium" Then
                                                                         heurm = wantsarr(1)
                                                                     Else
                                                                         rtpalert = True
-                                                                        Invoke(Sub() heurdetectadd(Label1.Text))
-                                                                        Invoke(Sub() hitslog(Label1.Text))
-                                                                        Invoke(Sub() Me.beep())
+                                                                        adwaredetection = wantsarr(1)
+                                                                        Invoke(New Action(Of String)(AddressOf heurdetectadd), item)
+                                                                        Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                                                        Invoke(New MethodInvoker(AddressOf beep))
                                                                         Exit For
                                                                     End If
                                                                 End If
@@ -363,9 +366,9 @@ leerer:
                                                         If My.Settings.fghlevel = "Medium" Then
                                                             If heur > 1 Then
                                                                 rtpalert = True
-                                                                Invoke(Sub() detectadd(heurm))
-                                                                Invoke(Sub() hitslog(Label1.Text))
-                                                                Invoke(Sub() Me.beep())
+                                                                Invoke(New Action(Of String)(AddressOf detectadd), heurm)
+                                                                Invoke(New Action(Of String)(AddressOf hitslog), item)
+                                                                Invoke(New MethodInvoker(AddressOf beep))
 
                                                             End If
                                                         End If
@@ -439,7 +442,7 @@ swm:
     End Sub
 
 
-    Private Sub delab(ByVal virus As String, ByVal action As String)
+    Public Sub delab(ByVal virus As String, ByVal action As String)
 
         Try
             killps(virus)
@@ -472,7 +475,7 @@ swm:
                         ' With flag 4 (MOVEFILE_DELAY_UNTIL_REBOOT) and no target, Windows deletes
                         ' the file at the next restart.
                         MoveFileEx(virus, Nothing, 4)
-                        rtpdb.Add(Label1.Text)
+                        rtpdb.Add(virus)
                         rebootneed.Show()
                     End If
                 End Try
@@ -499,7 +502,7 @@ swm:
                     ' The file is moved to its quarantine name at restart instead of being
                     ' deleted.
                     MoveFileEx(virus, quar, 4)
-                    rtpdb.Add(Label1.Text)
+                    rtpdb.Add(virus)
                     rebootneed.Show()
                 End If
             End Try
@@ -518,7 +521,7 @@ swm:
                 Catch ex2 As Exception
                     If IO.File.Exists(virus) Then
                         MoveFileEx(virus, Nothing, 4)
-                        rtpdb.Add(Label1.Text)
+                        rtpdb.Add(virus)
                         rebootneed.Show()
                     End If
                 End Try
@@ -526,6 +529,86 @@ swm:
         End If
     End Sub
 
+
+
+    ''' <summary>
+    ''' The file the guard (or the first-run scan) is checking now; detectadd shows it in heuralert.
+    ''' </summary>
+    Private rtpfile As String = ""
+    ''' <summary>
+    ''' Set by delab1 and taken by beep, which shows it in autoalert. A heuralert clears it, so
+    ''' beep then only sounds.
+    ''' </summary>
+    Private autofile As String = ""
+    Private askform As askalert
+
+    ''' <summary>
+    ''' The file-guard action setting (Clean, Quarantine or Remove) taken at once.
+    ''' </summary>
+    Private Sub delab1(ByVal virus As String)
+        autofile = virus
+        delab(virus, My.Settings.fgaction)
+    End Sub
+
+    ''' <summary>
+    ''' One line per hit in SP\logs\hitslog(day-month-year).txt, listed with the scan logs.
+    ''' </summary>
+    Private Sub hitslog(ByVal x As String)
+        Try
+            IO.Directory.CreateDirectory(Application.StartupPath & "\logs")
+            Dim sw As New IO.StreamWriter(Application.StartupPath & "\logs\hitslog" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & ".txt", True)
+            sw.WriteLine(Date.Now & " " & x)
+            sw.Close()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' After an automatic action autoalert tells of it and plays the sound itself (CheckBox12 is
+    ''' fgsound); after a detection shown in heuralert the sound plays here.
+    ''' </summary>
+    Private Sub beep()
+        If autofile <> "" Then
+            Dim al As New autoalert
+            al.Label1.Text = autofile
+            autofile = ""
+            al.Show()
+        ElseIf My.Settings.fgsound Then
+            My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' "Ask the User": askalert is made for the file here and shown by showalert.
+    ''' </summary>
+    Private Sub askuserfile(ByVal x As String)
+        askform = New askalert
+        askform.Label1.Text = x
+    End Sub
+
+    Private Sub showalert()
+        askform.Show()
+    End Sub
+
+    ''' <summary>
+    ''' A named detection (signer, adware or heuristic entry) of the current file.
+    ''' </summary>
+    Private Sub detectadd(ByVal x As String)
+        adwaredetection = x
+        heurdetectadd(rtpfile)
+    End Sub
+
+    ''' <summary>
+    ''' Shows heuralert for file x with the threat name in adwaredetection.
+    ''' </summary>
+    Private Sub heurdetectadd(ByVal x As String)
+        autofile = ""
+        Dim al As New heuralert
+        al.Label1.Text = x
+        al.TextBox2.Text = adwaredetection
+        al.Show()
+    End Sub
 
 
     Private Sub FileSystemWatcher1_Changed(ByVal sender As System.Object, ByVal e As System.IO.FileSystemEventArgs) Handles FileSystemWatcher1.Changed
@@ -585,8 +668,8 @@ swm:
 
                     ' The warning form is shown and filled through Invoke so the UI work runs on
                     ' the form's thread.
-                    Invoke(Sub() drivewarning.Show())
                     Invoke(Sub() drivewarning.Label1.Text = tt.e1.FullPath)
+                    Invoke(Sub() drivewarning.Show())
 
                     behdb.Add(tt.e1.FullPath)
                     Invoke(Sub() drivewarning.Timer1.Start())
@@ -671,4 +754,11 @@ swm:
         updatework.Start()
     End Sub
 
+End Class
+
+''' <summary>
+''' The event data of one FileSystemWatcher2 event, kept for the Invoke calls.
+''' </summary>
+Public Class bevent
+    Public e1 As IO.FileSystemEventArgs
 End Class

@@ -15,7 +15,7 @@ Partial Public Class Form1
         Dim channelcheck As String
         Try
             Dim channel As WebClient = New WebClient()
-            channelcheck = channel.DownloadString("http://version.example/download/amv.txt")
+            channelcheck = channel.DownloadString(My.Settings.versionurl & "download/amv.txt")
             If channelcheck.Length > 15 Then
                 MsgBox(connectfail, MsgBoxStyle.Critical)
                 Exit Sub
@@ -29,18 +29,6 @@ Partial Public Class Form1
                            Label43.Text = uptodate
                            Label43.Refresh()
                        End Sub)
-                Invoke(Sub()
-                           Label1.Text = uptodate
-                           Label1.Refresh()
-                       End Sub)
-                Invoke(Sub()
-                           ProgressBar2.Value = 100
-                           ProgressBar2.Refresh()
-                       End Sub)
-                Invoke(Sub()
-                           ListView1.Items(0).SubItems(1).Text = uptodate
-                           ListView1.Refresh()
-                       End Sub)
             Else
                 Invoke(Sub()
                            Label33.Text = outdated
@@ -49,18 +37,6 @@ Partial Public Class Form1
                 Invoke(Sub()
                            Label43.Text = outdated
                            Label43.Refresh()
-                       End Sub)
-                Invoke(Sub()
-                           Label1.Text = outdated
-                           Label1.Refresh()
-                       End Sub)
-                Invoke(Sub()
-                           ProgressBar2.Value = 0
-                           ProgressBar2.Refresh()
-                       End Sub)
-                Invoke(Sub()
-                           ListView1.Items(0).SubItems(1).Text = outdated
-                           ListView1.Refresh()
                        End Sub)
                 If silent <> "3" Then
                     Invoke(Sub()
@@ -71,6 +47,9 @@ Partial Public Class Form1
         Catch ex As Exception
             loaddb()
             loadcomplete = 1
+            Invoke(Sub()
+                       End_loading("main")
+                   End Sub)
             If loadingg = True Then
                 loadingg = False
                 Try
@@ -83,9 +62,6 @@ Partial Public Class Form1
                 End Try
 
             End If
-            Invoke(Sub()
-                       End_loading("main")
-                   End Sub)
             If silent = "2" Then
                 If Not TypeOf ex Is Threading.ThreadAbortException Then
                     MsgBox(internetcheck, MsgBoxStyle.Exclamation)
@@ -95,7 +71,7 @@ Partial Public Class Form1
         Dim mdb, ddb, hdb, wdb, rdb, vendordb As String
         Try
             Dim mainupd As WebClient = New WebClient()
-            mdb = mainupd.DownloadString("https://updates.example/db/maindb.txt")
+            mdb = mainupd.DownloadString(My.Settings.updateurl & "db/maindb.txt")
             If My.Settings.maindb = mdb Then
                 check1 = True
             Else
@@ -111,7 +87,7 @@ Partial Public Class Form1
         End Try
         Try
             Dim dailyupd As WebClient = New WebClient()
-            ddb = dailyupd.DownloadString("https://updates.example/db/dailydb.txt")
+            ddb = dailyupd.DownloadString(My.Settings.updateurl & "db/dailydb.txt")
             If My.Settings.dailydb = ddb Then
                 check2 = True
             Else
@@ -127,7 +103,7 @@ Partial Public Class Form1
 
         Try
             Dim heurupd As WebClient = New WebClient()
-            hdb = heurupd.DownloadString("https://updates.example/db/heurdb.txt")
+            hdb = heurupd.DownloadString(My.Settings.updateurl & "db/heurdb.txt")
             If My.Settings.heurlist = hdb Then
                 check3 = True
             Else
@@ -143,7 +119,7 @@ Partial Public Class Form1
         End Try
         Try
             Dim wlistup As WebClient = New WebClient()
-            wdb = wlistup.DownloadString("https://updates.example/db/wv.txt")
+            wdb = wlistup.DownloadString(My.Settings.updateurl & "db/wv.txt")
             If My.Settings.whitelist = wdb Then
                 check4 = True
             Else
@@ -159,7 +135,7 @@ Partial Public Class Form1
         End Try
         Try
             Dim rlistup As WebClient = New WebClient()
-            rdb = rlistup.DownloadString("https://updates.example/db/rv.txt")
+            rdb = rlistup.DownloadString(My.Settings.updateurl & "db/rv.txt")
             If My.Settings.reglist = rdb Then
                 vcheck = True
             Else
@@ -175,7 +151,7 @@ Partial Public Class Form1
         End Try
         Try
             Dim vendorurl As WebClient = New WebClient()
-            vendordb = vendorurl.DownloadString("https://updates.example/db/vendornumber.txt")
+            vendordb = vendorurl.DownloadString(My.Settings.updateurl & "db/vendornumber.txt")
             If My.Settings.malvendor = vendordb Then
                 check5 = True
             Else
@@ -197,6 +173,7 @@ Partial Public Class Form1
                     Label33.Text = outdated
                 Else
                     Label33.Text = uptodate
+                    If My.Settings.gamemode = False Then Invoke(Sub() msgb.Show())
                 End If
                 Invoke(Sub()
                            Me.Invalidate()
@@ -238,6 +215,7 @@ Partial Public Class Form1
                        Me.Update_app("white")
                    End Sub)
             If check1 = False Then
+                mupdatec = False
                 Invoke(Sub()
                            Me.Update_app("maindb")
                        End Sub)
@@ -247,7 +225,6 @@ Partial Public Class Form1
                 Invoke(Sub()
                            Me.ShowInTaskbar = True
                        End Sub)
-                mupdatec = False
             End If
             If check2 = False Then
                 dupdatec = False
@@ -314,6 +291,62 @@ Partial Public Class Form1
                    End Sub)
         End If
     End Sub
+
+    ''' <summary>
+    ''' "main", "heur" and "white" show the updating state, which Timer3 ends once every download has
+    ''' finished. The database kinds download their file beside the program as *2.db; the
+    ''' DownloadFileCompleted handlers move it into place. It runs through Invoke from the update
+    ''' thread, where an exception would end the program, so none leaves it.
+    ''' </summary>
+    Private Sub Update_app(ByVal kind As String)
+        Try
+            If kind = "main" Or kind = "heur" Or kind = "white" Then
+                Button9.Enabled = False
+                Label44.Text = updating
+                Label33.Text = updating
+                PictureBox4.Image = My.Resources.appbar_cloud_download
+                Timer3.Start()
+            ElseIf kind = "maindb" Then
+                mdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/viruslist.db"), Application.StartupPath & "\viruslist2.db")
+            ElseIf kind = "daily" Then
+                ddownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/dailylist.db"), Application.StartupPath & "\dailylist2.db")
+            ElseIf kind = "heurdb" Then
+                hdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/heurlist.db"), Application.StartupPath & "\heurlist2.db")
+            ElseIf kind = "whitedb" Then
+                wdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/whitelist.db"), Application.StartupPath & "\whitelist2.db")
+            ElseIf kind = "regdb" Then
+                regdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/reglist.db"), Application.StartupPath & "\reglist2.db")
+            ElseIf kind = "vendordb" Then
+                vendordownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/malvendor.db"), Application.StartupPath & "\malvendor2.db")
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Ends the loading state when no download is pending (otherwise Timer3 ends it). prepproc, which
+    ''' starts the file guard, runs on the first end only; Timer3_Tick clears the same loadingg flag.
+    ''' </summary>
+    Private Sub End_loading(ByVal kind As String)
+        Try
+            If mupdatec And dupdatec And hupdatec And wupdatec And regupdatec And vendorupdatec Then
+                Button9.Enabled = True
+                PictureBox4.Image = My.Resources.appbar_cloud
+                Label44.Text = uptodate
+                If loadingg = True Then
+                    loadingg = False
+                    prepproc()
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' No splash window is shown: the splash lines of the loading code find Nothing and their Try
+    ''' passes over them.
+    ''' </summary>
+    Private Shared splash As Object
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         threats.Text = ListView1.Items.Count
@@ -447,16 +480,16 @@ Partial Public Class Form1
                        Button4.Refresh()
                    End Sub)
 
-            If rightclick.Checkbox12.Checked = True Then
-                If rightclick.ComboBox2.Text = HighestP Then
+            If My.Settings.scanpriort = True Then
+                If My.Settings.scanprior = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
-                ElseIf rightclick.ComboBox2.Text = HighP Then
+                ElseIf My.Settings.scanprior = "High Priority" Then
                     scannerThread.Priority = ThreadPriority.AboveNormal
-                ElseIf rightclick.ComboBox2.Text = NormalP Then
+                ElseIf My.Settings.scanprior = "Normal Priority" Then
                     scannerThread.Priority = ThreadPriority.Normal
-                ElseIf rightclick.ComboBox2.Text = LowP Then
+                ElseIf My.Settings.scanprior = "Low Priority" Then
                     scannerThread.Priority = ThreadPriority.BelowNormal
-                ElseIf rightclick.ComboBox2.Text = LowestP Then
+                ElseIf My.Settings.scanprior = "Lowest Priority" Then
                     scannerThread.Priority = ThreadPriority.Lowest
                 End If
             End If

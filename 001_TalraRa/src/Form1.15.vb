@@ -99,51 +99,29 @@ Partial Public Class Form1
         scannerThread = New Thread(AddressOf scanner)
         ' As a background thread, the scan does not keep the process alive once the form closes.
         scannerThread.IsBackground = True
-        Invoke(Sub()
-                   scanpry = My.Settings.scanpry
-               End Sub)
-        Invoke(Sub()
-                   scanprylev = My.Settings.scanprylev
-               End Sub)
-        Invoke(Sub()
-                   ToolStripComboBox7.Enabled = False
-                   TextBox3.Enabled = False
-                   CheckBox6.Enabled = False
-                   ProgressBar1.Style = ProgressBarStyle.Marquee
-                   Button3.Enabled = True
-                   Button3.Visible = True
-                   Button2.Enabled = False
-                   Button2.Visible = False
-                   Button4.Enabled = False
-                   Button5.Enabled = False
-                   Label15.Text = scannerlist.Count.ToString
-                   Timer1.Start()
-                   watch.Start()
-               End Sub)
-        ' scanprylev must equal one of the five level fields to change the priority. Otherwise the
-        ' thread keeps the default Normal priority.
+        scanpry = My.Settings.scanpriort
+        scanprylev = My.Settings.scanprior
+        Invoke(New MethodInvoker(AddressOf Prd))
+        Invoke(New MethodInvoker(AddressOf Slp))
+        ' scanprylev must equal one of the five English names ComboBox3 stores to change the
+        ' priority. Otherwise the thread keeps the default Normal priority.
         If scanpry = True Then
-            If scanprylev = HighestP Then
+            If scanprylev = "Highest Priority" Then
                 scannerThread.Priority = ThreadPriority.Highest
-            ElseIf scanprylev = HighP Then
+            ElseIf scanprylev = "High Priority" Then
                 scannerThread.Priority = ThreadPriority.AboveNormal
-            ElseIf scanprylev = NormalP Then
+            ElseIf scanprylev = "Normal Priority" Then
                 scannerThread.Priority = ThreadPriority.Normal
-            ElseIf scanprylev = LowP Then
+            ElseIf scanprylev = "Low Priority" Then
                 scannerThread.Priority = ThreadPriority.BelowNormal
-            ElseIf scanprylev = LowestP Then
+            ElseIf scanprylev = "Lowest Priority" Then
                 scannerThread.Priority = ThreadPriority.Lowest
             End If
         End If
         ' scannerList must be complete before this start, since scanner enumerates it from the
         ' first line.
         scannerThread.Start()
-        Invoke(Sub()
-                   isscanning = True
-                   Label19.Text = translate("language", My.Settings.language, "Value")
-                   loadregdb()
-                   Label16.Text = translate("language", My.Settings.language, "Value")
-               End Sub)
+        Invoke(New MethodInvoker(AddressOf Sld))
     End Sub
 
     ''' <summary>
@@ -174,46 +152,25 @@ Partial Public Class Form1
             Dim scanprylev As String
             scannerThread = New Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            Invoke(Sub()
-                       scanpry = My.Settings.scanpry
-                   End Sub)
-            Invoke(Sub()
-                       scanprylev = My.Settings.scanprylev
-                   End Sub)
-            Invoke(Sub()
-                       ToolStripComboBox7.Enabled = False
-                       CheckBox6.Enabled = False
-                       TextBox3.Enabled = False
-                       ProgressBar1.Style = ProgressBarStyle.Marquee
-                       Button3.Enabled = True
-                       Button3.Visible = True
-                       Button2.Enabled = False
-                       Button2.Visible = False
-                       Button4.Enabled = False
-                       Button5.Enabled = False
-                       Label15.Text = scannerlist.Count.ToString
-                       Timer1.Start()
-                       watch.Start()
-                   End Sub)
+            scanpry = My.Settings.scanpriort
+            scanprylev = My.Settings.scanprior
+            Invoke(New MethodInvoker(AddressOf Prd))
+            Invoke(New MethodInvoker(AddressOf Slp))
             If scanpry = True Then
-                If scanprylev = HighestP Then
+                If scanprylev = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
-                ElseIf scanprylev = HighP Then
+                ElseIf scanprylev = "High Priority" Then
                     scannerThread.Priority = ThreadPriority.AboveNormal
-                ElseIf scanprylev = NormalP Then
+                ElseIf scanprylev = "Normal Priority" Then
                     scannerThread.Priority = ThreadPriority.Normal
-                ElseIf scanprylev = LowP Then
+                ElseIf scanprylev = "Low Priority" Then
                     scannerThread.Priority = ThreadPriority.BelowNormal
-                ElseIf scanprylev = LowestP Then
+                ElseIf scanprylev = "Lowest Priority" Then
                     scannerThread.Priority = ThreadPriority.Lowest
                 End If
             End If
             scannerThread.Start()
-            Invoke(Sub()
-                       isscanning = True
-                       Label19.Text = translate("language", My.Settings.language, "Value")
-                       loadregdb()
-                   End Sub)
+            Invoke(New MethodInvoker(AddressOf Sld))
         Catch ex As Exception
             Return
         End Try
@@ -223,7 +180,7 @@ Partial Public Class Form1
     ''' Same as customscan, but rooted at deviceletter, which is passed straight to
     ''' Directory.GetFiles.
     ''' </summary>
-    Public Sub usbscan2(ByVal deviceletter As String)
+    Public Sub usbdrivescan(ByVal deviceletter As String)
         Try
             For Each file As String In Directory.GetFiles(deviceletter, "*", SearchOption.AllDirectories)
                 Dim filer As New FileInfo(file)
@@ -245,47 +202,25 @@ Partial Public Class Form1
             Dim scanprylev As String
             scannerThread = New Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            Invoke(Sub()
-                       scanpry = My.Settings.scanpry
-                   End Sub)
-            Invoke(Sub()
-                       scanprylev = My.Settings.scanprylev
-                   End Sub)
-            Invoke(Sub()
-                       ToolStripComboBox7.Enabled = False
-                       CheckBox6.Enabled = False
-                       TextBox3.Enabled = False
-                       ProgressBar1.Style = ProgressBarStyle.Marquee
-                       Button3.Enabled = True
-                       Button3.Visible = True
-                       Button2.Enabled = False
-                       Button2.Visible = False
-                       Button4.Enabled = False
-                       Button5.Enabled = False
-                       Label15.Text = scannerlist.Count.ToString
-                       Timer1.Start()
-                       watch.Start()
-                   End Sub)
+            scanpry = My.Settings.scanpriort
+            scanprylev = My.Settings.scanprior
+            Invoke(New MethodInvoker(AddressOf Prd))
+            Invoke(New MethodInvoker(AddressOf Slp))
             If scanpry = True Then
-                If scanprylev = HighestP Then
+                If scanprylev = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
-                ElseIf scanprylev = HighP Then
+                ElseIf scanprylev = "High Priority" Then
                     scannerThread.Priority = ThreadPriority.AboveNormal
-                ElseIf scanprylev = NormalP Then
+                ElseIf scanprylev = "Normal Priority" Then
                     scannerThread.Priority = ThreadPriority.Normal
-                ElseIf scanprylev = LowP Then
+                ElseIf scanprylev = "Low Priority" Then
                     scannerThread.Priority = ThreadPriority.BelowNormal
-                ElseIf scanprylev = LowestP Then
+                ElseIf scanprylev = "Lowest Priority" Then
                     scannerThread.Priority = ThreadPriority.Lowest
                 End If
             End If
             scannerThread.Start()
-            Invoke(Sub()
-                       Timer1.Start()
-                       isscanning = True
-                       Label19.Text = translate("language", My.Settings.language, "Value")
-                       loadregdb()
-                   End Sub)
+            Invoke(New MethodInvoker(AddressOf Sld))
         Catch ex As Exception
             Return
         End Try
@@ -309,9 +244,6 @@ Partial Public Class Form1
         Else
             customsca = False
         End If
-        Invoke(Sub()
-                   Label16.Text = translate("language", My.Settings.language, "Value")
-               End Sub)
         For Each filepath As String In scannerlist
             Dim virusname As String
             viruss = filepath
@@ -482,12 +414,7 @@ Partial Public Class Form1
             ' A signer match is only listed. infected stays False, so such a file is never cleaned
             ' or quarantined.
             If certificate = 1 Then
-                Invoke(Sub()
-                           ListBox1.Items.Add(filepath & "|" & virusname)
-                       End Sub)
-                Invoke(Sub()
-                           Label17.Text = translate("label", My.Settings.language, "Text10")
-                       End Sub)
+                addrow(filepath, virusname)
             End If
             Dim num As String
             If certificate = 0 Then
@@ -522,40 +449,22 @@ Partial Public Class Form1
                                                         If bytelist(f).ToLower.Contains("susp") = False Then
                                                             If My.Settings.scanhlevel = "Low" Then
                                                                 If num > 2 Then
-                                                                    Invoke(Sub()
-                                                                               ListBox3.Items.Add(filepath & "|" & array(1))
-                                                                           End Sub)
-                                                                    Invoke(Sub()
-                                                                               Button1.Visible = True
-                                                                               ListBox3.Visible = True
-                                                                           End Sub)
+                                                                    addrow(filepath, array(1))
                                                                     ' virus is set only on this hash-matched path. A
                                                                     ' hash-matched file reported here therefore skips
                                                                     ' the clean/quarantine step after the loop and
-                                                                    ' appears only in the adware list.
+                                                                    ' appears in one row only, with the adware name.
                                                                     virus = True
                                                                     Exit For
                                                                 End If
                                                             ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                 If num > 1 Then
-                                                                    Invoke(Sub()
-                                                                               ListBox3.Items.Add(filepath & "|" & array(1))
-                                                                           End Sub)
-                                                                    Invoke(Sub()
-                                                                               Button1.Visible = True
-                                                                               ListBox3.Visible = True
-                                                                           End Sub)
+                                                                    addrow(filepath, array(1))
                                                                     virus = True
                                                                     Exit For
                                                                 End If
                                                             Else
-                                                                Invoke(Sub()
-                                                                           ListBox3.Items.Add(filepath & "|" & array(1))
-                                                                       End Sub)
-                                                                Invoke(Sub()
-                                                                           Button1.Visible = True
-                                                                           ListBox3.Visible = True
-                                                                       End Sub)
+                                                                addrow(filepath, array(1))
                                                                 virus = True
                                                                 Exit For
                                                             End If
@@ -563,37 +472,19 @@ Partial Public Class Form1
                                                     End If
                                                 Else
                                                     ' Reports for files without a hash match do not set
-                                                    ' virus, so they only add a list entry.
+                                                    ' virus, so they only add a row.
                                                     If My.Settings.scanhlevel = "Low" Then
                                                         If num > 2 Then
-                                                            Invoke(Sub()
-                                                                       ListBox3.Items.Add(filepath & "|" & array(1))
-                                                                   End Sub)
-                                                            Invoke(Sub()
-                                                                       Button1.Visible = True
-                                                                       ListBox3.Visible = True
-                                                                   End Sub)
+                                                            addrow(filepath, array(1))
                                                             Exit For
                                                         End If
                                                     ElseIf My.Settings.scanhlevel = "Medium" Then
                                                         If num > 1 Then
-                                                            Invoke(Sub()
-                                                                       ListBox3.Items.Add(filepath & "|" & array(1))
-                                                                   End Sub)
-                                                            Invoke(Sub()
-                                                                       Button1.Visible = True
-                                                                       ListBox3.Visible = True
-                                                                   End Sub)
+                                                            addrow(filepath, array(1))
                                                             Exit For
                                                         End If
                                                     Else
-                                                        Invoke(Sub()
-                                                                   ListBox3.Items.Add(filepath & "|" & array(1))
-                                                               End Sub)
-                                                        Invoke(Sub()
-                                                                   Button1.Visible = True
-                                                                   ListBox3.Visible = True
-                                                               End Sub)
+                                                        addrow(filepath, array(1))
                                                         Exit For
                                                     End If
                                                 End If
@@ -607,36 +498,18 @@ Partial Public Class Form1
                                                             If bytelist(f).ToLower.Contains("susp") = False Then
                                                                 If My.Settings.scanhlevel = "Low" Then
                                                                     If num > 2 Then
-                                                                        Invoke(Sub()
-                                                                                   ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                               End Sub)
-                                                                        Invoke(Sub()
-                                                                                   Button1.Visible = True
-                                                                                   ListBox2.Visible = True
-                                                                               End Sub)
+                                                                        addrow(filepath, array(1))
                                                                         virus = True
                                                                         Exit For
                                                                     End If
                                                                 ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                     If num > 1 Then
-                                                                        Invoke(Sub()
-                                                                                   ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                               End Sub)
-                                                                        Invoke(Sub()
-                                                                                   Button1.Visible = True
-                                                                                   ListBox2.Visible = True
-                                                                               End Sub)
+                                                                        addrow(filepath, array(1))
                                                                         virus = True
                                                                         Exit For
                                                                     End If
                                                                 Else
-                                                                    Invoke(Sub()
-                                                                               ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                           End Sub)
-                                                                    Invoke(Sub()
-                                                                               Button1.Visible = True
-                                                                               ListBox2.Visible = True
-                                                                           End Sub)
+                                                                    addrow(filepath, array(1))
                                                                     virus = True
                                                                     Exit For
                                                                 End If
@@ -645,34 +518,16 @@ Partial Public Class Form1
                                                     Else
                                                         If My.Settings.scanhlevel = "Low" Then
                                                             If num > 2 Then
-                                                                Invoke(Sub()
-                                                                           ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                       End Sub)
-                                                                Invoke(Sub()
-                                                                           Button1.Visible = True
-                                                                           ListBox2.Visible = True
-                                                                       End Sub)
+                                                                addrow(filepath, array(1))
                                                                 Exit For
                                                             End If
                                                         ElseIf My.Settings.scanhlevel = "Medium" Then
                                                             If num > 1 Then
-                                                                Invoke(Sub()
-                                                                           ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                       End Sub)
-                                                                Invoke(Sub()
-                                                                           Button1.Visible = True
-                                                                           ListBox2.Visible = True
-                                                                       End Sub)
+                                                                addrow(filepath, array(1))
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            Invoke(Sub()
-                                                                       ListBox2.Items.Add(filepath & "|" & array(1))
-                                                                   End Sub)
-                                                            Invoke(Sub()
-                                                                       Button1.Visible = True
-                                                                       ListBox2.Visible = True
-                                                                   End Sub)
+                                                            addrow(filepath, array(1))
                                                             Exit For
                                                         End If
                                                     End If
@@ -693,75 +548,51 @@ Partial Public Class Form1
                 If My.Settings.cleanauto = True Then
                     dela(filepath)
                     Thread.Sleep(400)
-                    Invoke(Sub()
-                               Label17.Text = translate("delvirusagain", My.Settings.language, "Value")
-                           End Sub)
-                    Invoke(Sub()
-                               ' The listed target is built here, not taken from dela. Example:
-                               ' C:\x\a.exe is shown with Temp\File-Guard\a..infected, because "."
-                               ' and ".infected" are both appended.
-                               ListBox4.Items.Add(filepath & "|" & My.Computer.FileSystem.SpecialDirectories.Temp & "\File-Guard\" & Path.GetFileNameWithoutExtension(filepath) & "." & ".infected")
-                           End Sub)
+                    addrow(filepath, Quarantined)
                 Else
-                    Invoke(Sub()
-                               ListBox5.Items.Add(filepath)
-                           End Sub)
-                    Invoke(Sub()
-                               Label17.Text = translate("delvirusagain", My.Settings.language, "Value")
-                           End Sub)
+                    addrow(filepath, Malware)
                 End If
                 bytes = ""
             End If
         Next
         My.Settings.lastscan = DateTime.Now
-        Invoke(Sub()
-                   Label17.Text = translate("label", My.Settings.language, "Text10")
-               End Sub)
-        Invoke(Sub()
-                   GroupBox3.Visible = True
-                   GroupBox1.Visible = False
-               End Sub)
-        Invoke(Sub()
-                   Label13.Text = Label1.Text
-               End Sub)
-        Invoke(Sub()
-                   Button4.Enabled = True
-                   Button5.Enabled = True
-               End Sub)
-        Invoke(Sub()
-                   TextBox3.Enabled = True
-                   CheckBox6.Enabled = True
-                   ToolStripComboBox7.Enabled = True
-               End Sub)
-        Invoke(Sub()
-                   Button3.Enabled = False
-                   Button3.Visible = False
-               End Sub)
-        Invoke(Sub()
-                   Button2.Enabled = True
-                   Button2.Visible = True
-               End Sub)
         ' The gathering methods only append to scannerlist, so it must be emptied here or the next
         ' run would rescan these files. Nothing may add to it while this loop enumerates it.
         scannerlist.Clear()
+        isscanning = False
+        Invoke(New MethodInvoker(AddressOf scanend))
+    End Sub
+
+    ''' <summary>
+    ''' Lists a detection as a row of ListView1: the path, and the threat name or type. Called
+    ''' from the scan thread.
+    ''' </summary>
+    Private Sub addrow(ByVal filepath As String, ByVal name As String)
+        Invoke(Sub() ListView1.Items.Add(filepath).SubItems.Add(name))
+    End Sub
+
+    ''' <summary>
+    ''' Ends a finished scan on the scanner page: the status reads Complete, the counters show
+    ''' their last values, the progress bar is full, pause and cancel go off, and the time of the
+    ''' scan shows as the last scan. The log is written when the scan log setting is on.
+    ''' </summary>
+    Private Sub scanend()
+        viruss = Complete
         Timer1.Stop()
         watch.Stop()
         watch.Reset()
-        Invoke(Sub()
-                   ProgressBar1.Style = ProgressBarStyle.Blocks
-                   Label2.Text = "100%"
-               End Sub)
-        ' The count logged is ListBox5's, which only receives hash matches that were not cleaned
-        ' automatically.
+        TextBox1.Text = viruss
+        files.Text = scanned
+        threats.Text = ListView1.Items.Count
+        ProgressBar2.Value = ProgressBar2.Maximum
+        PictureBox3.Image = My.Resources.appbar_magnify
+        Button10.Enabled = False
+        Button14.Enabled = False
+        Label35.Text = My.Settings.lastscan
+        Label58.Text = Label35.Text
         If My.Settings.scanlog = True Then
-            Invoke(Sub()
-                       TextBox2.Text = TextBox2.Text & vbCrLf & vbCrLf & ListBox5.Items.Count & " " & translate("scanresult", My.Settings.language, "Items") & ">>>>>>>>>>>>>>>>>>>>>" & vbCrLf & vbCrLf & TextBox2.Text
-                   End Sub)
+            savelog()
         End If
-        isscanning = False
-        Invoke(Sub()
-                   Label19.Text = translate("label", My.Settings.language, "Text2")
-               End Sub)
     End Sub
 
     ''' <summary>

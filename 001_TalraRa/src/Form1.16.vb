@@ -20,41 +20,37 @@ Partial Public Class Form1
             ' Entries are "key|hive|path" for key checks and "type|hive|path|valuename|data" for
             ' value checks; line(1) must be one of the five hive codes or the entry is ignored.
             Dim line As String() = reglist(i).Split("|")
+            regline = line
             If line(0) = "key" Then
                 If line(1) = "hkml" Then
                     If My.Computer.Registry.LocalMachine.OpenSubKey(line(2), True) IsNot Nothing Then
                         ' Key whitelist entries use the full hive name plus path, e.g.
                         ' "HKEY_LOCAL_MACHINE\" & "Software\X" → "HKEY_LOCAL_MACHINE\Software\X".
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
                     If My.Computer.Registry.Users.OpenSubKey(line(2), True) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_USERS\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
                     If My.Computer.Registry.CurrentUser.OpenSubKey(line(2), True) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
                     If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2), True) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
                     If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2), True) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
@@ -63,37 +59,32 @@ Partial Public Class Form1
                 If line(1) = "hkml" Then
                     ' A value is reported only when its current data equals line(4) exactly; the
                     ' whitelist form appends "\" & valuename to the key path.
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2), True).GetValue(line(3), Nothing) = line(4) Then
+                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2) & "\" & line(3)) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
                             Me.Invoke(New MethodInvoker(AddressOf Inv))
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
                     If Not localwhitelist.Contains("HKEY_USERS\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.Users.OpenSubKey(line(2), True).GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
+                        If My.Computer.Registry.Users.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inu))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.CurrentUser.OpenSubKey(line(2), True).GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
+                        If My.Computer.Registry.CurrentUser.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inr))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2), True).GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
+                        If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc1))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2), True).GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(Sub() Panel7.Visible = True))
+                        If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inreg))
                         End If
                     End If
@@ -109,9 +100,100 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' The reglist entry regscan is checking, split at "|". The row members below read it on the
+    ''' UI thread while regscan waits in Invoke.
+    ''' </summary>
+    Private regline As String()
+
+    ''' <summary>
+    ''' Status text of the scanner page during the registry pass.
+    ''' </summary>
+    Private Sub Flr()
+        viruss = Registryscan
+    End Sub
+
+    ''' <summary>
+    ''' Lists the key of the current reglist entry as a "Registry.Key" row, "HKEY_...\path".
+    ''' </summary>
+    Private Sub Inc()
+        Dim hive As String
+        Select Case regline(1)
+            Case "hkml" : hive = "HKEY_LOCAL_MACHINE"
+            Case "hku" : hive = "HKEY_USERS"
+            Case "hkcu" : hive = "HKEY_CURRENT_USER"
+            Case "hkcr" : hive = "HKEY_CLASSES_ROOT"
+            Case Else : hive = "HKEY_CURRENT_CONFIG"
+        End Select
+        ListView1.Items.Add(hive & "\" & regline(2)).SubItems.Add("Registry.Key")
+    End Sub
+
+    ''' <summary>
+    ''' Inv, Inu, Inr, Inc1 and Inreg list the value of the current reglist entry as a
+    ''' "Registry.Value" row, "HKEY_...\path|valuename|data", for HKLM, HKU, HKCU, HKCR and HKCC.
+    ''' </summary>
+    Private Sub Inv()
+        regvaluerow("HKEY_LOCAL_MACHINE")
+    End Sub
+
+    Private Sub Inu()
+        regvaluerow("HKEY_USERS")
+    End Sub
+
+    Private Sub Inr()
+        regvaluerow("HKEY_CURRENT_USER")
+    End Sub
+
+    Private Sub Inc1()
+        regvaluerow("HKEY_CLASSES_ROOT")
+    End Sub
+
+    Private Sub Inreg()
+        regvaluerow("HKEY_CURRENT_CONFIG")
+    End Sub
+
+    Private Sub regvaluerow(ByVal hive As String)
+        ListView1.Items.Add(hive & "\" & regline(2) & "|" & regline(3) & "|" & regline(4)).SubItems.Add("Registry.Value")
+    End Sub
+
+    ''' <summary>
+    ''' Sets the progress bar for the gathered files; Timer1 then moves it with scanned.
+    ''' </summary>
+    Private Sub Prd()
+        ProgressBar2.Style = ProgressBarStyle.Continuous
+        ProgressBar2.Value = 0
+        ProgressBar2.Maximum = scannerlist.Count
+    End Sub
+
+    ''' <summary>
+    ''' Scanner page before the scan thread starts: it can be cancelled, not yet paused.
+    ''' </summary>
+    Private Sub Slp()
+        Button10.Enabled = True
+        Button14.Enabled = False
+        Button14.Text = pause
+    End Sub
+
+    ''' <summary>
+    ''' Scanner page once the scan thread runs: pause works too.
+    ''' </summary>
+    Private Sub Sld()
+        Button14.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Scanner page for a scan whose thread has just started: cancel and pause on, Button14 back
+    ''' to pause.
+    ''' </summary>
+    Private Sub resetcheck()
+        Slp()
+        Sld()
+    End Sub
+
     Private Sub savelog()
         Try
             Dim sw As IO.StreamWriter
+            IO.Directory.CreateDirectory(Application.StartupPath & "\logs")
             ' Append mode means two scans that produce the same name share one file instead of
             ' overwriting it.
             sw = New IO.StreamWriter(Application.StartupPath & "\logs\scanlog" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".txt", True)
@@ -315,22 +397,21 @@ Partial Public Class Form1
         ' A background thread does not keep the process alive after the form closes.
         scannerThread.IsBackground = True
         Me.Invoke(New MethodInvoker(AddressOf Prd))
-        Me.Invoke(New MethodInvoker(Sub() ProgressBar2.Style = ProgressBarStyle.Continuous))
 
         Me.Invoke(New MethodInvoker(AddressOf Slp))
 
-        ' priolevel is compared against the priority strings; a value matching none leaves the
-        ' thread at default priority.
-        If My.Settings.priority = True Then
-            If My.Settings.priolevel = HighestP Then
+        ' scanprior is compared against the English priority names ComboBox3 stores; a value
+        ' matching none leaves the thread at default priority.
+        If My.Settings.scanpriort = True Then
+            If My.Settings.scanprior = "Highest Priority" Then
                 scannerThread.Priority = ThreadPriority.Highest
-            ElseIf My.Settings.priolevel = HighP Then
+            ElseIf My.Settings.scanprior = "High Priority" Then
                 scannerThread.Priority = ThreadPriority.AboveNormal
-            ElseIf My.Settings.priolevel = NormalP Then
+            ElseIf My.Settings.scanprior = "Normal Priority" Then
                 scannerThread.Priority = ThreadPriority.Normal
-            ElseIf My.Settings.priolevel = LowP Then
+            ElseIf My.Settings.scanprior = "Low Priority" Then
                 scannerThread.Priority = ThreadPriority.BelowNormal
-            ElseIf My.Settings.priolevel = LowestP Then
+            ElseIf My.Settings.scanprior = "Lowest Priority" Then
                 scannerThread.Priority = ThreadPriority.Lowest
             End If
         End If

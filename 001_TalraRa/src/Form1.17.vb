@@ -18,9 +18,8 @@ Partial Public Class Form1
                 ' once isscanning is False, so requests wait rather than being dropped.
                 If Not isscanning = True Then
                     customsca = True
-                    ' Only the file branch below uses the path read here. This branch starts
-                    ' rightclickfol with no argument.
-                    Dim rscan As String = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfol.txt").ToString
+                    ' rightclickfol takes the folder from the rscan field.
+                    rscan = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfol.txt").ToString
                     ' The file is deleted right after it is read, so each request starts only one
                     ' scan. If it were kept, every 100 ms tick would start the scan again.
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfol.txt")
@@ -95,29 +94,30 @@ Partial Public Class Form1
                     ' The list is cleared above before this single path is added, so the scanner
                     ' thread sees only the clicked file. Keep that order.
                     scannerlist.Add(rscan)
+                    Prd()
                     scannerThread = New Thread(AddressOf scanner)
                     scannerThread.IsBackground = True
                     ' Both Invoke calls set the priority before the thread starts, and the second
-                    ' one wins, so the thread starts at AboveNormal. The PriorityT block below can
-                    ' still override it. If scanPriorityT matches none of the five names,
+                    ' one wins, so the thread starts at AboveNormal. The scanpriort block below can
+                    ' still override it. If scanprior matches none of the five names,
                     ' AboveNormal stays.
                     Me.Invoke(Sub() scannerThread.Priority = ThreadPriority.Highest)
                     Me.Invoke(Sub() scannerThread.Priority = ThreadPriority.AboveNormal)
-                    If PriorityT = True Then
-                        If scanPriorityT = HighestP Then
+                    If My.Settings.scanpriort = True Then
+                        If My.Settings.scanprior = "Highest Priority" Then
 
                             scannerThread.Priority = ThreadPriority.Highest
 
-                        ElseIf scanPriorityT = HighP Then
+                        ElseIf My.Settings.scanprior = "High Priority" Then
 
                             scannerThread.Priority = ThreadPriority.AboveNormal
-                        ElseIf scanPriorityT = NormalP Then
+                        ElseIf My.Settings.scanprior = "Normal Priority" Then
 
                             scannerThread.Priority = ThreadPriority.Normal
-                        ElseIf scanPriorityT = LowP Then
+                        ElseIf My.Settings.scanprior = "Low Priority" Then
 
                             scannerThread.Priority = ThreadPriority.BelowNormal
-                        ElseIf scanPriorityT = LowestP Then
+                        ElseIf My.Settings.scanprior = "Lowest Priority" Then
 
                             scannerThread.Priority = ThreadPriority.Lowest
                         End If

@@ -273,6 +273,7 @@ Partial Public Class Form1
                 Continue For
             End If
             kill.Add(processp)
+            rtpfile = processp
             ' Every scanned path starts in lw and is removed only on a reported detection. Paths
             ' skipped later for size or for lacking an MZ header stay in lw, so they are
             ' allow-listed at the end too.
@@ -396,21 +397,21 @@ Partial Public Class Form1
                 If My.Settings.fgaction = "Clean" Or My.Settings.fgaction = "Quarantine" Or My.Settings.fgaction = "Remove" Then
                     ' Invoke runs each call on the UI thread and waits for it, so these handlers
                     ' run in this order.
-                    Invoke(Sub() av())
+                    Invoke(New Action(Of String)(AddressOf delab1), processp)
                     ' In game mode the action still runs, but no alert is shown and the scan does
                     ' not pause.
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(Sub() notifya())
-                        Invoke(Sub() endachoice())
+                        Invoke(New Action(Of String)(AddressOf hitslog), processp)
+                        Invoke(New MethodInvoker(AddressOf beep))
                     End If
 
 
                 ElseIf My.Settings.fgaction = "Ask the User" Then
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(Sub() notifya1())
-                        Invoke(Sub() endachoice1())
+                        Invoke(New Action(Of String)(AddressOf askuserfile), processp)
+                        Invoke(New MethodInvoker(AddressOf showalert))
                     End If
                 End If
                 ' This releases the large hex string before the next file.
@@ -435,9 +436,9 @@ Partial Public Class Form1
                                             If My.Settings.gamemode = False Then
                                                 rtpalert = True
                                                 lw.Remove(processp)
-                                                Invoke(Sub() av10())
-                                                Invoke(Sub() notifya10())
-                                                Invoke(Sub() endachoice10())
+                                                Invoke(New Action(Of String)(AddressOf detectadd), linie(1))
+                                                Invoke(New Action(Of String)(AddressOf hitslog), processp)
+                                                Invoke(New MethodInvoker(AddressOf beep))
                                                 ' This stops at the first reported match. In game
                                                 ' mode nothing is reported and the remaining
                                                 ' patterns are still tried.
@@ -450,9 +451,9 @@ Partial Public Class Form1
                                                 If My.Settings.gamemode = False Then
                                                     rtpalert = True
                                                     lw.Remove(processp)
-                                                    Invoke(Sub() av2())
-                                                    Invoke(Sub() notifya2())
-                                                    Invoke(Sub() endachoice2())
+                                                    Invoke(New Action(Of String)(AddressOf detectadd), linie(1))
+                                                    Invoke(New Action(Of String)(AddressOf hitslog), processp)
+                                                    Invoke(New MethodInvoker(AddressOf beep))
                                                     Exit For
                                                 End If
                                             End If
@@ -484,13 +485,20 @@ Partial Public Class Form1
         brain.Clear()
         kill.Clear()
 
-        Invoke(Sub() noav())
-        Invoke(Sub() hidefull())
+        Invoke(New MethodInvoker(AddressOf noav))
+        Invoke(New MethodInvoker(AddressOf postinitial))
 
 
     End Sub
 
 
+
+    ''' <summary>
+    ''' The first-run scan is over: its window closes.
+    ''' </summary>
+    Private Sub noav()
+        initialscan.Close()
+    End Sub
 
     ''' <summary>
     ''' The file-guard thread starts whether or not the watcher raises events. As a background

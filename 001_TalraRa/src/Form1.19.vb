@@ -17,8 +17,7 @@ Partial Public Class Form1
                 ' end even if the restore below fails.
                 corrupt = 1
                 My.Settings.heurlist = 1
-                ' Restore failures in this branch are swallowed; the matching restore for a
-                ' missing file below has no Try, so its errors reach the caller.
+                ' Restore failures are swallowed here and in the restore for a missing file below.
                 Try
                     ' Only bytelist in memory is refilled; heurlist.db on disk is not rewritten
                     ' here.
@@ -44,16 +43,19 @@ Partial Public Class Form1
             ' from built-in data.
             corrupt = 1
             My.Settings.heurlist = 1
-            SaveFromResources(Application.StartupPath & "\heurlist3.db", My.Resources.heurlist)
-            Dim tempFile As String = Application.StartupPath & "\heurlist3.db"
-            Dim list As String
-            Using reader As StreamReader = New StreamReader(tempFile)
-                bytelist.Clear()
-                While (InlineAssignHelper(list, reader.ReadLine())) IsNot Nothing
-                    bytelist.Add(list)
-                End While
-            End Using
-            File.Delete(Application.StartupPath & "\heurlist3.db")
+            Try
+                SaveFromResources(Application.StartupPath & "\heurlist3.db", My.Resources.heurlist)
+                Dim tempFile As String = Application.StartupPath & "\heurlist3.db"
+                Dim list As String
+                Using reader As StreamReader = New StreamReader(tempFile)
+                    bytelist.Clear()
+                    While (InlineAssignHelper(list, reader.ReadLine())) IsNot Nothing
+                        bytelist.Add(list)
+                    End While
+                End Using
+                File.Delete(Application.StartupPath & "\heurlist3.db")
+            Catch ex As Exception
+            End Try
         End If
         If File.Exists(Application.StartupPath & "\dailylist.db") Then
             Dim dbinfo As New FileInfo(Application.StartupPath & "\dailylist.db")

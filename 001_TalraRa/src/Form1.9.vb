@@ -263,8 +263,8 @@ Partial Public Class Form1
         ' yet, and it blocks the caller until the UI thread has run the delegate.
         Dim alert As New hidalert
         Me.Invoke(Sub()
-                      alert.curstate.Text = fname
-                      alert.curstate.Enabled = True
+                      alert.Label1.Text = fname
+                      alert.Label1.Enabled = True
                   End Sub)
 
         ' Show runs on the UI thread, so the alert window belongs to that thread's message loop.

@@ -217,13 +217,13 @@ Public Class hidalert
 
             Try
                 If Label1.Text = "" Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     dragging = 1
                     Me.Close()
                     Exit Sub
                 End If
                 If File.Exists(Label1.Text) = False Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     dragging = 1
                     Me.Close()
                     Exit Sub
@@ -239,13 +239,13 @@ Public Class hidalert
                 ' "4D-5A" is the MZ header that starts Windows executables. A file shorter than
                 ' two bytes makes Substring throw, and the Catch below closes the alert.
                 If bytesHex.Substring(0, 5) <> "4D-5A" Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     dragging = 1
                     Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
-                Form1.rtpalert = False
+                Form1.startupalertb = False
                 dragging = 1
                 Me.Close()
                 Exit Sub

@@ -43,9 +43,8 @@ Public Class msgb
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         y -= 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        ' The stop test uses equality, so the total climb (form height, 160) must be a multiple of
-        ' each 2 px step.
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        ' The slide stops once the whole form is above the working area's bottom edge.
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             Timer1.Stop()
             Timer2.Start()
         End If
@@ -156,13 +155,5 @@ Public Class msgb
         Catch ex As Exception
 
         End Try
-    End Sub
-    Private Sub Timer1_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        y -= 2
-        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
-            Timer1.Stop()
-            Timer2.Start()
-        End If
     End Sub
 End Class

@@ -112,11 +112,68 @@ Public Class startupalert
                         If ms(0) = "Label5" Then
                             Me.Text = ms(1)
                         End If
+                        If ms(0) = "invalidreg" Then invalidregtext = ms(1)
                     End If
                 End If
             Next
         Catch ex As Exception
         End Try
+    End Sub
+#End Region
+
+#Region "Entry"
+    ''' <summary>
+    ''' The Run or RunOnce key that holds the new entry, and the entry's value name (the program
+    ''' path, as the behaviour guard reads it). Both are set before pathname runs.
+    ''' </summary>
+    Public key As Microsoft.Win32.RegistryKey
+    Public valuename As String
+    ''' <summary>
+    ''' Label4's text for an entry whose file does not exist ("invalidreg" in the language file).
+    ''' </summary>
+    Dim invalidregtext As String = "Behavior: Invalid Startup Entry"
+
+    ''' <summary>
+    ''' Label1 = the program path: the value name up to the first "/" (Load removes the quotes).
+    ''' </summary>
+    Public Sub pathname()
+        Label1.Text = valuename.Split("/")(0)
+    End Sub
+
+    ''' <summary>
+    ''' Label7 = the value name Button2 deletes; Label2 = which key holds it: "1" HKLM Run, "2" HKCU
+    ''' Run, "3" HKLM RunOnce, "4" HKCU RunOnce. Mono gives the key names in lower case.
+    ''' </summary>
+    Public Sub value()
+        Label7.Text = valuename
+        Dim machine As Boolean = key.Name.ToUpper.StartsWith("HKEY_LOCAL_MACHINE")
+        If key.Name.ToLower.EndsWith("\run") Then
+            Label2.Text = If(machine, "1", "2")
+        Else
+            Label2.Text = If(machine, "3", "4")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds the program's own description, when it has one, under its path.
+    ''' </summary>
+    Public Sub description()
+        Dim fdesc As String = FileVersionInfo.GetVersionInfo(Label1.Text).FileDescription
+        If fdesc <> "" Then TextBox1.Text = Label1.Text & vbNewLine & fdesc
+    End Sub
+
+    ''' <summary>
+    ''' The entry names a file that does not exist.
+    ''' </summary>
+    Public Sub invalidreg()
+        Label4.Text = invalidregtext
+    End Sub
+
+    ''' <summary>
+    ''' Frees the behaviour guard when the alert closed itself on load (no path to show).
+    ''' </summary>
+    Public Sub untick()
+        If Not Me.Visible Then Form1.startupalertb = False
     End Sub
 #End Region
 

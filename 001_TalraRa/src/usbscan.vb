@@ -13,6 +13,9 @@ Public Class usbscan
     Dim full As Thread
     Dim scans As New List(Of String)
     Dim filestoscan As New List(Of String)
+    ' The running Form1's local whitelist, taken on the UI thread at Load: on the scan thread
+    ' Form1 would be a new, empty window of that thread.
+    Dim localwhitelist As List(Of String)
     Public Const MOVEFILE_DELAY_UNTIL_REBOOT = &H4
     Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Integer) As Integer
     <DllImport("ntdll.dll")> _
@@ -136,6 +139,7 @@ Public Class usbscan
         End Try
     End Sub
     Sub usbscan_Load() Handles MyBase.Load
+        localwhitelist = Form1.localwhitelist
         ' The window icon follows the protection state shown on Form1.
         If Form1.Label10.Text = Form1.partial1 Then
             Icon = My.Resources.Xorange
@@ -318,7 +322,7 @@ Public Class usbscan
             ' Every file is counted before any skip check, so scanned ends equal to
             ' filestoscan.Count and the progress bar reaches its maximum.
             scanned += 1
-            If Form1.localwhitelist.Contains(line) Then
+            If localwhitelist.Contains(line) Then
                 Continue For
             End If
             ' Skipping .infected files keeps files already in quarantine from being scanned again.
@@ -401,9 +405,9 @@ Public Class usbscan
                                 dela(line)
                                 ' Invoke waits for the UI thread, so viruss still holds this
                                 ' file's path when the item is added.
-                                Invoke(Sub() ListView1.Items.Add(viruss).SubItems.Add("Quarantined"))
+                                addrow("Quarantined")
                             Else
-                                Invoke(Sub() ListView1.Items.Add(viruss).SubItems.Add("Malware"))
+                                addrow("Malware")
                             End If
                         End If
                     End If
@@ -412,17 +416,24 @@ Public Class usbscan
         Next
         ' All found items start checked, so Remove and Quarantine act on every threat unless the
         ' user unchecks some.
-        Invoke(Sub() checklist())
+        Invoke(New MethodInvoker(AddressOf checklist))
         scans.Clear()
         filestoscan.Clear()
-        Invoke(Sub() threats.Text = ListView1.Items.Count)
-        Invoke(Sub() files.Text = scanned)
-        Invoke(Sub() ProgressBar2.Value = 0)
-        Invoke(Sub() Button10.Enabled = False)
+        Invoke(New MethodInvoker(AddressOf scanend))
+    End Sub
+    Private Sub addrow(ByVal kind As String)
+        Invoke(Sub() ListView1.Items.Add(viruss).SubItems.Add(kind))
+    End Sub
+    ' The end of a scan, on the UI thread.
+    Private Sub scanend()
+        threats.Text = ListView1.Items.Count
+        files.Text = scanned
+        ProgressBar2.Value = 0
+        Button10.Enabled = False
         Timer1.Stop()
         watch.Stop()
         watch.Reset()
-        Invoke(Sub() scancomplete.Show())
+        scancomplete.Show()
     End Sub
     Private Sub dela(ByRef target As String)
         Try

@@ -683,6 +683,24 @@ Namespace My
                 Me("malvendor") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://version.example/")>  _
+        Public ReadOnly Property versionurl() As String
+            Get
+                Return CType(Me("versionurl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/")>  _
+        Public ReadOnly Property updateurl() As String
+            Get
+                Return CType(Me("updateurl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
