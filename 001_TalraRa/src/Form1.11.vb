@@ -640,7 +640,7 @@ swm:
         End If
     End Sub
 
-    Private Sub fsw_error()
+    Private Sub fsw_error() Handles FileSystemWatcher1.Error
         On Error Resume Next
         ' A larger buffer lets the watcher hold more pending events before it overflows and drops
         ' them.
@@ -680,7 +680,7 @@ swm:
 
     End Sub
 
-    Private Sub Updatetab_click()
+    Private Sub Updatetab_click() Handles Panel12.Click, Label6.Click, PictureBox4.Click, Panel13.Click
         Panel9.BackColor = Color.Transparent
         Panel11.BackColor = Color.Transparent
         ' The highlight colour follows the status text: orange for partial, green for secure, red
@@ -706,11 +706,11 @@ swm:
     ''' All hover handlers of this tab darken Panel12 and restore it on leave, so the tab stays
     ''' highlighted while the pointer is over its label or icon.
     ''' </summary>
-    Private Sub Panel12_MouseEnter()
+    Private Sub Panel12_MouseEnter() Handles Panel12.MouseEnter
         Panel12.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel12_MouseLeave()
+    Private Sub Panel12_MouseLeave() Handles Panel12.MouseLeave
         Panel12.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
     Private Sub Label6_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.MouseEnter
@@ -728,11 +728,11 @@ swm:
     Private Sub PictureBox4_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBox4.MouseLeave
         Panel12.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
-    Private Sub Panel13_MouseEnter()
+    Private Sub Panel13_MouseEnter() Handles Panel13.MouseEnter
         Panel12.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel13_MouseLeave()
+    Private Sub Panel13_MouseLeave() Handles Panel13.MouseLeave
         Panel12.BackColor = Color.FromArgb(45, 45, 45)
 
     End Sub

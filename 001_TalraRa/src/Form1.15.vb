@@ -559,7 +559,6 @@ Partial Public Class Form1
         ' The gathering methods only append to scannerlist, so it must be emptied here or the next
         ' run would rescan these files. Nothing may add to it while this loop enumerates it.
         scannerlist.Clear()
-        isscanning = False
         Invoke(New MethodInvoker(AddressOf scanend))
     End Sub
 
@@ -574,9 +573,12 @@ Partial Public Class Form1
     ''' <summary>
     ''' Ends a finished scan on the scanner page: the status reads Complete, the counters show
     ''' their last values, the progress bar is full, pause and cancel go off, and the time of the
-    ''' scan shows as the last scan. The log is written when the scan log setting is on.
+    ''' scan shows as the last scan. The log is written when the scan log setting is on. A scan
+    ''' cancelled with Button10 was ended there (its cleared scannerlist ends the loop above).
     ''' </summary>
     Private Sub scanend()
+        If isscanning = False Then Exit Sub
+        isscanning = False
         viruss = Complete
         Timer1.Stop()
         watch.Stop()

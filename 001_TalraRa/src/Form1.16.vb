@@ -248,7 +248,7 @@ Partial Public Class Form1
         Catch ex As Exception
 
             If IO.File.Exists(aa) = True Then
-                rtpdb.Add(Label1.Text)
+                rtpdb.Add(aa)
                 ' Flag &H4 with no destination asks Windows to delete the file at the next
                 ' restart.
                 MoveFileEx(aa, Nothing, &H4)
@@ -342,11 +342,11 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Panel11_MouseEnter()
+    Private Sub Panel11_MouseEnter() Handles Panel11.MouseEnter
         Panel10.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
 
-    Private Sub Panel11_MouseLeave()
+    Private Sub Panel11_MouseLeave() Handles Panel11.MouseLeave
         Panel10.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
 

@@ -49,8 +49,9 @@ Partial Public Class Form1
         'loadset is set to true to prevent the FileSystemWatcher1 to cause problems
         loadset = True
 
-        FileSystemWatcher2.Path = Environ("SystemDrive") & "\Windows\system32\drivers"
-        FileSystemWatcher1.Path = Environ("SystemDrive") & "\"
+        ' The separator is the system's own, so the watchers also raise events where it is not "\".
+        FileSystemWatcher2.Path = Environ("SystemDrive") & "\Windows\system32\drivers".Replace("\", IO.Path.DirectorySeparatorChar)
+        FileSystemWatcher1.Path = Environ("SystemDrive") & IO.Path.DirectorySeparatorChar
 
         Label35.Text = My.Settings.lastscan
 

@@ -33,7 +33,7 @@ Public Class Tmanager
         System.Threading.Thread.Sleep(100)
         Dim p As New Process
         Dim i As Integer = 0
-        ListView1.Items.Clear()
+        Me.Invoke(Sub() ListView1.Items.Clear())
         ' A process whose StartTime throws, usually for lack of access, is left out entirely.
         ' Because i only advances when a row is added, Items(i) is always the row just added.
         For Each p In System.Diagnostics.Process.GetProcesses

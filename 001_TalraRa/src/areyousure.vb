@@ -35,6 +35,9 @@ Public Class areyousure
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         My.Settings.Save()
         Application.Exit()
+        ' Called from a modal dialog, Application.Exit on Mono ends only the dialog's message loop,
+        ' so the program is ended here once every window has closed.
+        End
     End Sub
 
     Sub load_lng()

@@ -238,7 +238,7 @@ Public Class autoalert
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
 
         ' The sound plays and the countdown starts only once the form has fully slid into view.
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
 
             If Form1.CheckBox12.Checked Then
                 My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)

@@ -177,7 +177,7 @@ Partial Class heuralert
         Me.Label4.AutoSize = True
         Me.Label4.Font = New System.Drawing.Font("Arial", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.Control
-        Me.Label4.Location = New System.Drawing.Point(76, 112)
+        Me.Label4.Location = New System.Drawing.Point(88, 112)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(72, 24)
         Me.Label4.TabIndex = 105

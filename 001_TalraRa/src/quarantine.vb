@@ -409,7 +409,7 @@ Public Class quarantine
         datafile = New System.IO.StreamWriter(filepath)
         Dim i As Integer
         For i = 0 To ListView1.Items.Count - 1 Step 1
-            datafile.WriteLine(ListView1.Items.Item(i).SubItems(2).Text & "|" & ListView1.Items.Item(i).SubItems(3).Text & "|" & ListView1.Items.Item(i).Text, System.Text.Encoding.Default)
+            datafile.WriteLine(ListView1.Items.Item(i).SubItems(2).Text & "|" & ListView1.Items.Item(i).SubItems(3).Text & "|" & ListView1.Items.Item(i).Text)
         Next
         datafile.Close()
     End Sub
@@ -530,7 +530,7 @@ Public Class quarantine
             datafile = New System.IO.StreamWriter(filepath1)
             Dim i As Integer
             For i = 0 To ListView1.Items.Count - 1 Step 1
-                datafile.WriteLine(ListView1.Items.Item(i).SubItems(2).Text & "|" & ListView1.Items.Item(i).SubItems(3).Text & "|" & ListView1.Items.Item(i).Text, System.Text.Encoding.Default)
+                datafile.WriteLine(ListView1.Items.Item(i).SubItems(2).Text & "|" & ListView1.Items.Item(i).SubItems(3).Text & "|" & ListView1.Items.Item(i).Text)
             Next
             datafile.Close()
             runningprocess.Clear()

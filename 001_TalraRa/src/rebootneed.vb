@@ -128,9 +128,8 @@ Public Class rebootneed
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         y = y - 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        ' The stop test is exact equality, so the form height must stay even. At 192 px the slide
-        ' takes 96 ticks.
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        ' The slide stops once the whole form is in view. At 192 px it takes 96 ticks.
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.fgsound = True Then
                 My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
             End If

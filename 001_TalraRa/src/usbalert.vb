@@ -151,7 +151,7 @@ Public Class usbalert
                 For Each f As String In files
                     Dim sz As String = f
                     Dim ort As String = getfilenameonly(sz)
-                    If ort.ToLower = "autorun" Then
+                    If ort.ToLower = "autorun.inf" Then
                         File.Delete(sz)
                         Exit For
                     End If
@@ -161,12 +161,11 @@ Public Class usbalert
         End If
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        ' The slide stops only when y lands exactly on WorkingArea.Height - Height, so the form
-        ' height must stay even. For example, with a work area 1040 high and a form 192 high, it
-        ' stops at 848 after 96 ticks.
+        ' The slide stops once y reaches WorkingArea.Height - Height. For example, with a work area
+        ' 1040 high and a form 192 high, it stops at 848 after 96 ticks.
         y -= 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.usbsound Then
                 My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
             End If
