@@ -1,13 +1,66 @@
+Imports System.Reflection
+
 <Collection("TalraRa")>
 Public Class MainWindowTests
 
+    ''' <summary>Clicks a control as a person would, raising its Click event.</summary>
+    Friend Shared Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The key=value lines of one section of the shipped English.lng.</summary>
+    Friend Shared Function Section(name As String) As Dictionary(Of String, String)
+        Dim result As New Dictionary(Of String, String)
+        Dim inside = False
+        For Each line In File.ReadAllText(Path.Combine(App.SP, "language", "English.lng")).Split({vbCrLf}, StringSplitOptions.None)
+            If line.StartsWith("[") Then
+                inside = (line = "[" & name & "]")
+            ElseIf inside AndAlso line.Contains("=") Then
+                result(line.Substring(0, line.IndexOf("="))) = line.Substring(line.IndexOf("=") + 1)
+            End If
+        Next
+        Return result
+    End Function
+
     <Fact>
-    Public Sub WindowStartsWithItsPagesAndEnglishTexts()
+    Public Sub WindowStartsWithItsLanguageTextsAndEveryPageOpens()
         Dim f = App.Main()
         App.OnUi(Sub()
                      Assert.True(f.Visible)
-                     Assert.Equal("Home", f.Label4.Text)
-                     f.Label5.GetType()
+                     Assert.True(f.NotifyIcon1.Visible)
+                     ' Every control the [Form1] section names carries its text.
+                     Dim named = 0
+                     For Each kv In Section("Form1")
+                         Dim found = f.Controls.Find(kv.Key, True)
+                         If found.Length = 1 Then
+                             Assert.Equal(kv.Value, found(0).Text)
+                             named += 1
+                         End If
+                     Next
+                     Assert.True(named > 50)
+                     ' The lists that only the language file fills.
+                     Assert.Contains("Normal Priority", f.ComboBox3.Items.Cast(Of String)())
+                     Assert.Contains(Section("Form1")("Askuser"), f.ComboBox4.Items.Cast(Of String)())
+                     ' Each navigation entry, and each settings sub-page, brings its page to the front.
+                     Dim pages As Control() = {f.Label5, f.scantab, f.Label6, f.updatetab, f.Label7, f.shieldstab,
+                         f.Label8, f.toolboxtab, f.Label3, f.settingstab, f.Label9, f.scansettab, f.Label2, f.procsettab,
+                         f.Label17, f.bguardtab, f.Label16, f.usbguardset, f.Label18, f.fguardset, f.Label12, f.gensettab,
+                         f.Label4, f.hometab}
+                     For i = 0 To pages.Length - 1 Step 2
+                         Dim entry = {pages(i), pages(i + 1)}
+                         Click(entry(0))
+                         Assert.Equal(0, entry(1).Parent.Controls.GetChildIndex(entry(1)))
+                     Next
                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheWindowHidesItToTheTray()
+        Dim f = App.Main()
+        App.OnUi(Sub() f.Button1.PerformClick())
+        Assert.True(App.Until(Function() Not App.OnUi(Function() f.Visible), 10))
+        ' The tray icon's first item opens it again.
+        App.OnUi(Sub() f.ToolStripMenuItem1.PerformClick())
+        Assert.True(App.Until(Function() App.OnUi(Function() f.Visible), 10))
     End Sub
 End Class
