@@ -13,6 +13,11 @@ Partial Public Class Form1
         Dim check4 As Boolean = False
         Dim check5 As Boolean = False
         Dim channelcheck As String
+        ' Mono raises Load before the window knows its thread, and until then Invoke runs on the
+        ' calling thread (Timer3 started there never ticks): the check waits for the end of Load.
+        Do Until InvokeRequired
+            Thread.Sleep(100)
+        Loop
         Try
             Dim channel As WebClient = New WebClient()
             channelcheck = channel.DownloadString(My.Settings.versionurl & "download/amv.txt")
@@ -470,15 +475,8 @@ Partial Public Class Form1
         Try
             scannerThread = New System.Threading.Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            Invoke(Sub()
-                   End Sub)
-            Invoke(Sub()
-                       Button4.Enabled = True
-                   End Sub)
-            Invoke(Sub()
-                       Button4.Visible = True
-                       Button4.Refresh()
-                   End Sub)
+            Invoke(New MethodInvoker(AddressOf Prd))
+            Invoke(New MethodInvoker(AddressOf Slp))
 
             If My.Settings.scanpriort = True Then
                 If My.Settings.scanprior = "Highest Priority" Then
@@ -494,8 +492,7 @@ Partial Public Class Form1
                 End If
             End If
             scannerThread.Start()
-            Invoke(Sub()
-                   End Sub)
+            Invoke(New MethodInvoker(AddressOf Sld))
         Catch ex As Exception
 
         End Try

@@ -464,7 +464,7 @@ Partial Public Class Form1
             For Each Filez In FileList
                 ' Replace removes ".lng" wherever it appears in the name. The resulting names are
                 ' what ComboBox1.SelectedItem is compared with in loadsettings.
-                ComboBox1.Items.Add(Filez.ToString.Replace(".lng", ""))
+                ComboBox1.Items.Add(Filez.Name.Replace(".lng", ""))
             Next
         Else
             ' Application.Exit returns, so the rest of this method still runs before the form
@@ -495,6 +495,8 @@ Partial Public Class Form1
             loaddb()
             checkdb()
             loadcomplete = 1
+            ' prepproc runs here, so a later update does not run it again.
+            loadingg = False
             Try
                 prepproc()
             Catch ex As Exception
