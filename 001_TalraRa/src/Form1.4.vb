@@ -436,7 +436,13 @@ Partial Public Class Form1
         loadset = False
     End Sub
 
+    Private loadedonce As Boolean
+
     Private Sub Form1_Load() Handles MyBase.Load
+        ' A window recreated for a change of ShowInTaskbar raises Load again (Mono): the program
+        ' loads once.
+        If loadedonce Then Return
+        loadedonce = True
 
         ' Each setting is assigned once, so a Save writes its loaded value rather than a blank.
         For Each p As System.Configuration.SettingsProperty In My.Settings.Properties
