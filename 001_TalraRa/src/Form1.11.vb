@@ -54,7 +54,7 @@ leerer:
                                     ' Only a drive root such as "C:\" has length 3 and already
                                     ' ends in a separator. "C:\foo" becomes "C:\foo\", so it
                                     ' covers "C:\foo\a.exe" but not "C:\foobar.exe".
-                                    If key.Length <> 3 Then key = key & "\"
+                                    If key.Length <> 3 Then key = key & IO.Path.DirectorySeparatorChar
                                     If item.StartsWith(key) Then htmap = 1
                                 End If
                             Next
