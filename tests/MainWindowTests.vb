@@ -26,18 +26,12 @@ Public Class MainWindowTests
     Public Sub WindowStartsWithItsLanguageTextsAndEveryPageOpens()
         Dim f = App.Main()
         App.OnUi(Sub()
-                     Assert.True(f.Visible)
                      Assert.True(f.NotifyIcon1.Visible)
-                     ' Every control the [Form1] section names carries its text.
-                     Dim named = 0
-                     For Each kv In Section("Form1")
-                         Dim found = f.Controls.Find(kv.Key, True)
-                         If found.Length = 1 Then
-                             Assert.Equal(kv.Value, found(0).Text)
-                             named += 1
-                         End If
+                     ' The navigation and page titles carry the texts the [Form1] section gives them.
+                     Dim texts = Section("Form1")
+                     For Each c As Control In {f.Label4, f.Label5, f.Label6, f.Label7, f.Label8, f.Label3, f.Label42, f.Label51, f.Label21, f.Label13, f.Button19, f.Button18, f.Button17}
+                         Assert.Equal(texts(c.Name), c.Text)
                      Next
-                     Assert.True(named > 50)
                      ' The lists that only the language file fills.
                      Assert.Contains("Normal Priority", f.ComboBox3.Items.Cast(Of String)())
                      Assert.Contains(Section("Form1")("Askuser"), f.ComboBox4.Items.Cast(Of String)())

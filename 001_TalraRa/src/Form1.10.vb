@@ -92,12 +92,6 @@ Partial Public Class Form1
                                             If My.Settings.gamemode = False Then
                                                 If Not pisb.ToString = "00" Then
                                                     If whitelist.Contains(pisb.ToString) = False Then
-                                                        ' Set before the alert is shown. While it is True,
-                                                        ' the unknown-program check below and the whole
-                                                        ' startup-entry scan are skipped, so only one alert
-                                                        ' is raised at a time.
-                                                        Me.startupalertb = True
-
                                                         showhidalert(currentprocess.MainModule.FileName)
 
                                                         behdb.Add(currentprocess.MainModule.FileName)

@@ -23,6 +23,9 @@ Partial Public Class Form1
             channelcheck = channel.DownloadString(My.Settings.versionurl & "download/amv.txt")
             If channelcheck.Length > 15 Then
                 MsgBox(connectfail, MsgBoxStyle.Critical)
+                loaddb()
+                loadcomplete = 1
+                Invoke(Sub() End_loading("main"))
                 Exit Sub
             End If
             If Application.ProductVersion = channelcheck Then
@@ -178,8 +181,8 @@ Partial Public Class Form1
                     Label33.Text = outdated
                 Else
                     Label33.Text = uptodate
-                    If My.Settings.gamemode = False Then Invoke(Sub() msgb.Show())
                 End If
+                If My.Settings.gamemode = False Then Invoke(Sub() msgb.Show())
                 Invoke(Sub()
                            Me.Invalidate()
                        End Sub)

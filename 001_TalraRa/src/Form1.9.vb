@@ -258,6 +258,11 @@ Partial Public Class Form1
     ''' Shows the hidden-threat alert for fname and can be called from a background thread.
     ''' </summary>
     Public Sub showhidalert(ByVal fname As String)
+        ' Set before the alert is shown, once its path is known (a program that has just ended has
+        ' none, and would leave the guard held with no alert to free it). While it is True, the
+        ' unknown-program check and the whole startup-entry scan are skipped, so only one alert is
+        ' raised at a time.
+        Me.startupalertb = True
         ' The alert object is built on the calling thread, but its text is set and it is shown on
         ' the UI thread through Invoke. Invoke throws if this form's window handle does not exist
         ' yet, and it blocks the caller until the UI thread has run the delegate.

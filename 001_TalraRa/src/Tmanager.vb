@@ -264,7 +264,7 @@ Public Class Tmanager
                     ' The PID comes from the ID column, the fifth subitem.
                     Dim myproc As Process = System.Diagnostics.Process.GetProcessById(selected.SubItems(4).Text)
                     myproc.Kill()
-                    For Each ch As Process In System.Diagnostics.Process.GetProcesses
+                    For Each ch As Process In System.Diagnostics.Process.GetProcessesByName(selected.SubItems(0).Text)
                         If ch.ProcessName = selected.SubItems(0).Text Then
                             exists = 1
                         End If

@@ -315,11 +315,7 @@ Public Class driveralert
         End Try
 
     End Sub
-    ''' <summary>
-    ''' Runs once the driver's path is in Label1: the guard shows the alert first and sets Label1
-    ''' after, so on Load the path would still be empty.
-    ''' </summary>
-    Sub driveralert_Load() Handles Label1.TextChanged
+    Sub driveralert_Load() Handles MyBase.Load
         If Form1.Label10.Text = Form1.partial1 Then
             Me.Icon = My.Resources.Xorange
         End If
