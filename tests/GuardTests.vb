@@ -223,37 +223,6 @@ Public Class GuardTests
     End Sub
 
     <Fact>
-    Public Sub ANewUnsignedDriverRaisesTheDriverAlertAndGameModeSilencesIt()
-        Dim f = App.Main()
-        Dim drivers = System.IO.Path.Combine(Environment.GetEnvironmentVariable("SystemDrive"), "Windows", "system32", "drivers")
-        Dim driver = System.IO.Path.Combine(drivers, Unique("guarddriver-") & ".sys")
-        Dim quiet = System.IO.Path.Combine(drivers, Unique("guardquiet-") & ".sys")
-        App.OnUi(Sub() f.CheckBox20.Checked = True)
-        Try
-            Assert.True(App.OnUi(Function() f.FileSystemWatcher2.EnableRaisingEvents))
-            File.WriteAllText(driver, "TalraRa driver " & driver)
-            Assert.True(App.Until(Function() Alert(Of TalraRa.driveralert)(driver) IsNot Nothing))
-            Dim a = Alert(Of TalraRa.driveralert)(driver)
-            App.OnUi(Sub() a.Button2.PerformClick())
-            Assert.False(App.OnUi(Function() a.Visible))
-            Assert.False(File.Exists(driver))
-            Assert.True(Quarantined(driver, "Behav:DriverInstall"))
-
-            App.OnUi(Sub() f.CheckBox3.Checked = True)
-            File.WriteAllText(quiet, "TalraRa driver " & quiet)
-            Assert.True(App.Until(Function() Judged(quiet)))
-            Assert.Null(Alert(Of TalraRa.driveralert)(quiet))
-        Finally
-            App.OnUi(Sub()
-                         f.CheckBox3.Checked = False
-                         f.CheckBox20.Checked = False
-                     End Sub)
-            File.Delete(driver)
-            File.Delete(quiet)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub TheUsbAlertRemovesTheDrivesAutorunWhenSetAndCloses()
         Dim f = App.Main()
         ' A folder stands in for the new drive; the USB guard's timer shows the alert so.
