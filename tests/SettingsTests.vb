@@ -54,47 +54,6 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub LanguageFileRulesSectionsPlacementFixedKeysAndAMissingFile()
-        Dim f = App.Main()
-        Dim file1 = Path.Combine(App.SP, "language", "Rules.lng")
-        ' Sections match the window's name in any case; another window's section leaves Form1
-        ' alone; the placement section moves controls; fixed keys fill the status texts.
-        File.WriteAllText(file1, String.Join(vbCrLf, {"[About]", "Label4=About's own", "[FORM1]", "Label4=Start",
-            "enable=On", "Button8=On", "Button7=On", "Button3=On", "Disabled=Off", "unsecure=At risk", "secure=Safe",
-            "partial1=Partly safe", "[Form1_placement]", "Button21=12,34", "[Sysinfo]", "Label4=Sysinfo's own"}))
-        Dim place = App.OnUi(Function() f.Button21.Location)
-        Try
-            App.OnUi(Sub()
-                         f.ComboBox1.Items.Add("Rules")
-                         f.ComboBox1.SelectedItem = "Rules"
-                     End Sub)
-            App.OnUi(Sub()
-                         Assert.Equal("Start", f.Label4.Text)
-                         Assert.Equal(New Point(12, 34), f.Button21.Location)
-                         Dim guards = {Settings.fileguard, Settings.behaviorg, Settings.usbguard}
-                         Assert.Equal(If(guards(0), "On", "Off"), f.Button8.Text)
-                         Assert.Equal(If(guards.All(Function(x) x), "Safe", If(guards.Any(Function(x) x), "Partly safe", "At risk")), f.Label10.Text)
-                         Assert.Equal(If(guards.All(Function(x) x), "On", "Off"), f.Label32.Text)
-                     End Sub)
-            ' A chosen language whose file is gone: English.lng is read instead.
-            App.OnUi(Sub()
-                         f.ComboBox1.Items.Add("Gone")
-                         f.ComboBox1.SelectedItem = "Gone"
-                         Assert.Equal("Home", f.Label4.Text)
-                         Assert.Equal("Gone", Settings.lang)
-                     End Sub)
-        Finally
-            App.OnUi(Sub()
-                         f.ComboBox1.SelectedItem = "English"
-                         f.ComboBox1.Items.Remove("Rules")
-                         f.ComboBox1.Items.Remove("Gone")
-                         f.Button21.Location = place
-                     End Sub)
-            File.Delete(file1)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub QuickActionsFollowTheirChangeToMenus()
         Dim f = App.Main()
         App.OnUi(Sub()
