@@ -222,6 +222,47 @@ Public Class GuardTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A file that arrives whole, as an installer's copy does once it is done (the guard checks
+    ''' it as soon as it is created).
+    ''' </summary>
+    Private Shared Sub Arrive(path As String, content As String)
+        Dim made = System.IO.Path.Combine(App.SP, System.IO.Path.GetFileName(path))
+        File.WriteAllText(made, content)
+        File.Move(made, path)
+    End Sub
+
+    <Fact>
+    Public Sub ANewUnsignedDriverRaisesTheDriverAlertAndGameModeSilencesIt()
+        Dim f = App.Main()
+        Dim drivers = System.IO.Path.Combine(Environment.GetEnvironmentVariable("SystemDrive"), "Windows", "system32", "drivers")
+        Dim driver = System.IO.Path.Combine(drivers, Unique("guarddriver-") & ".sys")
+        Dim quiet = System.IO.Path.Combine(drivers, Unique("guardquiet-") & ".sys")
+        App.OnUi(Sub() f.CheckBox20.Checked = True)
+        Try
+            Assert.True(App.OnUi(Function() f.FileSystemWatcher2.EnableRaisingEvents))
+            Arrive(driver, "TalraRa driver " & driver)
+            Assert.True(App.Until(Function() Alert(Of TalraRa.driveralert)(driver) IsNot Nothing))
+            Dim a = Alert(Of TalraRa.driveralert)(driver)
+            App.OnUi(Sub() a.Button2.PerformClick())
+            Assert.False(App.OnUi(Function() a.Visible))
+            Assert.False(File.Exists(driver))
+            Assert.True(Quarantined(driver, "Behav:DriverInstall"))
+
+            App.OnUi(Sub() f.CheckBox3.Checked = True)
+            Arrive(quiet, "TalraRa driver " & quiet)
+            Assert.True(App.Until(Function() Judged(quiet)))
+            Assert.Null(Alert(Of TalraRa.driveralert)(quiet))
+        Finally
+            App.OnUi(Sub()
+                         f.CheckBox3.Checked = False
+                         f.CheckBox20.Checked = False
+                     End Sub)
+            File.Delete(driver)
+            File.Delete(quiet)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TheUsbAlertRemovesTheDrivesAutorunWhenSetAndCloses()
         Dim f = App.Main()
@@ -253,4 +294,70 @@ Public Class GuardTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EachGuardSwitchesOffAndOnWithTheOverallStatusAndKeepsItsSettingForTheNextStart()
+        Dim f = App.Main()
+        Dim s = TalraRa.My.MySettings.Default
+        Dim green = Color.FromArgb(28, 147, 64), orange = Color.FromArgb(230, 130, 0), red = Color.FromArgb(226, 63, 63)
+        Dim guards = {f.Button7, f.Button3, f.Button8, f.Button22}
+        Dim enable = App.OnUi(Function() f.Button7.Text), secure = App.OnUi(Function() f.Label10.Text)
+        Dim disabled As String = Nothing
+        ' The status line, its colours and the one status icon of the title bar.
+        Dim status = Sub(colour As Color, picture As PictureBox)
+                         Assert.Equal(colour.ToArgb(), f.Label10.ForeColor.ToArgb())
+                         Assert.Equal(colour.ToArgb(), f.Panel32.BackColor.ToArgb())
+                         Assert.Equal(colour.ToArgb(), f.PictureBox9.BackColor.ToArgb())
+                         Assert.Equal(If(picture Is f.PictureBox1, enable, disabled), f.Label32.Text)
+                         For Each pb In {f.PictureBox1, f.PictureBox18, f.PictureBox19}
+                             Assert.Equal(pb Is picture, pb.Visible)
+                         Next
+                     End Sub
+        ' What the next start reads (loadsettings): the settings as saved.
+        Dim saved = Function()
+                        s.Save()
+                        Dim nextstart As New TalraRa.My.MySettings
+                        Return {nextstart.behaviorg, nextstart.usbguard, nextstart.fileguard, nextstart.webguard}
+                    End Function
+        Try
+            App.OnUi(Sub()
+                         status(green, f.PictureBox1)
+                         Dim tray = f.NotifyIcon1.Icon
+                         f.Button7.PerformClick()
+                         disabled = f.Button7.Text
+                         Assert.NotEqual(enable, disabled)
+                         Assert.NotSame(tray, f.NotifyIcon1.Icon)
+                         status(orange, f.PictureBox19)
+                         Dim partial1 = f.Label10.Text
+                         f.Button3.PerformClick()
+                         Assert.False(f.Timer2.Enabled)
+                         status(orange, f.PictureBox19)
+                         f.Button8.PerformClick()
+                         status(red, f.PictureBox18)
+                         Dim unsecure = f.Label10.Text
+                         Assert.Equal(3, {secure, partial1, unsecure}.Distinct().Count())
+                         ' The web guard stands apart from the overall status.
+                         f.Button22.PerformClick()
+                         Assert.False(f.Timer7.Enabled)
+                         status(red, f.PictureBox18)
+
+                         Assert.Equal({False, False, False, False}, saved())
+
+                         For Each b In guards
+                             b.PerformClick()
+                         Next
+                         Assert.All(guards, Sub(b) Assert.Equal(enable, b.Text))
+                         Assert.True(f.Timer2.Enabled And f.Timer7.Enabled)
+                         Assert.Equal(secure, f.Label10.Text)
+                         status(green, f.PictureBox1)
+                         Assert.Equal({True, True, True, True}, saved())
+                     End Sub)
+        Finally
+            App.OnUi(Sub()
+                         For Each b In guards
+                             If b.Text <> enable Then b.PerformClick()
+                         Next
+                         s.Save()
+                     End Sub)
+        End Try
+    End Sub
 End Class

@@ -260,12 +260,12 @@ Partial Public Class Form1
                 Continue For
             End If
             ' Each local whitelist entry other than a three-character one such as D:\ gets a
-            ' trailing backslash. For example, C:\Tools then excludes C:\Tools\a.exe but not
+            ' trailing separator. For example, C:\Tools then excludes C:\Tools\a.exe but not
             ' C:\Toolsbox\a.exe.
             For Each locall As String In localwhitelist
                 If locall <> "" Then
                     If locall.Length <> 3 Then
-                        locall = locall & "\"
+                        locall = locall & IO.Path.DirectorySeparatorChar
                     End If
                     If filepath.StartsWith(locall) Then
                         blm = 1

@@ -1,0 +1,90 @@
+''' <summary>
+''' The scans of a new drive: the USB alert's Scan Now in the main window, and the USB scan window's
+''' own quick and full scans with its threat actions. A folder stands in for the drive.
+''' </summary>
+<Collection("TalraRa")>
+Public Class UsbScanTests
+
+    <Fact>
+    Public Sub UsbAlertScanNowScansTheDriveInTheMainWindow()
+        Dim f = ScanTests.Ready()
+        Dim drive = ScanTests.Folder("setup.exe", "TalraRa dailylist sample 5", "docs/readme.txt", "read me")
+        App.OnUi(Sub()
+                     Dim alert = TalraRa.My.MyProject.Forms.usbalert
+                     alert.Label1.Text = drive
+                     alert.Show()
+                     alert.Button2.PerformClick()
+                     Assert.False(alert.Visible)
+                 End Sub)
+        Assert.True(App.Until(Function() App.OnUi(Function() Not f.isscanning), 60))
+        Assert.Equal("Malware", ScanTests.Rows(f, f.ListView1)(Path.Combine(drive, "setup.exe")))
+        App.OnUi(Sub()
+                     Assert.Equal("2", f.files.Text)
+                     Assert.Equal(0, f.scannertab.Parent.Controls.GetChildIndex(f.scannertab))
+                 End Sub)
+    End Sub
+
+    ' Opens the USB scan window for the drive, as the USB guard does, and waits until its scan has gone
+    ' through the given number of files and listed the given number of threats, all checked.
+    Private Shared Function Scan(drive As String, files As Integer, threats As Integer) As TalraRa.usbscan
+        Dim w = App.OnUi(Function()
+                             Dim u = TalraRa.My.MyProject.Forms.usbscan
+                             u.Label1.Text = drive
+                             u.Show()
+                             Return u
+                         End Function)
+        Assert.True(App.Until(Function() App.OnUi(Function() w.files.Text = CStr(files) AndAlso w.ListView1.Items.Count = threats AndAlso w.ListView1.CheckedItems.Count = threats)), "the USB scan did not end")
+        Return w
+    End Function
+
+    ' The end of a USB scan shows the scan-complete toast: closed here.
+    Private Shared Sub CloseToasts()
+        App.Until(Function() App.OnUi(Function() Application.OpenForms.OfType(Of TalraRa.scancomplete).Any), 5)
+        App.OnUi(Sub()
+                     For Each t In Application.OpenForms.OfType(Of TalraRa.scancomplete).ToArray
+                         t.Close()
+                     Next
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UsbScanWindowScansQuarantinesRemovesAndAllows()
+        Dim f = ScanTests.Ready()
+        Dim drive = ScanTests.Folder("a.exe", "TalraRa dailylist sample 6", "b.exe", "TalraRa dailylist sample 7",
+                                     "sub/c.exe", "TalraRa dailylist sample 8", "clean.txt", "clean")
+        Dim a = Path.Combine(drive, "a.exe"), b = Path.Combine(drive, "b.exe"), c = Path.Combine(drive, "sub", "c.exe")
+        ' The quick scan looks at the drive's top folder only.
+        App.OnUi(Sub() f.ComboBox6.SelectedItem = "Quick scan")
+        Dim w = Scan(drive, 3, 2)
+        App.OnUi(Sub() f.ComboBox6.SelectedItem = "Full scan")
+        Assert.Equal({a, b}, ScanTests.Rows(w, w.ListView1).Keys.OrderBy(Function(x) x).ToArray)
+        CloseToasts()
+        App.OnUi(Sub() w.Button9.PerformClick())
+        Assert.False(App.OnUi(Function() w.Visible))
+        ' The full scan goes through its folders.
+        w = Scan(drive, 4, 3)
+        CloseToasts()
+        Dim r = ScanTests.Rows(w, w.ListView1)
+        Assert.Equal({a, b, c}, r.Keys.OrderBy(Function(x) x).ToArray)
+        Assert.All(r.Values, Sub(v) Assert.Equal("Malware", v))
+        Assert.True(App.Until(Function() App.OnUi(Function() w.threats.Text = "3")))
+        App.OnUi(Sub()
+                     For Each i As ListViewItem In w.ListView1.Items
+                         i.Checked = (i.Text = a)
+                     Next
+                 End Sub)
+        ScanTests.Start(Sub() w.Button2.PerformClick())
+        ScanTests.Answer("OK")
+        Assert.False(File.Exists(a))
+        Assert.Equal("TalraRa dailylist sample 6", File.ReadAllText(Path.Combine(App.SP, "quarantine", "a.exe.infected")))
+        App.OnUi(Sub() w.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = b).Checked = True)
+        ScanTests.Start(Sub() w.Button1.PerformClick())
+        ScanTests.Answer("OK")
+        Assert.False(File.Exists(b))
+        Assert.Equal({c}, ScanTests.Rows(w, w.ListView1).Keys.ToArray)
+        ' Allow all leaves the rest on the drive and closes the window.
+        App.OnUi(Sub() w.Button9.PerformClick())
+        Assert.False(App.OnUi(Function() w.Visible))
+        Assert.True(File.Exists(c))
+    End Sub
+End Class
