@@ -1,3 +1,4 @@
+<Collection("TalraRa")>
 Public Class UninTests
 
     ' Mono keeps the registry in files: a key is a folder, its values sit in values.xml;
