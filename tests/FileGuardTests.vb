@@ -121,6 +121,42 @@ Public Class FileGuardTests
     End Sub
 
     <Fact>
+    Public Sub AskTheUserShowsAskalertWhoseButtonsAct()
+        Dim f = Guard()
+        SetAction(f, "Ask the User")
+        Try
+            Dim file1 = Place(Sample("dailylist", 4))
+            Dim al = Alert(Of TalraRa.askalert)(file1)
+            Assert.True(File.Exists(file1))
+            Click(al, "Button2")
+            Assert.True(App.Until(Function() Not f.rtpalert, 10))
+            Assert.False(File.Exists(file1))
+            Assert.Contains(file1 & "|", QuarantineData())
+
+            Dim file2 = Place(Sample("viruslist", 5))
+            al = Alert(Of TalraRa.askalert)(file2)
+            Click(al, "Button4")
+            Assert.True(App.Until(Function() Not f.rtpalert, 10))
+            Assert.False(File.Exists(file2))
+            Assert.DoesNotContain(file2 & "|", QuarantineData())
+        Finally
+            SetAction(f, "Clean")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HeuristicMatchShowsHeuralertWithTheThreatName()
+        Dim f = Guard()
+        Dim file1 = Place(Injector())
+        Dim al = Alert(Of TalraRa.heuralert)(file1)
+        Assert.Equal("Heuristics.Injector", App.OnUi(Function() al.TextBox2.Text))
+        Click(al, "Button2")
+        Assert.True(App.Until(Function() Not f.rtpalert, 10))
+        Assert.False(File.Exists(file1))
+        Assert.Contains(file1 & "|", QuarantineData())
+    End Sub
+
+    <Fact>
     Public Sub ExeOnlyAndSizeLimitLeaveFilesUnscanned()
         Dim f = Guard()
         App.OnUi(Sub()
@@ -148,4 +184,62 @@ Public Class FileGuardTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GuardSwitchStopsAndRestartsTheGuard()
+        Dim f = Guard()
+        Dim off As String = Nothing
+        App.OnUi(Sub() f.Button8.PerformClick())
+        Try
+            Assert.Equal(App.OnUi(Function() f.Disabled), App.OnUi(Function() f.Button8.Text))
+            Assert.False(App.OnUi(Function() f.FileSystemWatcher1.EnableRaisingEvents))
+            off = Place(Sample("viruslist", 7))
+        Finally
+            App.OnUi(Sub() f.Button8.PerformClick())
+        End Try
+        Assert.Equal(App.OnUi(Function() f.enable), App.OnUi(Function() f.Button8.Text))
+        Dim onAgain = Place(Sample("viruslist", 8))
+        Click(Alert(Of TalraRa.autoalert)(onAgain), "Button1")
+        Assert.True(App.Until(Function() Not f.rtpalert, 10))
+        Assert.False(File.Exists(onAgain))
+        ' The file made while the guard was off was left alone; a change to it now is scanned.
+        Assert.True(File.Exists(off))
+        File.WriteAllBytes(off, Sample("viruslist", 7))
+        Click(Alert(Of TalraRa.autoalert)(off), "Button1")
+        Assert.False(File.Exists(off))
+    End Sub
+
+    <Fact>
+    Public Sub AllowedAndQuarantineFilesAreLeftAlone()
+        Dim f = Guard()
+        SetAction(f, "Ask the User")
+        Dim allowed As String = Nothing, infected As String = Nothing, inFolder As String = Nothing
+        Try
+            allowed = Place(Sample("viruslist", 9))
+            Click(Alert(Of TalraRa.askalert)(allowed), "Button3")
+            Assert.True(App.Until(Function() Not f.rtpalert, 10))
+            Assert.Contains(allowed, File.ReadAllLines(Path.Combine(App.SP, "localwhitelist.db")))
+            ' The allowed file written again, and a quarantine copy, come and go unalerted.
+            File.Delete(allowed)
+            Place(Sample("viruslist", 9), Path.GetFileName(allowed))
+            infected = Place(Sample("viruslist", 10), "fg" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".infected")
+            ' A folder on the local whitelist (as the History window adds one) covers what is in it.
+            Dim folder = Directory.CreateDirectory(Path.Combine(Drive, "fg" & Guid.NewGuid.ToString("N").Substring(0, 8))).FullName
+            App.OnUi(Sub() f.localwhitelist.Add(folder))
+            inFolder = Place(Sample("viruslist", 12), folder:=folder)
+            Dim after = Place(Sample("viruslist", 11))
+            Click(Alert(Of TalraRa.askalert)(after), "Button1")
+            Assert.True(App.Until(Function() Not f.rtpalert, 10))
+            Assert.True(File.Exists(allowed))
+            Assert.True(File.Exists(infected))
+            Assert.True(File.Exists(inFolder))
+            Assert.True(App.OnUi(Function() Open(Of TalraRa.askalert)().Count = 0))
+            File.Delete(after)
+        Finally
+            SetAction(f, "Clean")
+            For Each p In {allowed, infected}
+                If p IsNot Nothing Then File.Delete(p)
+            Next
+            If inFolder IsNot Nothing Then Directory.Delete(Path.GetDirectoryName(inFolder), True)
+        End Try
+    End Sub
 End Class

@@ -18,6 +18,79 @@ Public Class SettingsTests
     End Function
 
     <Fact>
+    Public Sub EverySettingIsStoredAndRestoreDefaultsPutsThemBack()
+        Dim f = App.Main()
+        Const run = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
+        Dim menus = {"*\shell\telvevik_context", "Folder\shell\telvevik_context"}
+        ' The system switch: the HKCU Run value.
+        App.OnUi(Sub() f.CheckBox1.Checked = False)
+        Assert.Null(Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
+        App.OnUi(Sub() f.CheckBox1.Checked = True)
+        Assert.Equal(App.SP & "\Xvirusstart.exe", Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
+        Assert.True(Settings.startup)
+        ' The Explorer menu switch: the folder and file entries under HKCR.
+        App.OnUi(Sub() f.CheckBox2.Checked = False)
+        Assert.False(Settings.rightclickscan)
+        Assert.All(menus, Sub(k) Assert.Null(Registry.ClassesRoot.OpenSubKey(k)))
+        App.OnUi(Sub() f.CheckBox2.Checked = True)
+        Assert.True(Settings.rightclickscan)
+        Assert.All(menus, Sub(k) Assert.Equal("Scan with TalraRa", Registry.ClassesRoot.OpenSubKey(k).GetValue("MUIVerb")))
+        Assert.Equal(App.SP & "\shellfolder.exe %1", Registry.ClassesRoot.OpenSubKey(menus(1) & "\Command").GetValue(""))
+        ' Every other box stores its own setting, and each list its choice, as the stored name.
+        Dim boxes = App.OnUi(Function() New Dictionary(Of CheckBox, String) From {
+            {f.CheckBox3, "gamemode"}, {f.CheckBox4, "update"}, {f.CheckBox22, "cloud"}, {f.CheckBox8, "scanheur"},
+            {f.CheckBox7, "scanexe"}, {f.CheckBox6, "scanlog"}, {f.CheckBox5, "scansizet"}, {f.CheckBox9, "scanpriort"},
+            {f.CheckBox10, "cleanauto"}, {f.CheckBox15, "fgexe"}, {f.CheckBox14, "fgheur"}, {f.CheckBox13, "fgsizet"},
+            {f.CheckBox12, "fgsound"}, {f.CheckBox21, "bgstartup"}, {f.CheckBox20, "bgdrivers"}, {f.CheckBox19, "bgiprocess"},
+            {f.CheckBox18, "bgunkown"}, {f.CheckBox23, "bgsound"}, {f.CheckBox17, "usbautorun"}, {f.CheckBox16, "usbautoscan"},
+            {f.CheckBox11, "usbsound"}})
+        Dim lists = App.OnUi(Function() New List(Of Tuple(Of ComboBox, String, String)) From {
+            Tuple.Create(f.ComboBox2, "25MB", "scansize"), Tuple.Create(f.ComboBox5, "50MB", "fgsize"),
+            Tuple.Create(f.ComboBox3, "Lowest Priority", "scanprior"), Tuple.Create(f.ComboBox4, "Ask the User", "fgaction"),
+            Tuple.Create(f.ComboBox6, "Quick scan", "usbscan"), Tuple.Create(f.ComboBox7, "Low", "scanhlevel"),
+            Tuple.Create(f.ComboBox8, "Medium", "fghlevel")})
+        App.OnUi(Sub()
+                     For Each b In boxes
+                         Dim was = CBool(Settings(b.Value))
+                         Assert.Equal(was, b.Key.Checked)
+                         b.Key.Checked = Not was
+                         Assert.Equal(Not was, CBool(Settings(b.Value)))
+                     Next
+                     For Each l In lists
+                         l.Item1.SelectedItem = l.Item2
+                         Assert.Equal(l.Item2, Settings(l.Item3))
+                     Next
+                 End Sub)
+        ' Stored for the next start: a fresh read of the saved settings has them.
+        Dim saved As New TalraRa.My.MySettings()
+        For Each b In boxes
+            Assert.Equal(CBool(Settings(b.Value)), CBool(saved(b.Value)))
+        Next
+        For Each l In lists
+            Assert.Equal(l.Item2, saved(l.Item3))
+        Next
+        ' Restore defaults: every setting back to its default, and the page shows them.
+        App.OnUi(Sub() f.CheckBox1.Checked = False)
+        ToolboxTests.Later(Sub() f.Button21.PerformClick())
+        Assert.Equal("The default settings were restored.", ToolboxTests.Answer())
+        ToolboxTests.Finish()
+        For Each p As System.Configuration.SettingsProperty In Settings.Properties
+            If {"startup", "rightclickscan"}.Concat(boxes.Values).Concat(lists.Select(Function(l) l.Item3)).Contains(p.Name) Then
+                Assert.Equal(p.DefaultValue, Convert.ToString(Settings(p.Name)))
+            End If
+        Next
+        App.OnUi(Sub()
+                     Assert.True(f.CheckBox1.Checked AndAlso f.CheckBox2.Checked)
+                     For Each b In boxes
+                         Assert.Equal(CBool(Settings(b.Value)), b.Key.Checked)
+                     Next
+                     Assert.Equal({"10MB", "10MB", "Normal Priority", "Clean", "Full scan", "High", "High"}, lists.Select(Function(l) l.Item1.Text))
+                 End Sub)
+        Assert.NotNull(Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
+        Assert.All(menus, Sub(k) Assert.NotNull(Registry.ClassesRoot.OpenSubKey(k & "\Command")))
+    End Sub
+
+    <Fact>
     Public Sub SwitchingLanguageRedrawsEveryWindowFromItsFile()
         Dim f = App.Main()
         App.OnUi(Sub()
@@ -49,6 +122,47 @@ Public Class SettingsTests
             Assert.Equal(english, texts())
         Finally
             App.OnUi(Sub() f.ComboBox1.Items.Remove("Marked"))
+            File.Delete(file1)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LanguageFileRulesSectionsPlacementFixedKeysAndAMissingFile()
+        Dim f = App.Main()
+        Dim file1 = Path.Combine(App.SP, "language", "Rules.lng")
+        ' Sections match the window's name in any case; another window's section leaves Form1
+        ' alone; the placement section moves controls; fixed keys fill the status texts.
+        File.WriteAllText(file1, String.Join(vbCrLf, {"[About]", "Label4=About's own", "[FORM1]", "Label4=Start",
+            "enable=On", "Button8=On", "Button7=On", "Button3=On", "Disabled=Off", "unsecure=At risk", "secure=Safe",
+            "partial1=Partly safe", "[Form1_placement]", "Button21=12,34", "[Sysinfo]", "Label4=Sysinfo's own"}))
+        Dim place = App.OnUi(Function() f.Button21.Location)
+        Try
+            App.OnUi(Sub()
+                         f.ComboBox1.Items.Add("Rules")
+                         f.ComboBox1.SelectedItem = "Rules"
+                     End Sub)
+            App.OnUi(Sub()
+                         Assert.Equal("Start", f.Label4.Text)
+                         Assert.Equal(New Point(12, 34), f.Button21.Location)
+                         Dim guards = {Settings.fileguard, Settings.behaviorg, Settings.usbguard}
+                         Assert.Equal(If(guards(0), "On", "Off"), f.Button8.Text)
+                         Assert.Equal(If(guards.All(Function(x) x), "Safe", If(guards.Any(Function(x) x), "Partly safe", "At risk")), f.Label10.Text)
+                         Assert.Equal(If(guards.All(Function(x) x), "On", "Off"), f.Label32.Text)
+                     End Sub)
+            ' A chosen language whose file is gone: English.lng is read instead.
+            App.OnUi(Sub()
+                         f.ComboBox1.Items.Add("Gone")
+                         f.ComboBox1.SelectedItem = "Gone"
+                         Assert.Equal("Home", f.Label4.Text)
+                         Assert.Equal("Gone", Settings.lang)
+                     End Sub)
+        Finally
+            App.OnUi(Sub()
+                         f.ComboBox1.SelectedItem = "English"
+                         f.ComboBox1.Items.Remove("Rules")
+                         f.ComboBox1.Items.Remove("Gone")
+                         f.Button21.Location = place
+                     End Sub)
             File.Delete(file1)
         End Try
     End Sub

@@ -112,6 +112,30 @@ Public Class ToolboxTests
     End Sub
 
     <Fact>
+    Public Sub TaskManagerListsKillsAndRefreshes()
+        Dim f = App.Main()
+        Dim p = Process.Start("sleep", "60")
+        App.OnUi(Sub() Click(f.Label26))
+        Dim tm = App.OnUi(Function() Forms().Tmanager)
+        Dim row = Function() App.OnUi(Function() tm.ListView1.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.SubItems.Count = 5 AndAlso i.SubItems(4).Text = p.Id.ToString()))
+        ' The window shows once the list is filled: name, memory, responding, start time, ID.
+        Assert.True(App.Until(Function() App.OnUi(Function() tm.Visible) AndAlso row() IsNot Nothing))
+        Assert.Equal("sleep", row().Text)
+        Assert.Equal("Processes: " & App.OnUi(Function() tm.ListView1.Items.Count), App.OnUi(Function() tm.Label1.Text))
+        ' A click on the row selects it alone.
+        App.OnUi(Sub()
+                     tm.ListView1.SelectedItems.Clear()
+                     row().Selected = True
+                 End Sub)
+        Later(Sub() tm.Button9.PerformClick())
+        Finish()
+        Assert.True(p.WaitForExit(10000))
+        App.OnUi(Sub() tm.UpdateListToolStripMenuItem.PerformClick())
+        Assert.Null(row())
+        App.OnUi(Sub() tm.Button1.PerformClick())
+    End Sub
+
+    <Fact>
     Public Sub HistoryRestoresRemovesAndRefreshesQuarantinedFiles()
         Dim f = App.Main()
         Dim kept = Quarantined("kept.exe"), gone = Quarantined("gone.exe")
