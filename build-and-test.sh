@@ -7,6 +7,9 @@ dotnet build stubs/reg/reg.vbproj -nologo -v q
 dotnet build stubs/updateserver/updateserver.vbproj -nologo -v q
 dotnet build tests/Tests.vbproj -nologo -v q
 export HOME=$(mktemp -d)
+# A temp folder of its own: the full scan gathers the temp folder.
+export TMPDIR=$HOME/tmp
+mkdir -p $TMPDIR
 . stubs/windows-host.sh
 log=$HOME/xunit.log
 # TalraRa's guard threads keep the runner's process alive after its summary: the run ends there.

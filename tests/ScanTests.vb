@@ -270,6 +270,24 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Public Sub FullScanListsFilesOfTheTempFolderAndOneLevelBelowIt()
+        Dim f = Ready()
+        Dim dir = Folder("full.txt", "TalraRa viruslist sample 30", "deep/deeper.txt", "TalraRa viruslist sample 31")
+        Try
+            App.OnUi(Sub() f.Button18.PerformClick())
+            Assert.Equal(0, App.OnUi(Function() f.scannertab.Parent.Controls.GetChildIndex(f.scannertab)))
+            Assert.True(App.Until(Function() App.OnUi(Function() Not f.isscanning), 300), "the full scan did not end")
+            Dim r = Rows(f, f.ListView1)
+            Assert.Equal("Malware", r(Path.Combine(dir, "full.txt")))
+            ' Two levels below a root is not gathered.
+            Assert.False(r.ContainsKey(Path.Combine(dir, "deep", "deeper.txt")))
+            Assert.Equal("Scan complete", App.OnUi(Function() f.TextBox1.Text))
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ScannerPagePausesResumesAndCancelsAfterAsking()
         Dim f = Ready()
         Dim files As New List(Of Object)
