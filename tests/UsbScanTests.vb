@@ -87,4 +87,54 @@ Public Class UsbScanTests
         Assert.False(App.OnUi(Function() w.Visible))
         Assert.True(File.Exists(c))
     End Sub
+    ' Opens the USB scan window for the drive and acts on it as soon as its scan thread runs (Button10 on).
+    Private Shared Function Begin(drive As String, act As Action(Of TalraRa.usbscan)) As TalraRa.usbscan
+        Return App.OnUi(Function()
+                            Dim u = TalraRa.My.MyProject.Forms.usbscan
+                            u.Label1.Text = drive
+                            AddHandler u.Button10.EnabledChanged, Sub() If u.Button10.Enabled Then act(u)
+                            u.Show()
+                            Return u
+                        End Function)
+    End Function
+
+    <Fact>
+    Public Sub UsbScanWindowPausesResumesAndCancels()
+        ScanTests.Ready()
+        Dim files As New List(Of Object)
+        For i = 1 To 500
+            files.Add("f" & i & ".bin")
+            files.Add(New Byte(100 * 1024) {})
+        Next
+        Dim drive = ScanTests.Folder(files.ToArray)
+        Dim scanned = Function(u As TalraRa.usbscan) CInt(GetType(TalraRa.usbscan).GetField("scanned", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(u))
+        Try
+            Dim w = Begin(drive, Sub(u) u.Button10.PerformClick())
+            Assert.True(App.Until(Function() App.OnUi(Function() w.Button10.Text = "Resume Scan")), "the scan did not pause")
+            Dim paused = scanned(w)
+            Threading.Thread.Sleep(1500)
+            Assert.Equal(paused, scanned(w))
+            Assert.True(paused < 500)
+            App.OnUi(Sub() w.Button10.PerformClick())
+            Assert.Equal("Pause Scan", App.OnUi(Function() w.Button10.Text))
+            Assert.True(App.Until(Function() App.OnUi(Function() w.files.Text = "500" AndAlso Not w.Button10.Enabled)), "the scan did not go on to its end")
+            CloseToasts()
+            App.OnUi(Sub() w.Button9.PerformClick())
+            ' Cancel ends the scan thread where it stands.
+            w = Begin(drive, Sub(u) u.Button10.PerformClick())
+            Assert.True(App.Until(Function() App.OnUi(Function() w.Button10.Text = "Resume Scan")), "the scan did not pause")
+            App.OnUi(Sub()
+                         w.Button10.PerformClick()
+                         w.Button8.PerformClick()
+                     End Sub)
+            Dim cancelled = scanned(w)
+            Threading.Thread.Sleep(1500)
+            Assert.Equal(cancelled, scanned(w))
+            Assert.True(cancelled < 500)
+            Assert.False(App.OnUi(Function() w.Button10.Enabled))
+            App.OnUi(Sub() w.Button9.PerformClick())
+        Finally
+            Directory.Delete(drive, True)
+        End Try
+    End Sub
 End Class
