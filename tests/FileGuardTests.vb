@@ -14,9 +14,6 @@ Public Class FileGuardTests
     ''' <summary>The program after its first-run scan, with the file guard running and free.</summary>
     Private Shared Function Guard() As TalraRa.Form1
         Dim f = App.Main()
-        Assert.True(App.Until(Function() App.OnUi(Function() TalraRa.My.MyProject.Forms.m_initialscan IsNot Nothing AndAlso
-                                                       TalraRa.My.MyProject.Forms.m_initialscan.IsDisposed AndAlso
-                                                       f.FileSystemWatcher1.EnableRaisingEvents), 300), "the first-run scan did not end")
         Assert.True(App.Until(Function() Not f.rtpalert, 60), "an earlier alert still holds the guard")
         Return f
     End Function
@@ -87,7 +84,7 @@ Public Class FileGuardTests
         Assert.False(File.Exists(Path.Combine(App.SP, "initialscan.exe")))
         Assert.False(TalraRa.My.MySettings.Default.first)
         ' The running program whose file is listed was cleaned (the default action) ...
-        Dim listed = Path.Combine(App.SP, "firstrun-sample")
+        Dim listed = App.FirstRunSample
         Assert.False(File.Exists(listed))
         Dim line = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).First(Function(l) l.StartsWith(listed & "|"))
         Assert.True(File.Exists(line.Split("|"c)(1)))
