@@ -142,7 +142,7 @@ Public Class FileGuardTests
     End Sub
 
     <Fact>
-    Public Sub HeuristicMatchShowsHeuralertWithTheThreatName()
+    Public Sub HeuristicAndSignerMatchesShowHeuralertWithTheThreatName()
         Dim f = Guard()
         Dim file1 = Place(Injector())
         Dim al = Alert(Of TalraRa.heuralert)(file1)
@@ -151,6 +151,40 @@ Public Class FileGuardTests
         Assert.True(App.Until(Function() Not f.rtpalert, 10))
         Assert.False(File.Exists(file1))
         Assert.Contains(file1 & "|", QuarantineData())
+        ' A program signed by a publisher in malvendor.db is named after its entry.
+        Dim signed = Place(ScanTests.Signed("CN=Mega Toolbar Ltd"))
+        al = Alert(Of TalraRa.heuralert)(signed)
+        Assert.Equal("Adware.MegaToolbar", App.OnUi(Function() al.TextBox2.Text))
+        Click(al, "Button1")
+        Assert.True(App.Until(Function() Not f.rtpalert, 10))
+        Assert.True(File.Exists(signed))
+        File.Delete(signed)
+    End Sub
+
+    <Fact>
+    Public Sub RemoveAndQuarantineActAtOnceAndGameModeShowsNoAlert()
+        Dim f = Guard()
+        Try
+            SetAction(f, "Remove")
+            Dim removed = Place(Sample("viruslist", 13))
+            Click(Alert(Of TalraRa.autoalert)(removed), "Button1")
+            Assert.True(App.Until(Function() Not f.rtpalert, 10))
+            Assert.False(File.Exists(removed))
+            Assert.DoesNotContain(removed & "|", QuarantineData())
+            ' In game mode the action is taken without an alert.
+            SetAction(f, "Quarantine")
+            App.OnUi(Sub() f.CheckBox3.Checked = True)
+            Dim quiet = Place(Sample("viruslist", 14))
+            Assert.True(App.Until(Function() Not File.Exists(quiet)), "the guard did not act")
+            Dim line = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(quiet & "|"))
+            Assert.True(File.Exists(line.Split("|"c)(1)))
+            Threading.Thread.Sleep(1000)
+            Assert.False(f.rtpalert)
+            Assert.True(App.OnUi(Function() Open(Of TalraRa.autoalert)().Count = 0))
+        Finally
+            App.OnUi(Sub() f.CheckBox3.Checked = False)
+            SetAction(f, "Clean")
+        End Try
     End Sub
 
     <Fact>

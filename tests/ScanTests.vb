@@ -41,7 +41,7 @@ Public Class ScanTests
     ''' A program signed (Authenticode) by the given publisher: a copy of Unin.exe, signed with Mono's
     ''' makecert, cert2spc and signcode.
     ''' </summary>
-    Private Shared Function Signed(publisher As String) As Byte()
+    Friend Shared Function Signed(publisher As String) As Byte()
         Dim work = Folder()
         File.Copy(Path.Combine(App.SP, "Unin.exe"), Path.Combine(work, "signed.exe"))
         For Each tool In {({"makecert", "-n """ & publisher & """ -sv key.pvk key.cer"}), ({"cert2spc", "key.cer key.spc"}), ({"signcode", "-spc key.spc -v key.pvk signed.exe"})}

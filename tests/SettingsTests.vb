@@ -113,10 +113,12 @@ Public Class SettingsTests
                                                  Return {f.Label4.Text, f.Label9.Text, f.ToolStripMenuItem1.Text, f.ComboBox3.Text,
                                                      forms.quarantine.Button13.Text, forms.Tmanager.Button9.Text, forms.areyousure.Label9.Text,
                                                      forms.About.Label5.Text, forms.rebootneed.Button3.Text, forms.Wfirewall.CheckBox1.Text,
-                                                     forms.vkey.Button2.Text, forms.usbalert.Button2.Text, forms.askalert.Button3.Text}
+                                                     forms.vkey.Button2.Text, forms.usbalert.Button2.Text, forms.askalert.Button3.Text,
+                                                     forms.filesh.Label5.Text, forms.newupdate.Label5.Text}
                                              End Function)
             Dim english = {"Home", "Scan", "Open", "Normal Priority", "Refresh", "Kill Process",
-                "Do you want to exit TalraRa?", "About", "Reboot Later", "Domain networks", "Repair Selected", "Scan Now", "Allow"}
+                "Do you want to exit TalraRa?", "About", "Reboot Later", "Domain networks", "Repair Selected", "Scan Now", "Allow",
+                "File Shredder", "New Update"}
             Assert.Equal(english.Select(Function(t) t & " (T)"), texts())
             App.OnUi(Sub() f.ComboBox1.SelectedItem = "English")
             Assert.Equal(english, texts())
