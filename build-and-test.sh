@@ -13,8 +13,9 @@ mkdir -p $TMPDIR
 . stubs/windows-host.sh
 log=$HOME/xunit.log
 # TalraRa's guard threads keep the runner's process alive after its summary: the run ends there.
-setsid xvfb-run -a -s "-screen 0 1280x800x24" mono tests/bin/Debug/net48/xunit.console.exe \
-    tests/bin/Debug/net48/Tests.dll -noappdomain "$@" > "$log" 2>&1 &
+# The run waits until the display answers (xvfb-run may start it before Xvfb takes connections).
+setsid xvfb-run -a -s "-screen 0 1280x800x24" sh -c 'for i in $(seq 50); do xdotool getdisplaygeometry >/dev/null 2>&1 && break; sleep 0.2; done
+    exec mono tests/bin/Debug/net48/xunit.console.exe tests/bin/Debug/net48/Tests.dll -noappdomain "$@"' sh "$@" > "$log" 2>&1 &
 pid=$!
 until grep -q "Total: .*Time:" "$log" || ! kill -0 $pid 2>/dev/null; do sleep 1; done
 sleep 1

@@ -57,4 +57,30 @@ Public Class MainWindowTests
         App.OnUi(Sub() f.ToolStripMenuItem1.PerformClick())
         Assert.True(App.Until(Function() App.OnUi(Function() f.Visible), 10))
     End Sub
+    <Fact>
+    Public Sub BootArgumentStartsTheProgramHiddenInTheTray()
+        ' A second TalraRa, as the Run value starts it with Windows, on an X display and in a home (with
+        ' the Windows host stand-ins) of its own; the TalraRa windows it has made, and those of them that
+        ' show, are counted.
+        Dim home = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "boot-" & Guid.NewGuid.ToString("N"))).FullName
+        Dim count = "$(xdotool search {0} --name '^TalraRa$' | wc -l)"
+        Dim script = ". ../../../../stubs/windows-host.sh; until xdotool getdisplaygeometry > /dev/null 2>&1; do sleep 0.2; done; mono TalraRa.exe -boot & " &
+            "for i in $(seq 60); do [ " & String.Format(count, "") & " -gt 0 ] && break; sleep 1; done; sleep 3; " &
+            "echo " & String.Format(count, "") & " " & String.Format(count, "--onlyvisible") & "; kill $!"
+        Dim psi As New ProcessStartInfo("xvfb-run", "-a bash -c """ & script & """")
+        psi.WorkingDirectory = App.SP
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables("HOME") = home
+        Try
+            Using p = Process.Start(psi)
+                Dim windows = p.StandardOutput.ReadToEnd().Trim().Split(" "c)
+                p.WaitForExit()
+                Assert.True(CInt(windows(0)) > 0, "TalraRa made no window")
+                Assert.Equal("0", windows(1))
+            End Using
+        Finally
+            Directory.Delete(home, True)
+        End Try
+    End Sub
 End Class

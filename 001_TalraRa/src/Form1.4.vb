@@ -438,6 +438,12 @@ Partial Public Class Form1
 
     Private loadedonce As Boolean
 
+    Private Sub boothide(sender As Object, e As EventArgs)
+        RemoveHandler Shown, AddressOf boothide
+        ShowInTaskbar = False
+        Hide()
+    End Sub
+
     Private Sub Form1_Load() Handles MyBase.Load
         ' A window recreated for a change of ShowInTaskbar raises Load again (Mono): the program
         ' loads once.
@@ -453,8 +459,9 @@ Partial Public Class Form1
         ' keeps the window hidden and out of the taskbar.
         For i As Integer = 1 To args.Length - 1
             If args(i) = "-boot" Then
-                ShowInTaskbar = False
-                Hide()
+                ' Taken once the window is shown: a window recreated (ShowInTaskbar) while Run is
+                ' still making it loses its handle under Mono.
+                AddHandler Shown, AddressOf boothide
             End If
         Next
         'It is not smart to load everything on startup, so we will use a timer to move the heavy load after
