@@ -223,5 +223,17 @@ Public Class SettingsTests
             Assert.False(App.OnUi(Function() sure.Visible))
         Next
         Assert.True(App.OnUi(Function() f.Visible))
+        ' The title bar drags the window with the cursor.
+        App.OnUi(Sub()
+                     Dim place = f.Location
+                     Dim mouse = Sub(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.FormMenu, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                     Cursor.Position = New Point(place.X + 50, place.Y + 10)
+                     mouse("OnMouseDown")
+                     Cursor.Position = New Point(place.X + 80, place.Y + 30)
+                     mouse("OnMouseMove")
+                     mouse("OnMouseUp")
+                     Assert.Equal(New Point(place.X + 30, place.Y + 20), f.Location)
+                     f.Location = place
+                 End Sub)
     End Sub
 End Class
