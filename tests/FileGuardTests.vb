@@ -60,10 +60,6 @@ Public Class FileGuardTests
         App.OnUi(Sub() CType(alert.Controls.Find(button, True)(0), Button).PerformClick())
     End Sub
 
-    Private Shared Function QuarantineData() As String
-        Return File.ReadAllText(Path.Combine(App.SP, "quarantine", "quarantinedata.txt"))
-    End Function
-
     Private Shared Sub SetAction(f As TalraRa.Form1, text As String)
         App.OnUi(Sub() f.ComboBox4.SelectedItem = text)
         Assert.Equal(text, TalraRa.My.MySettings.Default.fgaction)
@@ -86,8 +82,7 @@ Public Class FileGuardTests
         ' The running program whose file is listed was cleaned (the default action) ...
         Dim listed = App.FirstRunSample
         Assert.False(File.Exists(listed))
-        Dim line = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).First(Function(l) l.StartsWith(listed & "|"))
-        Assert.True(File.Exists(line.Split("|"c)(1)))
+        Assert.True(File.Exists(ScanTests.QuarantineRecord(listed)(1)))
         ' ... and the clean ones were put on the local whitelist, in memory and in its file.
         Dim clean = Process.GetCurrentProcess().MainModule.FileName
         Dim kept = File.ReadAllLines(Path.Combine(App.SP, "localwhitelist.db"))
@@ -103,12 +98,11 @@ Public Class FileGuardTests
         Dim al = Alert(Of TalraRa.autoalert)(file1)
         Assert.True(f.rtpalert)
         Assert.False(File.Exists(file1))
-        Dim line = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(file1 & "|"))
-        Assert.True(File.Exists(line.Split("|"c)(1)))
+        Assert.True(File.Exists(ScanTests.QuarantineRecord(file1)(1)))
         Click(al, "Button1")
         Assert.True(App.Until(Function() Not f.rtpalert, 10))
         ' The History tile opens the quarantine window, which lists the file.
-        App.OnUi(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Label30, {EventArgs.Empty}))
+        App.OnUi(Sub() ToolboxTests.Click(f.Label30))
         Dim history = App.OnUi(Function() Open(Of TalraRa.quarantine)().First())
         Try
             Assert.True(App.OnUi(Function() history.ListView1.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems(2).Text = file1)))
@@ -128,14 +122,14 @@ Public Class FileGuardTests
             Click(al, "Button2")
             Assert.True(App.Until(Function() Not f.rtpalert, 10))
             Assert.False(File.Exists(file1))
-            Assert.Contains(file1 & "|", QuarantineData())
+            Assert.Contains(file1 & "|", ScanTests.QuarantineData())
 
             Dim file2 = Place(Sample("viruslist", 5))
             al = Alert(Of TalraRa.askalert)(file2)
             Click(al, "Button4")
             Assert.True(App.Until(Function() Not f.rtpalert, 10))
             Assert.False(File.Exists(file2))
-            Assert.DoesNotContain(file2 & "|", QuarantineData())
+            Assert.DoesNotContain(file2 & "|", ScanTests.QuarantineData())
         Finally
             SetAction(f, "Clean")
         End Try
@@ -150,7 +144,7 @@ Public Class FileGuardTests
         Click(al, "Button2")
         Assert.True(App.Until(Function() Not f.rtpalert, 10))
         Assert.False(File.Exists(file1))
-        Assert.Contains(file1 & "|", QuarantineData())
+        Assert.Contains(file1 & "|", ScanTests.QuarantineData())
         ' A program signed by a publisher in malvendor.db is named after its entry.
         Dim signed = Place(ScanTests.Signed("CN=Mega Toolbar Ltd"))
         al = Alert(Of TalraRa.heuralert)(signed)
@@ -170,14 +164,13 @@ Public Class FileGuardTests
             Click(Alert(Of TalraRa.autoalert)(removed), "Button1")
             Assert.True(App.Until(Function() Not f.rtpalert, 10))
             Assert.False(File.Exists(removed))
-            Assert.DoesNotContain(removed & "|", QuarantineData())
+            Assert.DoesNotContain(removed & "|", ScanTests.QuarantineData())
             ' In game mode the action is taken without an alert.
             SetAction(f, "Quarantine")
             App.OnUi(Sub() f.CheckBox3.Checked = True)
             Dim quiet = Place(Sample("viruslist", 14))
             Assert.True(App.Until(Function() Not File.Exists(quiet)), "the guard did not act")
-            Dim line = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(quiet & "|"))
-            Assert.True(File.Exists(line.Split("|"c)(1)))
+            Assert.True(File.Exists(ScanTests.QuarantineRecord(quiet)(1)))
             Threading.Thread.Sleep(1000)
             Assert.False(f.rtpalert)
             Assert.True(App.OnUi(Function() Open(Of TalraRa.autoalert)().Count = 0))

@@ -1,12 +1,6 @@
-Imports System.Reflection
 
 <Collection("TalraRa")>
 Public Class MainWindowTests
-
-    ''' <summary>Clicks a control as a person would, raising its Click event.</summary>
-    Friend Shared Sub Click(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
 
     ''' <summary>The key=value lines of one section of the shipped English.lng.</summary>
     Friend Shared Function Section(name As String) As Dictionary(Of String, String)
@@ -42,7 +36,7 @@ Public Class MainWindowTests
                          f.Label4, f.hometab}
                      For i = 0 To pages.Length - 1 Step 2
                          Dim entry = {pages(i), pages(i + 1)}
-                         Click(entry(0))
+                         ToolboxTests.Click(entry(0))
                          Assert.Equal(0, entry(1).Parent.Controls.GetChildIndex(entry(1)))
                      Next
                  End Sub)

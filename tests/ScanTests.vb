@@ -93,16 +93,12 @@ Public Class ScanTests
         Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Buttons(x)))
     End Function
 
-    ''' <summary>Starts an action on the window's thread that opens a modal window, without waiting for it.</summary>
-    Friend Shared Sub Start(action As Action)
-        App.Main().BeginInvoke(action)
-    End Sub
-
     ''' <summary>Custom scan: Button17, the folder chosen in its dialog; waits for the end of the scan.</summary>
     Private Shared Sub CustomScan(f As TalraRa.Form1, dir As String, Optional wait As Boolean = True)
         App.OnUi(Sub() f.FolderBrowserDialog1.SelectedPath = dir)
-        Start(Sub() f.Button17.PerformClick())
+        ToolboxTests.Later(Sub() f.Button17.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         If wait Then Assert.True(App.Until(Function() App.OnUi(Function() Not f.isscanning), 60), "the scan did not end")
     End Sub
 
@@ -126,9 +122,14 @@ Public Class ScanTests
         File.WriteAllLines(db, File.ReadAllLines(db).Where(Function(l) l <> entry))
     End Sub
 
-    Private Shared Function QuarantineData() As String
+    Friend Shared Function QuarantineData() As String
         Dim p = Path.Combine(App.SP, "quarantine", "quarantinedata.txt")
         Return If(File.Exists(p), File.ReadAllText(p), "")
+    End Function
+
+    ''' <summary>The fields (original path, quarantined copy, threat) of the file's last quarantinedata.txt line.</summary>
+    Friend Shared Function QuarantineRecord(original As String) As String()
+        Return QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(original & "|")).Split("|"c)
     End Function
 
     <Fact>
@@ -207,9 +208,9 @@ Public Class ScanTests
         ' Auto-clean quarantined the file: its copy in SP\quarantine and its record.
         Assert.Equal("Quarantined", Rows(f, f.ListView1)(sample))
         Assert.False(File.Exists(sample))
-        Dim record = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(sample & "|"))
-        Assert.EndsWith("|Malware", record)
-        Assert.Equal("TalraRa viruslist sample 4", File.ReadAllText(record.Split("|"c)(1)))
+        Dim record = QuarantineRecord(sample)
+        Assert.Equal("Malware", record(2))
+        Assert.Equal("TalraRa viruslist sample 4", File.ReadAllText(record(1)))
         ' The folder request, with more files than the last scan had, scans them all.
         Directory.CreateDirectory(Path.Combine(dir, "more"))
         File.WriteAllText(Path.Combine(dir, "more", "sample.txt"), "TalraRa viruslist sample 5")
@@ -249,16 +250,17 @@ Public Class ScanTests
             App.OnUi(Sub() f.Button15.PerformClick())
             Assert.Equal(0, App.OnUi(Function() f.threatstab.Parent.Controls.GetChildIndex(f.threatstab)))
             Mark(f, False, key, value)
-            Start(Sub() f.Button11.PerformClick())
+            ToolboxTests.Later(Sub() f.Button11.PerformClick())
             Answer("OK")
+            ToolboxTests.Finish()
             Assert.False(Rows(f, f.ListView1).ContainsKey(key))
             Assert.Null(Registry.CurrentUser.OpenSubKey("Software\MegaToolbar"))
             Assert.Null(Registry.CurrentUser.OpenSubKey(policy).GetValue("DisableTaskMgr"))
             ' The key was exported (reg.exe) and the value written to .reg files in the quarantine.
-            Dim lines = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
-            Dim keyfile = lines.Last(Function(l) l.StartsWith(key & "|") AndAlso l.EndsWith("|Registry.Key")).Split("|"c)(1)
-            Assert.Contains("""home""=""http://toolbar.example/""", File.ReadAllText(keyfile))
-            Dim valuefile = lines.Last(Function(l) l.StartsWith("HKEY_CURRENT_USER\" & policy & "\DisableTaskMgr|")).Split("|"c)(1)
+            Dim keyrecord = QuarantineRecord(key)
+            Assert.Equal("Registry.Key", keyrecord(2))
+            Assert.Contains("""home""=""http://toolbar.example/""", File.ReadAllText(keyrecord(1)))
+            Dim valuefile = QuarantineRecord("HKEY_CURRENT_USER\" & policy & "\DisableTaskMgr")(1)
             Assert.Contains("""DisableTaskMgr""=1", File.ReadAllText(valuefile))
             ' Back to the scanner page.
             App.OnUi(Sub() f.Button16.PerformClick())
@@ -315,14 +317,16 @@ Public Class ScanTests
             Assert.Equal("Pause", App.OnUi(Function() f.Button14.Text))
             Assert.True(App.Until(Function() App.OnUi(Function() f.files.Text <> paused)), "the scan did not go on")
             ' Back asks first: No leaves the scan running, Yes cancels it.
-            Start(Sub() f.Button20.PerformClick())
+            ToolboxTests.Later(Sub() f.Button20.PerformClick())
             Assert.Equal(f.Text, Answer("No"))
+            ToolboxTests.Finish()
             App.OnUi(Sub()
                          Assert.True(f.isscanning)
                          Assert.Equal(0, f.scannertab.Parent.Controls.GetChildIndex(f.scannertab))
                      End Sub)
-            Start(Sub() f.Button20.PerformClick())
+            ToolboxTests.Later(Sub() f.Button20.PerformClick())
             Answer("Yes")
+            ToolboxTests.Finish()
             App.OnUi(Sub()
                          Assert.False(f.isscanning)
                          Assert.False(f.Button10.Enabled)
@@ -343,12 +347,14 @@ Public Class ScanTests
         Dim a = Path.Combine(dir, "a.txt"), b = Path.Combine(dir, "b.txt"), c = Path.Combine(dir, "c.txt")
         CustomScan(f, dir)
         Mark(f, False, a)
-        Start(Sub() f.Button12.PerformClick())
+        ToolboxTests.Later(Sub() f.Button12.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         Assert.False(File.Exists(a))
         Mark(f, False, b)
-        Start(Sub() f.Button24.PerformClick())
+        ToolboxTests.Later(Sub() f.Button24.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         Assert.Contains(b, File.ReadAllLines(Path.Combine(App.SP, "localwhitelist.db")))
         Assert.Equal({c}, Rows(f, f.ListView1).Keys.ToArray)
         App.OnUi(Sub() f.Button13.PerformClick())
@@ -369,14 +375,15 @@ Public Class ScanTests
         Dim a = Path.Combine(dir, "a.txt"), b = Path.Combine(dir, "b.txt"), c = Path.Combine(dir, "c.txt")
         CustomScan(f, dir)
         Mark(f, True, a)
-        Start(Sub() f.ToolStripMenuItem2.PerformClick())
+        ToolboxTests.Later(Sub() f.ToolStripMenuItem2.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         Assert.False(File.Exists(a))
-        Dim record = QuarantineData().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.StartsWith(a & "|"))
-        Assert.Equal("TalraRa viruslist sample 9", File.ReadAllText(record.Split("|"c)(1)))
+        Assert.Equal("TalraRa viruslist sample 9", File.ReadAllText(QuarantineRecord(a)(1)))
         Mark(f, True, b)
-        Start(Sub() f.ToolStripMenuItem3.PerformClick())
+        ToolboxTests.Later(Sub() f.ToolStripMenuItem3.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         Assert.False(File.Exists(b))
         Mark(f, True, c)
         App.OnUi(Sub()
@@ -400,8 +407,9 @@ Public Class ScanTests
         Dim dir = Folder("a.txt", "TalraRa viruslist sample 12")
         CustomScan(f, dir)
         Mark(f, False)
-        Start(Sub() f.Button11.PerformClick())
+        ToolboxTests.Later(Sub() f.Button11.PerformClick())
         Answer("OK")
+        ToolboxTests.Finish()
         Assert.True(File.Exists(Path.Combine(dir, "a.txt")))
         Assert.Equal(1, Rows(f, f.ListView1).Count)
     End Sub

@@ -161,7 +161,7 @@ Public Class ToolboxTests
         Assert.Equal("The selected files were removed.", Answer())
         Finish()
         Assert.False(File.Exists(goneCopy) OrElse File.Exists(gone))
-        Dim data = File.ReadAllText(Path.Combine(App.SP, "quarantine", "quarantinedata.txt"))
+        Dim data = ScanTests.QuarantineData()
         Assert.DoesNotContain(kept, data)
         Assert.DoesNotContain(gone, data)
         App.OnUi(Sub() q.Button13.PerformClick())

@@ -76,7 +76,7 @@ Public Class UpdateTests
             total += CInt(settings(stored(i)))
         Next
         Assert.Equal("Up to date", App.OnUi(Function() f.Label44.Text))
-        App.OnUi(Sub() MainWindowTests.Click(f.Label5))
+        App.OnUi(Sub() ToolboxTests.Click(f.Label5))
         Assert.Equal(total.ToString(), App.OnUi(Function() f.Label56.Text))
     End Sub
 
