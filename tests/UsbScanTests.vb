@@ -73,13 +73,15 @@ Public Class UsbScanTests
                          i.Checked = (i.Text = a)
                      Next
                  End Sub)
-        ScanTests.Start(Sub() w.Button2.PerformClick())
+        ToolboxTests.Later(Sub() w.Button2.PerformClick())
         ScanTests.Answer("OK")
+        ToolboxTests.Finish()
         Assert.False(File.Exists(a))
         Assert.Equal("TalraRa dailylist sample 6", File.ReadAllText(Path.Combine(App.SP, "quarantine", "a.exe.infected")))
         App.OnUi(Sub() w.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = b).Checked = True)
-        ScanTests.Start(Sub() w.Button1.PerformClick())
+        ToolboxTests.Later(Sub() w.Button1.PerformClick())
         ScanTests.Answer("OK")
+        ToolboxTests.Finish()
         Assert.False(File.Exists(b))
         Assert.Equal({c}, ScanTests.Rows(w, w.ListView1).Keys.ToArray)
         ' Allow all leaves the rest on the drive and closes the window.
@@ -102,7 +104,7 @@ Public Class UsbScanTests
     Public Sub UsbScanWindowPausesResumesAndCancels()
         ScanTests.Ready()
         Dim files As New List(Of Object)
-        For i = 1 To 500
+        For i = 1 To 1000
             files.Add("f" & i & ".bin")
             files.Add(New Byte(100 * 1024) {})
         Next
@@ -114,23 +116,25 @@ Public Class UsbScanTests
             Dim paused = scanned(w)
             Threading.Thread.Sleep(1500)
             Assert.Equal(paused, scanned(w))
-            Assert.True(paused < 500)
+            Assert.True(paused < 1000)
             App.OnUi(Sub() w.Button10.PerformClick())
             Assert.Equal("Pause Scan", App.OnUi(Function() w.Button10.Text))
-            Assert.True(App.Until(Function() App.OnUi(Function() w.files.Text = "500" AndAlso Not w.Button10.Enabled)), "the scan did not go on to its end")
+            Assert.True(App.Until(Function() App.OnUi(Function() w.files.Text = "1000" AndAlso Not w.Button10.Enabled)), "the scan did not go on to its end")
             CloseToasts()
             App.OnUi(Sub() w.Button9.PerformClick())
             ' Cancel ends the scan thread where it stands.
+            ' The scan is cancelled once it has gone on after Resume: Mono's runtime was seen to abort
+            ' when the thread was aborted at once after it was resumed.
             w = Begin(drive, Sub(u) u.Button10.PerformClick())
             Assert.True(App.Until(Function() App.OnUi(Function() w.Button10.Text = "Resume Scan")), "the scan did not pause")
-            App.OnUi(Sub()
-                         w.Button10.PerformClick()
-                         w.Button8.PerformClick()
-                     End Sub)
+            paused = scanned(w)
+            App.OnUi(Sub() w.Button10.PerformClick())
+            Assert.True(App.Until(Function() scanned(w) > paused), "the scan did not go on")
+            App.OnUi(Sub() w.Button8.PerformClick())
             Dim cancelled = scanned(w)
             Threading.Thread.Sleep(1500)
             Assert.Equal(cancelled, scanned(w))
-            Assert.True(cancelled < 500)
+            Assert.True(cancelled < 1000)
             Assert.False(App.OnUi(Function() w.Button10.Enabled))
             App.OnUi(Sub() w.Button9.PerformClick())
         Finally
