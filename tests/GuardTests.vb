@@ -29,11 +29,11 @@ Public Class GuardTests
             Function(a) a.Visible AndAlso CType(a.Controls.Find("Label1", True)(0), Label).Text = path))
     End Function
 
-    ''' <summary>The startup alert for an entry, once the guard has filled it in.</summary>
-    Private Shared Function StartupAlert(entry As String) As TalraRa.startupalert
+    ''' <summary>The startup alert for an entry's program and value name, once the guard has filled it in.</summary>
+    Private Shared Function StartupAlert(program As String, entry As String) As TalraRa.startupalert
         Dim a As TalraRa.startupalert = Nothing
         Assert.True(App.Until(Function()
-                                  a = Alert(Of TalraRa.startupalert)(entry)
+                                  a = Alert(Of TalraRa.startupalert)(program)
                                   Return a IsNot Nothing AndAlso App.OnUi(Function() a.Label7.Text) = entry
                               End Function))
         Return a
@@ -99,35 +99,38 @@ Public Class GuardTests
     <Fact>
     Public Sub NewStartupEntriesRaiseTheStartupAlertWhichRemovesAndQuarantinesOrAllows()
         Dim f = App.Main()
-        ' The guard takes each value's name as the program (relative to the working folder here:
-        ' it cuts a path at its first "/", where Windows switches start).
+        ' The guard takes each value's data as the program, the name being a label (relative to
+        ' the working folder here: it cuts a path at its first "/", where Windows switches start).
         Dim first = Unique("guardstart-") & ".exe", second = Unique("guardonce-") & ".exe"
+        Dim firstname = Unique("Start "), secondname = Unique("Once ")
+        ' An entry that was there at the start is known already.
+        Assert.True(Judged("known-startup.exe"))
         File.WriteAllText(first, "TalraRa startup entry " & first)
         File.WriteAllText(second, "TalraRa startup entry " & second)
         Try
             App.OnUi(Sub() f.CheckBox21.Checked = True)
             StartupKeysSeen()
-            Registry.CurrentUser.OpenSubKey(RunKey, True).SetValue(first, "")
-            Dim a = StartupAlert(first)
+            Registry.CurrentUser.OpenSubKey(RunKey, True).SetValue(firstname, """" & first & """")
+            Dim a = StartupAlert(first, firstname)
             Assert.Equal("2", App.OnUi(Function() a.Label2.Text))
             ' Move to quarantine: the entry and the file go, a copy waits in the quarantine.
             Assert.True(Frees(a.Button2))
-            Assert.Null(Registry.CurrentUser.OpenSubKey(RunKey).GetValue(first))
+            Assert.Null(Registry.CurrentUser.OpenSubKey(RunKey).GetValue(firstname))
             Assert.False(File.Exists(first))
             Assert.True(Quarantined(first, "Behav:StartupAdd"))
 
             ' A machine-wide RunOnce entry, allowed: it stays, and the program joins the local whitelist.
-            Registry.LocalMachine.OpenSubKey(RunOnceKey, True).SetValue(second, "")
-            a = StartupAlert(second)
+            Registry.LocalMachine.OpenSubKey(RunOnceKey, True).SetValue(secondname, second)
+            a = StartupAlert(second, secondname)
             Assert.Equal("3", App.OnUi(Function() a.Label2.Text))
             Assert.True(Frees(a.Button3))
             Assert.Contains(second, f.localwhitelist)
             Assert.True(File.Exists(second))
-            Assert.NotNull(Registry.LocalMachine.OpenSubKey(RunOnceKey).GetValue(second))
+            Assert.NotNull(Registry.LocalMachine.OpenSubKey(RunOnceKey).GetValue(secondname))
         Finally
-            Registry.CurrentUser.OpenSubKey(RunKey, True).DeleteValue(first, False)
+            Registry.CurrentUser.OpenSubKey(RunKey, True).DeleteValue(firstname, False)
             Dim machine = Registry.LocalMachine.OpenSubKey(RunOnceKey, True)
-            machine.DeleteValue(second, False)
+            machine.DeleteValue(secondname, False)
             machine.Flush()
             File.Delete(first)
             File.Delete(second)
@@ -145,14 +148,14 @@ Public Class GuardTests
         Try
             StartupKeysSeen()
             ' Both in one pass: the per-user Run key is read before the per-user RunOnce key.
-            Registry.CurrentUser.OpenSubKey(RunKey, True).SetValue(allowed, "")
-            Registry.CurrentUser.OpenSubKey(RunOnceKey, True).SetValue(other, "")
-            Dim a = StartupAlert(other)
+            Registry.CurrentUser.OpenSubKey(RunKey, True).SetValue("Allowed", allowed)
+            Registry.CurrentUser.OpenSubKey(RunOnceKey, True).SetValue("Other", other)
+            Dim a = StartupAlert(other, "Other")
             Assert.Null(Alert(Of TalraRa.startupalert)(allowed))
             Assert.True(Frees(a.Button1))
         Finally
-            Registry.CurrentUser.OpenSubKey(RunKey, True).DeleteValue(allowed, False)
-            Registry.CurrentUser.OpenSubKey(RunOnceKey, True).DeleteValue(other, False)
+            Registry.CurrentUser.OpenSubKey(RunKey, True).DeleteValue("Allowed", False)
+            Registry.CurrentUser.OpenSubKey(RunOnceKey, True).DeleteValue("Other", False)
             Disallow(allowed)
             File.Delete(allowed)
             File.Delete(other)

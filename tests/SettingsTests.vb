@@ -26,7 +26,7 @@ Public Class SettingsTests
         App.OnUi(Sub() f.CheckBox1.Checked = False)
         Assert.Null(Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
         App.OnUi(Sub() f.CheckBox1.Checked = True)
-        Assert.Equal(App.SP & "\Xvirusstart.exe", Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
+        Assert.Equal("""" & App.SP & "\Xvirusstart.exe""", Registry.CurrentUser.OpenSubKey(run).GetValue("Xvirusstart"))
         Assert.True(Settings.startup)
         ' The Explorer menu switch: the folder and file entries under HKCR.
         App.OnUi(Sub() f.CheckBox2.Checked = False)
@@ -35,7 +35,7 @@ Public Class SettingsTests
         App.OnUi(Sub() f.CheckBox2.Checked = True)
         Assert.True(Settings.rightclickscan)
         Assert.All(menus, Sub(k) Assert.Equal("Scan with TalraRa", Registry.ClassesRoot.OpenSubKey(k).GetValue("MUIVerb")))
-        Assert.Equal(App.SP & "\shellfolder.exe %1", Registry.ClassesRoot.OpenSubKey(menus(1) & "\Command").GetValue(""))
+        Assert.Equal("""" & App.SP & "\shellfolder.exe"" ""%1""", Registry.ClassesRoot.OpenSubKey(menus(1) & "\Command").GetValue(""))
         ' Every other box stores its own setting, and each list its choice, as the stored name.
         Dim boxes = App.OnUi(Function() New Dictionary(Of CheckBox, String) From {
             {f.CheckBox3, "gamemode"}, {f.CheckBox4, "update"}, {f.CheckBox22, "cloud"}, {f.CheckBox8, "scanheur"},

@@ -114,13 +114,17 @@ Public Class ToolboxTests
     <Fact>
     Public Sub TaskManagerListsKillsAndRefreshes()
         Dim f = App.Main()
-        Dim p = Process.Start("sleep", "60")
+        ' A program of a name of its own, so that no other process shares it.
+        Dim program = Path.Combine(App.SP, "tmsleep" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        File.Copy("/bin/sleep", program)
+        Process.Start(New ProcessStartInfo("chmod", "+x " & program) With {.UseShellExecute = False}).WaitForExit()
+        Dim p = Process.Start(New ProcessStartInfo(program, "60") With {.UseShellExecute = False})
         App.OnUi(Sub() Click(f.Label26))
         Dim tm = App.OnUi(Function() Forms().Tmanager)
         Dim row = Function() App.OnUi(Function() tm.ListView1.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.SubItems.Count = 5 AndAlso i.SubItems(4).Text = p.Id.ToString()))
         ' The window shows once the list is filled: name, memory, responding, start time, ID.
         Assert.True(App.Until(Function() App.OnUi(Function() tm.Visible) AndAlso row() IsNot Nothing))
-        Assert.Equal("sleep", row().Text)
+        Assert.Equal(Path.GetFileName(program), row().Text)
         Assert.Equal("Processes: " & App.OnUi(Function() tm.ListView1.Items.Count), App.OnUi(Function() tm.Label1.Text))
         ' A click on the row selects it alone.
         App.OnUi(Sub()
@@ -130,8 +134,11 @@ Public Class ToolboxTests
         Later(Sub() tm.Button9.PerformClick())
         Finish()
         Assert.True(p.WaitForExit(10000))
+        ' The killed process's row goes at once; a refresh does not bring it back.
+        Assert.Null(row())
         App.OnUi(Sub() tm.UpdateListToolStripMenuItem.PerformClick())
         Assert.Null(row())
+        File.Delete(program)
         App.OnUi(Sub() tm.Button1.PerformClick())
     End Sub
 

@@ -182,6 +182,24 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Public Sub ADatabaseWhoseDownloadFailsKeepsTheOldListAndItsNumber()
+        Serve()
+        Tick()
+        Installed()
+        Dim daily = IO.File.ReadAllBytes(Path.Combine(App.SP, "dailylist.db"))
+        Dim number = CStr(settings("dailydb"))
+        ' A new daily list is announced but the server no longer has it; the vendor list downloads.
+        IO.File.WriteAllText(Path.Combine(served, "db", "dailydb.txt"), "999999")
+        IO.File.Delete(Path.Combine(served, "db", "dailylist.db"))
+        IO.File.AppendAllText(Path.Combine(served, "db", "malvendor.db"), "TalraRa test vendor" & vbCrLf)
+        IO.File.WriteAllText(Path.Combine(served, "db", "vendornumber.txt"), "424242")
+        Tick()
+        Assert.True(App.Until(Function() CStr(settings("malvendor")) = "424242" AndAlso Idle(), 30))
+        Assert.Equal(number, CStr(settings("dailydb")))
+        Assert.Equal(daily, IO.File.ReadAllBytes(Path.Combine(App.SP, "dailylist.db")))
+    End Sub
+
+    <Fact>
     Public Sub CheckThatCannotReachTheServerSaysSoAndKeepsTheDatabases()
         Dim before = dbs.Select(Function(d) IO.File.ReadAllBytes(Path.Combine(App.SP, d))).ToList()
         Dim numbersBefore = stored.Select(Function(s) CStr(settings(s))).ToList()

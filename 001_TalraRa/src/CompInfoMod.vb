@@ -117,10 +117,9 @@ Module CompInfoMod
 
                 item.SubItems.Add(d.VolumeLabel)
 
-                ' FormatNumber inserts group separators, and the first two or three characters
-                ' give the leading group. For example, 500,107,862,016 has "0" as its third
-                ' character, so "500" is used and shown as GB. 64,023,257,088 has "," as its third
-                ' character, so "64" is used.
+                ' FormatNumber inserts group separators, and the leading group is shown in the
+                ' unit it counts. For example, 500,107,862,016 gives "500 GB", 64,023,257,088 gives
+                ' "64 GB" and 2,000,398,934,016 gives "2 TB".
                 Dim Replaced As String = FormatNumber(d.TotalSize, 0)
                 ' Below 1,000,000,000 bytes the leading group counts millions, so the unit shown
                 ' is MB. For example, 524,288,000 gives "524 MB".
@@ -129,14 +128,14 @@ Module CompInfoMod
                     If Right(Left(Replaced, 3), 1) = "," Then
                         item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 2) + " MB")
                     Else
-                        item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 3) + " MB")
+                        item.SubItems.Add(Split(FormatNumber(d.TotalSize, 0), ",")(0) + " MB")
                     End If
 
                 Else
                     If Right(Left(Replaced, 3), 1) = "," Then
-                        item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 2) + " GB")
+                        item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 2) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB"))
                     Else
-                        item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 3) + " GB")
+                        item.SubItems.Add(Split(FormatNumber(d.TotalSize, 0), ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB"))
                     End If
                 End If
 
@@ -148,18 +147,19 @@ Module CompInfoMod
                         ' 500,000,000,000 gives 24 %.
                         item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     Else
-                        item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 3) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
+                        item.SubItems.Add(Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
 
                     End If
                 Else
                     If Right(Left(Replaced, 3), 1) = "," Then
-                        item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " GB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
+                        item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     Else
-                        item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 3) + " GB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
+                        item.SubItems.Add(Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     End If
                 End If
 
                 item.ImageIndex = 7
+                sysinfotext += String.Join("     ", item.SubItems.Cast(Of System.Windows.Forms.ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)) & vbLf
 
 
             End If
@@ -188,8 +188,9 @@ Module CompInfoMod
         ' element.
         mEnum.MoveNext()
         CheckFree = FormatNumber(mEnum.Current.Properties("FreePhysicalMemory").Value.ToString, 0)
-        licon.Text = FormatNumber(mEnum.Current.Properties("FreePhysicalMemory").Value.ToString, 0) + " MB"
-        licon.SubItems.Add(FormatNumber(mEnum.Current.Properties("TotalVisibleMemorySize").Value.ToString, 0) + " MB")
+        ' Both properties count kilobytes.
+        licon.Text = FormatNumber(mEnum.Current.Properties("FreePhysicalMemory").Value / 1024, 0) + " MB"
+        licon.SubItems.Add(FormatNumber(mEnum.Current.Properties("TotalVisibleMemorySize").Value / 1024, 0) + " MB")
     End Sub
 
     ''' <summary>
@@ -250,7 +251,7 @@ Module CompInfoMod
         For Each d As DriveInfo In My.Computer.FileSystem.Drives
             ' Only fixed drives are listed here. Removable drives are not included, unlike
             ' GetCompInfo.
-            If d.DriveType = DriveType.Fixed Then
+            If d.DriveType = DriveType.Fixed And d.IsReady Then
                 Dim TSReplace As String
                 ' Sizes are reduced to their leading group the same way as in GetCompInfo.
                 TSReplace = FormatNumber(d.TotalSize, 0)
@@ -258,13 +259,13 @@ Module CompInfoMod
                     If Right(Left(TSReplace, 3), 1) = "," Then
                         TSReplace = Left(FormatNumber(d.TotalSize, 0), 2) + " MB"
                     Else
-                        TSReplace = Left(FormatNumber(d.TotalSize, 0), 3) + " MB"
+                        TSReplace = Split(FormatNumber(d.TotalSize, 0), ",")(0) + " MB"
                     End If
                 Else
                     If Right(Left(TSReplace, 3), 1) = "," Then
-                        TSReplace = Left(FormatNumber(d.TotalSize, 0), 2) + " GB"
+                        TSReplace = Left(FormatNumber(d.TotalSize, 0), 2) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB")
                     Else
-                        TSReplace = Left(FormatNumber(d.TotalSize, 0), 3) + " GB"
+                        TSReplace = Split(FormatNumber(d.TotalSize, 0), ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB")
                     End If
                 End If
 
@@ -274,13 +275,13 @@ Module CompInfoMod
                     If Right(Left(FSReplace, 3), 1) = "," Then
                         FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     Else
-                        FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 3) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
+                        FSReplace = Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     End If
                 Else
                     If Right(Left(FSReplace, 3), 1) = "," Then
-                        FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " GB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
+                        FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     Else
-                        FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 3) + " GB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
+                        FSReplace = Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     End If
                 End If
 

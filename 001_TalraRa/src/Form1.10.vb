@@ -43,7 +43,11 @@ Partial Public Class Form1
                 ' does not end the thread. Execution carries on at the next statement.
                 On Error Resume Next
                 For Each currentprocess In me_live
-                    If Not currentprocess.MainModule.FileName = Nothing Then
+                    ' A process whose MainModule cannot be read leaves modulename empty and is
+                    ' passed over, rather than resuming into the checks below.
+                    Dim modulename As String = Nothing
+                    modulename = currentprocess.MainModule.FileName
+                    If Not modulename = Nothing Then
                         If My.Settings.fileguard = True Then
                             ' File guard queues each path at most once per run. Adding it to rtpdb
                             ' as well as rtpfs keeps the same running program from being queued
@@ -179,8 +183,8 @@ Partial Public Class Form1
 
                                 Dim value As String
 
-                                ' The value's name, not its data, is taken as the program path.
-                                value = key.GetValueNames().GetValue(i)
+                                ' The value's data, the command line, is taken as the program path.
+                                value = key.GetValue(key.GetValueNames().GetValue(i))
                                 ' Quotes are stripped, then everything from the first "/" is cut
                                 ' off to drop switches. For example, "C:\App\a.exe" /min becomes
                                 ' C:\App\a.exe followed by a trailing space. Any "/" inside the
@@ -278,7 +282,7 @@ Partial Public Class Form1
 
                                 Dim value As String
 
-                                value = key2.GetValueNames().GetValue(i)
+                                value = key2.GetValue(key2.GetValueNames().GetValue(i))
                                 If value.Contains(Chr(34)) Then
                                     value = value.Replace(Chr(34), "")
                                 End If
@@ -350,7 +354,7 @@ Partial Public Class Form1
 
                                 Dim value As String
 
-                                value = key3.GetValueNames().GetValue(i)
+                                value = key3.GetValue(key3.GetValueNames().GetValue(i))
                                 If value.Contains(Chr(34)) Then
                                     value = value.Replace(Chr(34), "")
                                 End If
@@ -427,7 +431,7 @@ Partial Public Class Form1
 
                                 Dim value As String
 
-                                value = key4.GetValueNames().GetValue(i)
+                                value = key4.GetValue(key4.GetValueNames().GetValue(i))
                                 If value.Contains(Chr(34)) Then
                                     value = value.Replace(Chr(34), "")
                                 End If

@@ -451,7 +451,7 @@ swm:
         End Try
 
         If action = "Clean" Then
-            Dim quar As String = Application.StartupPath & "\quarantine\" & getfilenameonly(virus) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+            Dim quar As String = Application.StartupPath & "\quarantine\" & getfilenameonly(virus) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
 
             Try
                 If IO.File.Exists(virus) Then
@@ -482,7 +482,7 @@ swm:
             End Try
 
         ElseIf action = "Quarantine" Then
-            Dim quar As String = Application.StartupPath & "\quarantine\" & getfilenameonly(virus) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+            Dim quar As String = Application.StartupPath & "\quarantine\" & getfilenameonly(virus) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
 
             Try
                 If IO.File.Exists(virus) Then
@@ -500,8 +500,8 @@ swm:
             Catch ex As Exception
                 If IO.File.Exists(virus) Then
                     ' The file is moved to its quarantine name at restart instead of being
-                    ' deleted.
-                    MoveFileEx(virus, quar, 4)
+                    ' deleted; flag 1 (MOVEFILE_REPLACE_EXISTING) lets it replace a copy made above.
+                    MoveFileEx(virus, quar, 4 Or 1)
                     rtpdb.Add(virus)
                     rebootneed.Show()
                 End If

@@ -177,11 +177,13 @@ Partial Public Class Form1
             checkdb()
             loadcomplete = 1
             If silent = "2" Then
-                If Label43.Text = outdated Then
-                    Label33.Text = outdated
-                Else
-                    Label33.Text = uptodate
-                End If
+                Invoke(Sub()
+                           If Label43.Text = outdated Then
+                               Label33.Text = outdated
+                           Else
+                               Label33.Text = uptodate
+                           End If
+                       End Sub)
                 If My.Settings.gamemode = False Then Invoke(Sub() msgb.Show())
                 Invoke(Sub()
                            Me.Invalidate()
@@ -398,14 +400,16 @@ Partial Public Class Form1
     Private Sub ddownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ddownlaod.DownloadFileCompleted
         If canceled = 0 Then
             Try
-                File.Copy(System.Windows.Forms.Application.StartupPath & "\dailylist2.db", System.Windows.Forms.Application.StartupPath & "\dailylist.db", True)
+                If e.Error Is Nothing Then
+                    File.Copy(System.Windows.Forms.Application.StartupPath & "\dailylist2.db", System.Windows.Forms.Application.StartupPath & "\dailylist.db", True)
+                    My.Settings.dailydb = dupd
+                End If
             Catch ex As Exception
 
             End Try
 
             File.Delete(System.Windows.Forms.Application.StartupPath & "\dailylist2.db")
             dupdatec = True
-            My.Settings.dailydb = dupd
         End If
         canceled = 0
     End Sub
@@ -413,14 +417,16 @@ Partial Public Class Form1
     Private Sub mdownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles mdownlaod.DownloadFileCompleted
         If canceled = 0 Then
             Try
-                File.Copy(System.Windows.Forms.Application.StartupPath & "\viruslist2.db", System.Windows.Forms.Application.StartupPath & "\viruslist.db", True)
+                If e.Error Is Nothing Then
+                    File.Copy(System.Windows.Forms.Application.StartupPath & "\viruslist2.db", System.Windows.Forms.Application.StartupPath & "\viruslist.db", True)
+                    My.Settings.maindb = mupd
+                End If
             Catch ex As Exception
 
             End Try
 
             File.Delete(System.Windows.Forms.Application.StartupPath & "\viruslist2.db")
             mupdatec = True
-            My.Settings.maindb = mupd
         End If
         canceled = 0
     End Sub
@@ -428,14 +434,16 @@ Partial Public Class Form1
     Private Sub hdownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles hdownlaod.DownloadFileCompleted
         If canceled = 0 Then
             Try
-                File.Copy(System.Windows.Forms.Application.StartupPath & "\heurlist2.db", System.Windows.Forms.Application.StartupPath & "\heurlist.db", True)
+                If e.Error Is Nothing Then
+                    File.Copy(System.Windows.Forms.Application.StartupPath & "\heurlist2.db", System.Windows.Forms.Application.StartupPath & "\heurlist.db", True)
+                    My.Settings.heurlist = hupd
+                End If
             Catch ex As Exception
 
             End Try
 
             File.Delete(System.Windows.Forms.Application.StartupPath & "\heurlist2.db")
             hupdatec = True
-            My.Settings.heurlist = hupd
         End If
         canceled = 0
 
@@ -444,13 +452,15 @@ Partial Public Class Form1
     Private Sub vendordownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles vendordownlaod.DownloadFileCompleted
         If canceled = 0 Then
             Try
-                File.Copy(System.Windows.Forms.Application.StartupPath & "\malvendor2.db", System.Windows.Forms.Application.StartupPath & "\malvendor.db", True)
+                If e.Error Is Nothing Then
+                    File.Copy(System.Windows.Forms.Application.StartupPath & "\malvendor2.db", System.Windows.Forms.Application.StartupPath & "\malvendor.db", True)
+                    My.Settings.malvendor = vendorupd
+                End If
             Catch ex As Exception
 
             End Try
             File.Delete(System.Windows.Forms.Application.StartupPath & "\malvendor2.db")
             vendorupdatec = True
-            My.Settings.malvendor = vendorupd
         End If
         canceled = 0
     End Sub

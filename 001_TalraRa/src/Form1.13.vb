@@ -35,7 +35,7 @@ Partial Public Class Form1
                             ' The name has one-second resolution. When a backup with this name
                             ' already exists, regcount adds a suffix. Because regcount is shared
                             ' across the loop, repeated clashes get _2, _3 and so on.
-                            Dim regbkpath As String = Application.StartupPath & "\quarantine\registry_backup" & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("h-mm-ss")
+                            Dim regbkpath As String = Application.StartupPath & "\quarantine\registry_backup" & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("HH-mm-ss")
                             If File.Exists(regbkpath & ".reg") Then
                                 regcount = regcount + 1
                                 regbkpath = regbkpath & "_" & regcount.ToString
@@ -84,40 +84,44 @@ Partial Public Class Form1
                         End Try
 
                     ElseIf ListView1.Items(i).SubItems(1).Text = "Registry.Key" Then
-                        Dim regbkpath As String = Application.StartupPath & "\quarantine\registry_backup" & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("h-mm-ss")
-                        If File.Exists(regbkpath & ".reg") Then
-                            regcount = regcount + 1
-                            regbkpath = regbkpath & "_" & regcount.ToString
-                        End If
-                        If Not File.Exists(Application.StartupPath & "\quarantine\quarantinedata.txt") Then
-                            System.IO.File.Create(Application.StartupPath & "\quarantine\quarantinedata.txt").Dispose()
-                        End If
-                        Dim regstr As String = ListView1.Items(i).Text & "|" & regbkpath & ".reg|Registry.Key"
-                        Dim datafile As New IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                        datafile.WriteLine(regstr)
-                        datafile.Close()
-                        ' The export runs hidden and is awaited before DeleteSubKeyTree, so the
-                        ' backup file is complete before the key is removed. Quotes inside the key
-                        ' path are escaped for the command line.
-                        Dim exportcommand As String = "reg.exe"
-                        Dim pi As New ProcessStartInfo(exportcommand, "export " & Chr(34) & ListView1.Items(i).Text.Replace(Chr(34), "\" & Chr(34)) & Chr(34) & " " & Chr(34) & regbkpath & ".reg" & Chr(34))
-                        pi.WindowStyle = ProcessWindowStyle.Hidden
-                        Dim myProc As Process = Process.Start(pi)
-                        myProc.WaitForExit()
-                        Dim regpart As String = ListView1.Items(i).Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|")
-                        Dim parts As String() = regpart.Split(New [Char]() {"|"c})
-                        If parts(0) = "HKEY_LOCAL_MACHINE" Then
-                            ' False means a missing key is ignored instead of raising an error.
-                            My.Computer.Registry.LocalMachine.DeleteSubKeyTree(parts(1), False)
-                        ElseIf parts(0) = "HKEY_USERS" Then
-                            My.Computer.Registry.Users.DeleteSubKeyTree(parts(1), False)
-                        ElseIf parts(0) = "HKEY_CURRENT_USER" Then
-                            My.Computer.Registry.CurrentUser.DeleteSubKeyTree(parts(1), False)
-                        ElseIf parts(0) = "HKEY_CLASSES_ROOT" Then
-                            My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(parts(1), False)
-                        ElseIf parts(0) = "HKEY_CURRENT_CONFIG" Then
-                            My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(parts(1), False)
-                        End If
+                        Try
+                            Dim regbkpath As String = Application.StartupPath & "\quarantine\registry_backup" & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("HH-mm-ss")
+                            If File.Exists(regbkpath & ".reg") Then
+                                regcount = regcount + 1
+                                regbkpath = regbkpath & "_" & regcount.ToString
+                            End If
+                            If Not File.Exists(Application.StartupPath & "\quarantine\quarantinedata.txt") Then
+                                System.IO.File.Create(Application.StartupPath & "\quarantine\quarantinedata.txt").Dispose()
+                            End If
+                            Dim regstr As String = ListView1.Items(i).Text & "|" & regbkpath & ".reg|Registry.Key"
+                            Dim datafile As New IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
+                            datafile.WriteLine(regstr)
+                            datafile.Close()
+                            ' The export runs hidden and is awaited before DeleteSubKeyTree, so the
+                            ' backup file is complete before the key is removed. Quotes inside the key
+                            ' path are escaped for the command line.
+                            Dim exportcommand As String = "reg.exe"
+                            Dim pi As New ProcessStartInfo(exportcommand, "export " & Chr(34) & ListView1.Items(i).Text.Replace(Chr(34), "\" & Chr(34)) & Chr(34) & " " & Chr(34) & regbkpath & ".reg" & Chr(34))
+                            pi.WindowStyle = ProcessWindowStyle.Hidden
+                            Dim myProc As Process = Process.Start(pi)
+                            myProc.WaitForExit()
+                            Dim regpart As String = ListView1.Items(i).Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|")
+                            Dim parts As String() = regpart.Split(New [Char]() {"|"c})
+                            If parts(0) = "HKEY_LOCAL_MACHINE" Then
+                                ' False means a missing key is ignored instead of raising an error.
+                                My.Computer.Registry.LocalMachine.DeleteSubKeyTree(parts(1), False)
+                            ElseIf parts(0) = "HKEY_USERS" Then
+                                My.Computer.Registry.Users.DeleteSubKeyTree(parts(1), False)
+                            ElseIf parts(0) = "HKEY_CURRENT_USER" Then
+                                My.Computer.Registry.CurrentUser.DeleteSubKeyTree(parts(1), False)
+                            ElseIf parts(0) = "HKEY_CLASSES_ROOT" Then
+                                My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(parts(1), False)
+                            ElseIf parts(0) = "HKEY_CURRENT_CONFIG" Then
+                                My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(parts(1), False)
+                            End If
+                        Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical)
+                        End Try
                     Else ' quarantine files
 
                         Try
@@ -130,7 +134,13 @@ Partial Public Class Form1
 
                         End Try
 
-                        Dim newfilepath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(ListView1.Items(i).Text) & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("h-mm-ss") & ".infected"
+                        Dim newfilepath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(ListView1.Items(i).Text) & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & DateAndTime.TimeOfDay.ToString("HH-mm-ss") & ".infected"
+                        ' Two files of one name in the same second take a suffix, as the registry
+                        ' backups do.
+                        If File.Exists(newfilepath) Then
+                            regcount = regcount + 1
+                            newfilepath = newfilepath.Replace(".infected", "_" & regcount.ToString & ".infected")
+                        End If
 
                         Try
 
@@ -156,8 +166,8 @@ Partial Public Class Form1
                             If File.Exists(ListView1.Items(i).Text) Then
                                 ' Reached when the copy or delete throws, usually because the file
                                 ' is locked. The original is moved into the quarantine path at the
-                                ' next reboot instead.
-                                MoveFileEx(ListView1.Items(i).Text, newfilepath, 4)
+                                ' next reboot instead, replacing a copy already made (flag 1).
+                                MoveFileEx(ListView1.Items(i).Text, newfilepath, 4 Or 1)
                                 Dim stringcheck As String
                                 Dim myReader As New IO.StreamReader(Application.StartupPath & "\quarantine\quarantinedata.txt")
                                 stringcheck = myReader.ReadToEnd()
@@ -339,8 +349,9 @@ Partial Public Class Form1
                             proc.Kill()
                         End If
                     Next
-                    ' The Regedit applet key must already exist, or SetValue is called on Nothing.
-                    Dim reg As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", True)
+                    ' CreateSubKey opens the Regedit applet key, or makes it for a user who never ran
+                    ' the registry editor.
+                    Dim reg As RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                     reg.SetValue("LastKey", item.Text)
                     reg.Close()
                     Process.Start("regedit.exe")
@@ -358,7 +369,7 @@ Partial Public Class Form1
                     Next
 
 
-                    Dim reg As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", True)
+                    Dim reg As RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                     reg.SetValue("LastKey", parts(0))
                     reg.Close()
                     Process.Start("regedit.exe")

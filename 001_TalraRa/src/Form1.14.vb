@@ -95,7 +95,7 @@ Partial Public Class Form1
                 If i.SubItems(1).Text = "Registry.Value" Then
                     Try
                         Dim subv() As String = i.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|")
-                        Dim filename As String = Application.StartupPath + "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss")
+                        Dim filename As String = Application.StartupPath + "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss")
                         If File.Exists(filename & ".reg") Then
                             i2 += 1
                             filename += "_" + i2.ToString
@@ -126,34 +126,38 @@ Partial Public Class Form1
                         MsgBox(ex.Message, MsgBoxStyle.Critical)
                     End Try
                 ElseIf i.SubItems(1).Text = "Registry.Key" Then
-                    Dim filename As String = Application.StartupPath + "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss")
-                    If File.Exists(filename & ".reg") Then
-                        i2 += 1
-                        filename += "_" + i2.ToString
-                    End If
-                    If Not File.Exists(Application.StartupPath + "\quarantine\quarantinedata.txt") Then
-                        File.Create(Application.StartupPath + "\quarantine\quarantinedata.txt").Dispose()
-                    End If
-                    Dim data As String = i.Text & "|" & filename & ".reg" & "|Registry.Key"
-                    Dim obj As New System.IO.StreamWriter(Application.StartupPath + "\quarantine\quarantinedata.txt", True)
-                    obj.WriteLine(data)
-                    obj.Close()
-                    Dim pinfo As New System.Diagnostics.ProcessStartInfo("reg.exe", "export """ & i.Text.Replace("""", "") & """ " & """" & filename & ".reg""")
-                    pinfo.WindowStyle = ProcessWindowStyle.Hidden
-                    Dim proc As Process = Process.Start(pinfo)
-                    proc.WaitForExit()
-                    Dim subv() As String = i.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|")
-                    If subv(0) = "HKEY_LOCAL_MACHINE" Then
-                        My.Computer.Registry.LocalMachine.DeleteSubKeyTree(subv(1), False)
-                    ElseIf subv(0) = "HKEY_USERS" Then
-                        My.Computer.Registry.Users.DeleteSubKeyTree(subv(1), False)
-                    ElseIf subv(0) = "HKEY_CURRENT_USER" Then
-                        My.Computer.Registry.CurrentUser.DeleteSubKeyTree(subv(1), False)
-                    ElseIf subv(0) = "HKEY_CLASSES_ROOT" Then
-                        My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(subv(1), False)
-                    ElseIf subv(0) = "HKEY_CURRENT_CONFIG" Then
-                        My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(subv(1), False)
-                    End If
+                    Try
+                        Dim filename As String = Application.StartupPath + "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss")
+                        If File.Exists(filename & ".reg") Then
+                            i2 += 1
+                            filename += "_" + i2.ToString
+                        End If
+                        If Not File.Exists(Application.StartupPath + "\quarantine\quarantinedata.txt") Then
+                            File.Create(Application.StartupPath + "\quarantine\quarantinedata.txt").Dispose()
+                        End If
+                        Dim data As String = i.Text & "|" & filename & ".reg" & "|Registry.Key"
+                        Dim obj As New System.IO.StreamWriter(Application.StartupPath + "\quarantine\quarantinedata.txt", True)
+                        obj.WriteLine(data)
+                        obj.Close()
+                        Dim pinfo As New System.Diagnostics.ProcessStartInfo("reg.exe", "export """ & i.Text.Replace("""", "") & """ " & """" & filename & ".reg""")
+                        pinfo.WindowStyle = ProcessWindowStyle.Hidden
+                        Dim proc As Process = Process.Start(pinfo)
+                        proc.WaitForExit()
+                        Dim subv() As String = i.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|")
+                        If subv(0) = "HKEY_LOCAL_MACHINE" Then
+                            My.Computer.Registry.LocalMachine.DeleteSubKeyTree(subv(1), False)
+                        ElseIf subv(0) = "HKEY_USERS" Then
+                            My.Computer.Registry.Users.DeleteSubKeyTree(subv(1), False)
+                        ElseIf subv(0) = "HKEY_CURRENT_USER" Then
+                            My.Computer.Registry.CurrentUser.DeleteSubKeyTree(subv(1), False)
+                        ElseIf subv(0) = "HKEY_CLASSES_ROOT" Then
+                            My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(subv(1), False)
+                        ElseIf subv(0) = "HKEY_CURRENT_CONFIG" Then
+                            My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(subv(1), False)
+                        End If
+                    Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
+                    End Try
                 Else
                     Try
                         If allprocess.Contains(i.Text) Then
@@ -162,7 +166,11 @@ Partial Public Class Form1
                     Catch ex As Exception
 
                     End Try
-                    Dim quarantinefile As String = Application.StartupPath + "\quarantine\" & getfilenameonly(i.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+                    Dim quarantinefile As String = Application.StartupPath + "\quarantine\" & getfilenameonly(i.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
+                    If File.Exists(quarantinefile) Then
+                        i2 += 1
+                        quarantinefile = quarantinefile.Replace(".infected", "_" + i2.ToString + ".infected")
+                    End If
                     Try
                         If Not File.Exists(Application.StartupPath + "\quarantine\quarantinedata.txt") Then
                             File.Create(Application.StartupPath + "\quarantine\quarantinedata.txt").Dispose()
@@ -177,7 +185,8 @@ Partial Public Class Form1
                         End If
                     Catch ex As Exception
                         If File.Exists(i.Text) Then
-                            MoveFileEx(i.Text, quarantinefile, 4)
+                            ' Flag 1 (MOVEFILE_REPLACE_EXISTING) replaces a copy made above.
+                            MoveFileEx(i.Text, quarantinefile, 4 Or 1)
                             Dim sr As New System.IO.StreamReader(Application.StartupPath + "\quarantine\quarantinedata.txt")
                             Dim m As String = sr.ReadToEnd()
                             sr.Close()
@@ -211,13 +220,15 @@ Partial Public Class Form1
     Private Sub wdownlaod_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles wdownlaod.DownloadFileCompleted
         If (canceled = 0) Then
             Try
-                File.Copy(Application.StartupPath + "\whitelist2.db", Application.StartupPath + "\whitelist.db", True)
+                If e.Error Is Nothing Then
+                    File.Copy(Application.StartupPath + "\whitelist2.db", Application.StartupPath + "\whitelist.db", True)
+                    My.Settings.whitelist = whiteupd
+                End If
             Catch ex As Exception
 
             End Try
             File.Delete(Application.StartupPath + "\whitelist2.db")
             wupdatec = True
-            My.Settings.whitelist = whiteupd
         End If
         canceled = 0
     End Sub

@@ -23,7 +23,7 @@ Partial Public Class Form1
             regline = line
             If line(0) = "key" Then
                 If line(1) = "hkml" Then
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2), True) IsNot Nothing Then
+                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2)) IsNot Nothing Then
                         ' Key whitelist entries use the full hive name plus path, e.g.
                         ' "HKEY_LOCAL_MACHINE\" & "Software\X" → "HKEY_LOCAL_MACHINE\Software\X".
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2)) Then
@@ -31,25 +31,25 @@ Partial Public Class Form1
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
-                    If My.Computer.Registry.Users.OpenSubKey(line(2), True) IsNot Nothing Then
+                    If My.Computer.Registry.Users.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_USERS\" & line(2)) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
-                    If My.Computer.Registry.CurrentUser.OpenSubKey(line(2), True) IsNot Nothing Then
+                    If My.Computer.Registry.CurrentUser.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2)) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
-                    If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2), True) IsNot Nothing Then
+                    If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2)) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
-                    If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2), True) IsNot Nothing Then
+                    If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2)) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc))
                         End If
@@ -59,32 +59,32 @@ Partial Public Class Form1
                 If line(1) = "hkml" Then
                     ' A value is reported only when its current data equals line(4) exactly; the
                     ' whitelist form appends "\" & valuename to the key path.
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
+                    If My.Computer.Registry.LocalMachine.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2) & "\" & line(3)) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inv))
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
                     If Not localwhitelist.Contains("HKEY_USERS\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.Users.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
+                        If My.Computer.Registry.Users.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inu))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.CurrentUser.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
+                        If My.Computer.Registry.CurrentUser.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inr))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
+                        If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inc1))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2) & "\" & line(3)) Then
-                        If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2), True)?.GetValue(line(3), Nothing) = line(4) Then
+                        If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                             Me.Invoke(New MethodInvoker(AddressOf Inreg))
                         End If
                     End If
@@ -196,7 +196,7 @@ Partial Public Class Form1
             IO.Directory.CreateDirectory(Application.StartupPath & "\logs")
             ' Append mode means two scans that produce the same name share one file instead of
             ' overwriting it.
-            sw = New IO.StreamWriter(Application.StartupPath & "\logs\scanlog" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".txt", True)
+            sw = New IO.StreamWriter(Application.StartupPath & "\logs\scanlog" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".txt", True)
             sw.WriteLine(scanreport)
             sw.WriteLine(datetime1 & " " & Date.Now)
             sw.WriteLine(scannedfiles & " " & scanned)
@@ -226,9 +226,9 @@ Partial Public Class Form1
 
         End Try
 
-        ' The quarantine name is the file name plus day-month-year-h-mm-ss and ".infected"; the
-        ' hour is 12-hour with no AM/PM marker.
-        Dim destfile As String = Application.StartupPath & "\quarantine\" & getfilenameonly(aa) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+        ' The quarantine name is the file name plus day-month-year-HH-mm-ss (24-hour) and
+        ' ".infected".
+        Dim destfile As String = Application.StartupPath & "\quarantine\" & getfilenameonly(aa) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
         Try
             If IO.File.Exists(aa) = True Then
                 ' The copy is made and recorded before the original is deleted, so the quarantine

@@ -502,7 +502,7 @@ Partial Public Class Form1
         ' An empty value name sets the key's default value, which the shell runs as the command.
         ' %1 is replaced by the clicked item's path, and the exe path is quoted so spaces in it
         ' survive.
-        key.SetValue("", """" & Application.StartupPath & "\shellfolder.exe"" %1")
+        key.SetValue("", """" & Application.StartupPath & "\shellfolder.exe"" ""%1""")
         key.Close()
 
         ' This repeats the folder entry above for every file type ("*"), pointing at shellfile.exe
@@ -517,7 +517,7 @@ Partial Public Class Form1
         key1.SetValue("MUIVerb", contextmenuitem)
         key1.CreateSubKey("Command")
         key1 = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-        key1.SetValue("", """" & Application.StartupPath & "\shellfile.exe"" %1")
+        key1.SetValue("", """" & Application.StartupPath & "\shellfile.exe"" ""%1""")
         key1.Close()
 
         My.Settings.gamemode = False

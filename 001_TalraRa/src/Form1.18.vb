@@ -274,7 +274,8 @@ Partial Public Class Form1
             End If
             kill.Add(processp)
             rtpfile = processp
-            ' Every scanned path starts in lw and is removed only on a reported detection. Paths
+            ' Every scanned path starts in lw and is removed on a detection, reported or not (game
+            ' mode), or when it cannot be hashed. Paths
             ' skipped later for size or for lacking an MZ header stay in lw, so they are
             ' allow-listed at the end too.
             lw.Add(processp)
@@ -374,8 +375,10 @@ Partial Public Class Form1
             'EXE SAU DLL SAU SCR
 
             Dim md5 As New MD5CryptoServiceProvider
-            Dim stream As System.IO.FileStream
+            Dim stream As System.IO.FileStream = Nothing
             stream = New FileStream(processp, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
+            ' A file that cannot be opened for hashing is not allow-listed as clean.
+            If stream Is Nothing Then lw.Remove(processp) : Continue For
             md5.ComputeHash(stream)
             ' The hash becomes 32 uppercase hex digits with no separators; for example, byte 0x0A
             ' gives "0A". Entries in md5s and whitelist must use this exact form to match.
@@ -433,9 +436,9 @@ Partial Public Class Form1
                                         ' Adware is recognised by the word "adware" anywhere in
                                         ' the entry, in any case.
                                         If bytelist.Item(t).ToLower.Contains("adware") Then
+                                            lw.Remove(processp)
                                             If My.Settings.gamemode = False Then
                                                 rtpalert = True
-                                                lw.Remove(processp)
                                                 Invoke(New Action(Of String)(AddressOf detectadd), linie(1))
                                                 Invoke(New Action(Of String)(AddressOf hitslog), processp)
                                                 Invoke(New MethodInvoker(AddressOf beep))
@@ -448,9 +451,9 @@ Partial Public Class Form1
                                             ' Other heuristic hits are reported only when
                                             ' checkfile returns False.
                                             If checkfile(processp) = False Then
+                                                lw.Remove(processp)
                                                 If My.Settings.gamemode = False Then
                                                     rtpalert = True
-                                                    lw.Remove(processp)
                                                     Invoke(New Action(Of String)(AddressOf detectadd), linie(1))
                                                     Invoke(New Action(Of String)(AddressOf hitslog), processp)
                                                     Invoke(New MethodInvoker(AddressOf beep))

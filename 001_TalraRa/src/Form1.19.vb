@@ -175,15 +175,17 @@ Partial Public Class Form1
         ' place.
         If canceled = 0 Then
             Try
-                ' Overwrites reglist.db; the delete and the flag below run even if this copy
-                ' failed.
-                System.IO.File.Copy(Application.StartupPath & "\reglist2.db", Application.StartupPath & "\reglist.db", True)
+                ' Overwrites reglist.db and records its number only when the download and the copy
+                ' succeeded; the delete and the flag below run in every case.
+                If e.Error Is Nothing Then
+                    System.IO.File.Copy(Application.StartupPath & "\reglist2.db", Application.StartupPath & "\reglist.db", True)
+                    ' Replaces the 1 that checkdb writes to this setting when reglist.db is damaged.
+                    My.Settings.reglist = regupd
+                End If
             Catch ex As Exception
             End Try
             File.Delete(Application.StartupPath & "\reglist2.db")
             regupdatec = True
-            ' Replaces the 1 that checkdb writes to this setting when reglist.db is damaged.
-            My.Settings.reglist = regupd
         End If
         ' Reset in every case so the next download is not treated as canceled.
         canceled = 0

@@ -105,7 +105,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, Color.FromArgb(20, 20, 20), ButtonBorderStyle.Solid)
+        ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, Color.FromArgb(20, 20, 20), ButtonBorderStyle.Solid)
     End Sub
 
 End Class

@@ -422,7 +422,7 @@ Partial Public Class Form1
                 ' An existing Xvirusstart value is never overwritten, and clearing the startup
                 ' setting does not remove it here.
                 If My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).GetValue("Xvirusstart", Nothing) Is Nothing Then
-                    My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Xvirusstart", Application.StartupPath & "\xvirusstart.exe")
+                    My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Xvirusstart", """" & Application.StartupPath & "\xvirusstart.exe""")
                 End If
             Catch ex As Exception
 
@@ -581,7 +581,7 @@ Partial Public Class Form1
                     rkey.SetValue("MUIVerb", contextmenuitem)
                     rkey.CreateSubKey("Command")
                     rkey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
-                    rkey.SetValue("", Application.StartupPath & "\shellfolder.exe %1")
+                    rkey.SetValue("", """" & Application.StartupPath & "\shellfolder.exe"" ""%1""")
                     rkey.Close()
 
 
@@ -598,7 +598,7 @@ Partial Public Class Form1
                     sysFileKey.SetValue("MUIVerb", contextmenuitem)
                     sysFileKey.CreateSubKey("Command")
                     sysFileKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-                    sysFileKey.SetValue("", Application.StartupPath & "\shellfile.exe %1")
+                    sysFileKey.SetValue("", """" & Application.StartupPath & "\shellfile.exe"" ""%1""")
                     sysFileKey.Close()
                 End If
             Catch ex As Exception

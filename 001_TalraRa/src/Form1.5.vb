@@ -150,10 +150,10 @@ Partial Public Class Form1
         End If
 
         For i = 0 To hklm.ValueCount - 1
-            ' Only the value names are read, not their data. For example, the name
+            ' Each value's data, the command line, is read. For example, the data
             ' "C:\Tools\a.exe" /s loses its quotes, and the split at the first "/" leaves
             ' C:\Tools\a.exe with its trailing space still attached.
-            Dim hklmarray As String = CStr(hklm.GetValueNames().GetValue(i))
+            Dim hklmarray As String = CStr(hklm.GetValue(hklm.GetValueNames().GetValue(i)))
             If hklmarray.Contains("""") Then
                 hklmarray = hklmarray.Replace("""", "")
             End If
@@ -173,7 +173,7 @@ eksehklm:
             GoTo eksehkcu
         End If
         For i = 0 To hkcu.ValueCount - 1
-            Dim hkcuarray As String = CStr(hkcu.GetValueNames().GetValue(i))
+            Dim hkcuarray As String = CStr(hkcu.GetValue(hkcu.GetValueNames().GetValue(i)))
             If hkcuarray.Contains("""") Then
                 hkcuarray = hkcuarray.Replace("""", "")
             End If
@@ -193,7 +193,7 @@ eksehkcu:
             GoTo eksehklmx86
         End If
         For i = 0 To hklmX86.ValueCount - 1
-            Dim hklmx86array As String = CStr(hklmX86.GetValueNames().GetValue(i))
+            Dim hklmx86array As String = CStr(hklmX86.GetValue(hklmX86.GetValueNames().GetValue(i)))
             If hklmx86array.Contains("""") Then
                 hklmx86array = hklmx86array.Replace("""", "")
             End If
@@ -213,7 +213,7 @@ eksehklmx86:
             GoTo ekse
         End If
         For i = 0 To hkcuX86.ValueCount - 1
-            Dim hkcux86array As String = CStr(hkcuX86.GetValueNames().GetValue(i))
+            Dim hkcux86array As String = CStr(hkcuX86.GetValue(hkcuX86.GetValueNames().GetValue(i)))
             If hkcux86array.Contains("""") Then
                 hkcux86array = hkcux86array.Replace("""", "")
             End If
@@ -275,7 +275,7 @@ ekse:
     End Sub
 
     Private Sub Panel22_Paint_1(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel22.Paint
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, Color.FromArgb(25, 25, 25), ButtonBorderStyle.Solid)
+        ControlPaint.DrawBorder(e.Graphics, Panel22.ClientRectangle, Color.FromArgb(25, 25, 25), ButtonBorderStyle.Solid)
     End Sub
 
     Private Sub Label14_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label14.Click
@@ -335,7 +335,7 @@ ekse:
                 My.Settings.startup = True
                 ' The value name must match the one removed below. DeleteValue with False does not
                 ' throw when the value is already gone.
-                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Xvirusstart", Application.StartupPath + "\Xvirusstart.exe")
+                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Xvirusstart", """" + Application.StartupPath + "\Xvirusstart.exe""")
             Else
                 My.Settings.startup = False
                 My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue("Xvirusstart", False)
@@ -373,7 +373,7 @@ ekse:
                 regkey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
                 ' The Command key's default value is the command line. The shell puts the clicked
                 ' folder's path in place of %1.
-                regkey.SetValue("", Application.StartupPath + "\shellfolder.exe %1")
+                regkey.SetValue("", """" + Application.StartupPath + "\shellfolder.exe"" ""%1""")
                 regkey.Close()
 
                 Dim regkey1 As RegistryKey
@@ -389,7 +389,7 @@ ekse:
                 regkey1 = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
                 ' The * key applies the entry to every file type, using shellfile.exe instead of
                 ' shellfolder.exe.
-                regkey1.SetValue("", Application.StartupPath + "\shellfile.exe %1")
+                regkey1.SetValue("", """" + Application.StartupPath + "\shellfile.exe"" ""%1""")
                 regkey1.Close()
             End If
             My.Settings.Save()

@@ -33,6 +33,8 @@ Partial Public Class Form1
             ' keeps the "never" text from replacing it.
             If Label35.Text.Contains(":") Then
                 lastscan2 = 1
+            Else
+                lastscan2 = 0
             End If
             If Label43.Text = outdated Then
                 outdated2 = 1
@@ -75,10 +77,12 @@ Partial Public Class Form1
 
                 Else
                     Application.Exit()
+                    Exit Sub
                 End If
             Else
                 Directory.CreateDirectory(Application.StartupPath + "\language")
                 Application.Exit()
+                Exit Sub
             End If
             ' AppendAllText adds to an existing file. The old file is deleted first so that only
             ' the current language name is left in it.
@@ -564,8 +568,12 @@ Partial Public Class Form1
 
                     End If
                 Next
-                ' These calls share the Try with the loop, so the dialogs reload their strings
-                ' only when the whole file was read without an exception.
+            Catch ex As Exception
+
+            End Try
+            Try
+                ' These calls have a Try of their own, so the dialogs reload their strings even
+                ' when a line of the file stopped the loop above.
                 About.load_lng()
                 areyousure.load_lng()
                 askalert.load_lng()
@@ -751,7 +759,7 @@ Partial Public Class Form1
                 a.SetValue("MUIVerb", contextmenuitem)
                 a.CreateSubKey("Command")
                 a = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
-                a.SetValue("", """" + Application.StartupPath + "\shellfolder.exe"" %1")
+                a.SetValue("", """" + Application.StartupPath + "\shellfolder.exe"" ""%1""")
 
 
                 a.Close()
@@ -765,7 +773,7 @@ Partial Public Class Form1
                 b.SetValue("MUIVerb", contextmenuitem)
                 b.CreateSubKey("Command")
                 b = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-                b.SetValue("", """" + Application.StartupPath + "\shellfile.exe"" %1")
+                b.SetValue("", """" + Application.StartupPath + "\shellfile.exe"" ""%1""")
 
                 b.Close()
             End If

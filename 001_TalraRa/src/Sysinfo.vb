@@ -57,32 +57,33 @@ Public Class Sysinfo
                 Dim fb As String = FormatNumber(hdd.TotalSize, 0)
                 If hdd.TotalSize >= 1000000000 Then 'GB
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " GB")
+                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     Else
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 3) & " GB")
+                        item.SubItems.Add(Split(FormatNumber(hdd.TotalSize, 0), ",")(0) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     End If
                 Else 'MB
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " MB")
                     Else
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 3) & " MB")
+                        item.SubItems.Add(Split(FormatNumber(hdd.TotalSize, 0), ",")(0) & " MB")
                     End If
                 End If
                 fb = FormatNumber(hdd.TotalFreeSpace, 0)
                 If hdd.TotalFreeSpace >= 1000000000 Then 'GB
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " GB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 3) & " GB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(FormatNumber(hdd.TotalFreeSpace, 0), ",")(0) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 Else
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 3) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(FormatNumber(hdd.TotalFreeSpace, 0), ",")(0) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 End If
                 item.ImageIndex = 7
+                sysinfotext = sysinfotext & String.Join("     ", item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)) & vbNewLine
             End If
         Next
         y = 1

@@ -61,6 +61,9 @@ Public Class Tmanager
                     i = i + 1
                 End If
             Catch ex As Exception
+                ' A process that ended while its row was filled leaves no partial row, so the next
+                ' row is Items(i) again.
+                Me.Invoke(Sub() If ListView1.Items.Count > i Then ListView1.Items.RemoveAt(i))
 
             End Try
 
@@ -264,12 +267,16 @@ Public Class Tmanager
                     ' The PID comes from the ID column, the fifth subitem.
                     Dim myproc As Process = System.Diagnostics.Process.GetProcessById(selected.SubItems(4).Text)
                     myproc.Kill()
+                    ' Kill returns before the process has ended. The row goes once that process,
+                    ' by its ID, no longer runs.
+                    myproc.WaitForExit(2000)
+                    exists = 0
                     For Each ch As Process In System.Diagnostics.Process.GetProcessesByName(selected.SubItems(0).Text)
-                        If ch.ProcessName = selected.SubItems(0).Text Then
+                        If ch.Id = myproc.Id Then
                             exists = 1
                         End If
                     Next
-                    If exists = 1 Then
+                    If exists = 0 Then
                         ListView1.Items.Remove(selected)
                     End If
                 End If
@@ -311,12 +318,14 @@ Public Class Tmanager
                         Dim myproc As Process = System.Diagnostics.Process.GetProcessById(selected.SubItems(4).Text)
                         ' The process is ended with exit status 0.
                         ZwTerminateProcess(myproc.Handle, 0)
+                        myproc.WaitForExit(2000)
+                        exists = 0
                         For Each ch As Process In System.Diagnostics.Process.GetProcesses
-                            If ch.ProcessName = selected.SubItems(0).Text Then
+                            If ch.Id = myproc.Id Then
                                 exists = 1
                             End If
                         Next
-                        If exists = 1 Then
+                        If exists = 0 Then
                             ListView1.Items.Remove(selected)
                         End If
                     End If

@@ -90,9 +90,9 @@ Public Class driveralert
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         y = y - 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        ' The stop test is an exact match, so the form height must stay even. For example, a
-        ' working height of 1040 and form height of 248 stop at y = 792 after 124 ticks.
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        ' The slide stops once the whole form is in view. For example, a working height of 1040
+        ' and form height of 248 stop at y = 792 after 124 ticks.
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.bgsound = True Then
                 ' The sound plays only if the driver file still exists when the slide finishes.
                 If System.IO.File.Exists(Label1.Text) Then
@@ -139,7 +139,7 @@ Public Class driveralert
                 ' The name is the file name plus day-month-year-hour-minute-second. "h" is a
                 ' 12-hour hour, so two captures twelve hours apart on the same day produce the
                 ' same name.
-                Dim movepath = System.Windows.Forms.Application.StartupPath + "\quarantine\" + getfilenameonly(Label1.Text) & System.DateTime.Now.Day & "-" & DateTime.Now.Month & "-" & DateTime.Now.Year & "-" & TimeOfDay.ToString("h" & "-" & "mm" & "-" & "ss") & ".infected"
+                Dim movepath = System.Windows.Forms.Application.StartupPath + "\quarantine\" + getfilenameonly(Label1.Text) & System.DateTime.Now.Day & "-" & DateTime.Now.Month & "-" & DateTime.Now.Year & "-" & TimeOfDay.ToString("HH" & "-" & "mm" & "-" & "ss") & ".infected"
                 ' Copy does not overwrite. If the target exists it throws, and the catch deletes
                 ' the original with no quarantine copy.
                 System.IO.File.Copy(Label1.Text, movepath)
@@ -187,12 +187,12 @@ Public Class driveralert
         Try
             Dim proc As Process
             For Each proc In Process.GetProcesses
-                ' One Try wraps the whole loop, so the first process whose MainModule cannot be
-                ' read ends the search.
-                If (proc.MainModule.FileName = Label1.Text) Then
-                    Dim t() As Process = System.Diagnostics.Process.GetProcessesByName(proc.ProcessName)
-                    ResumeProcess(t(0))
-                End If
+                Try
+                    If (proc.MainModule.FileName = Label1.Text) Then
+                        ResumeProcess(proc)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -210,10 +210,12 @@ Public Class driveralert
         Try
             Dim proc As Process
             For Each proc In Process.GetProcesses
-                If (proc.MainModule.FileName = Label1.Text) Then
-                    Dim t() As Process = System.Diagnostics.Process.GetProcessesByName(proc.ProcessName)
-                    ResumeProcess(t(0))
-                End If
+                Try
+                    If (proc.MainModule.FileName = Label1.Text) Then
+                        ResumeProcess(proc)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
 
@@ -332,10 +334,12 @@ Public Class driveralert
             Try
                 Dim proc As Process
                 For Each proc In Process.GetProcesses
-                    If (proc.MainModule.FileName = Label1.Text) Then
-                        Dim t() As Process = System.Diagnostics.Process.GetProcessesByName(proc.ProcessName)
-                        SuspendProcess(t(0))
-                    End If
+                    Try
+                        If (proc.MainModule.FileName = Label1.Text) Then
+                            SuspendProcess(proc)
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Next
             Catch ex As Exception
 

@@ -88,7 +88,7 @@ Public Class hidalert
         ' form 250 high, it stops at 790 after 125 ticks.
         y = y - 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             ' The sound plays only once, when the slide ends, and only if the setting is on and
             ' the file still exists.
             If My.Settings.bgsound = True Then
@@ -267,11 +267,12 @@ Public Class hidalert
             ' Button3 resume it, and Button2 terminates it.
             Try
                 For Each P As Process In Process.GetProcesses()
-                    If P.MainModule.FileName = Label1.Text Then
-                        Dim ps() As Process
-                        ps = Process.GetProcessesByName(P.ProcessName)
-                        SuspendProcess(ps(0))
-                    End If
+                    Try
+                        If P.MainModule.FileName = Label1.Text Then
+                            SuspendProcess(P)
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Next
             Catch ex As Exception
 
@@ -315,7 +316,7 @@ Public Class hidalert
         Dim newpath, inff As String
         Try
             If IO.File.Exists(Label1.Text) Then
-                newpath = System.Windows.Forms.Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & "." & Date.Now.Day & "-" & DateAndTime.Month(System.DateTime.Now) & "-" & DateAndTime.Year(System.DateTime.Now) & "-" & DateAndTime.TimeOfDay.ToString("h-mm-ss") & ".infected"
+                newpath = System.Windows.Forms.Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & "." & Date.Now.Day & "-" & DateAndTime.Month(System.DateTime.Now) & "-" & DateAndTime.Year(System.DateTime.Now) & "-" & DateAndTime.TimeOfDay.ToString("HH-mm-ss") & ".infected"
                 IO.File.Copy(Label1.Text, newpath)
                 ' Record format: original path|quarantine path|detection type, appended one line
                 ' per file.
@@ -371,11 +372,12 @@ Public Class hidalert
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             For Each P As Process In Process.GetProcesses()
-                If P.MainModule.FileName = Label1.Text Then
-                    Dim ps() As Process
-                    ps = Process.GetProcessesByName(P.ProcessName)
-                    ResumeProcess(ps(0))
-                End If
+                Try
+                    If P.MainModule.FileName = Label1.Text Then
+                        ResumeProcess(P)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
 
@@ -395,11 +397,12 @@ Public Class hidalert
 
         Try
             For Each P As Process In Process.GetProcesses()
-                If P.MainModule.FileName = Label1.Text Then
-                    Dim ps() As Process
-                    ps = Process.GetProcessesByName(P.ProcessName)
-                    ResumeProcess(ps(0))
-                End If
+                Try
+                    If P.MainModule.FileName = Label1.Text Then
+                        ResumeProcess(P)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
 

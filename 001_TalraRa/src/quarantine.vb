@@ -36,7 +36,7 @@ Public Class quarantine
         dirinfo = Directory.GetFiles(Application.StartupPath + "\quarantine").Length
         If dirinfo = 0 Then
             IO.File.Delete(Application.StartupPath + "\quarantine.db")
-            IO.File.CreateText(Application.StartupPath + "\quarantine.db")
+            IO.File.CreateText(Application.StartupPath + "\quarantine.db").Close()
         End If
         Me.Close()
     End Sub

@@ -6,7 +6,7 @@ Public Class startupalert
     ''' Timer1_Tick stops only on exact equality, so the form's Height must stay even or the timer
     ''' never stops.
     ''' </summary>
-    Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Height
+    Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Bottom
 #Region "Movable Form"
     Dim drag As Boolean
     Dim mousex As Integer
@@ -123,8 +123,8 @@ Public Class startupalert
 
 #Region "Entry"
     ''' <summary>
-    ''' The Run or RunOnce key that holds the new entry, and the entry's value name (the program
-    ''' path, as the behaviour guard reads it). Both are set before pathname runs.
+    ''' The Run or RunOnce key that holds the new entry, and the entry's value name (its data is
+    ''' the program's command line). Both are set before pathname runs.
     ''' </summary>
     Public key As Microsoft.Win32.RegistryKey
     Public valuename As String
@@ -134,10 +134,10 @@ Public Class startupalert
     Dim invalidregtext As String = "Behavior: Invalid Startup Entry"
 
     ''' <summary>
-    ''' Label1 = the program path: the value name up to the first "/" (Load removes the quotes).
+    ''' Label1 = the program path: the value's data up to the first "/" (Load removes the quotes).
     ''' </summary>
     Public Sub pathname()
-        Label1.Text = valuename.Split("/")(0)
+        Label1.Text = CStr(key.GetValue(valuename)).Split("/")(0)
     End Sub
 
     ''' <summary>
@@ -194,7 +194,7 @@ Public Class startupalert
         End If
         ' The form starts just below the visible working area, so it is off-screen until Timer1
         ' lifts it.
-        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, Screen.PrimaryScreen.WorkingArea.Height)
+        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Right - Me.Width, Screen.PrimaryScreen.WorkingArea.Bottom)
         Timer1.Start()
         TextBox1.Text = Label1.Text
         ' An empty path closes the form, but only after Timer1 has already started.
@@ -227,10 +227,9 @@ Public Class startupalert
             objFrames = procProcess.Modules()
             For Each frame In objFrames
                 If frame.FileName <> "" Then
-                    ' The comparison is exact and case-sensitive. Any process with this file
-                    ' loaded as a module is terminated, not just one whose main program is the
-                    ' file.
-                    If frame.FileName = Label1.Text Then
+                    ' Windows paths ignore case. Any process with this file loaded as a module
+                    ' is terminated, not just one whose main program is the file.
+                    If frame.FileName.ToLower = Label1.Text.ToLower Then
                         ' The process is ended so the file is no longer locked when it is copied
                         ' and deleted.
                         ZwTerminateProcess(procProcess.Handle, 0)
@@ -273,10 +272,10 @@ Public Class startupalert
         End Try
         Try
             If System.IO.File.Exists(Label1.Text) Then
-                ' The name is the file name, then day-month-year, then a 12-hour h-mm-ss time,
+                ' The name is the file name, then day-month-year, then a 24-hour HH-mm-ss time,
                 ' then ".infected". If the same file is quarantined again at a matching name,
                 ' File.Copy throws and deletef deletes the file without keeping a copy.
-                Dim Currentpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+                Dim Currentpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
                 System.IO.File.Copy(Label1.Text, Currentpath)
                 ' Each record is "original|quarantine copy|reason", appended one per line.
                 Dim lostdata As String = Label1.Text & "|" & Currentpath & "|Behav:StartupAdd"
@@ -334,8 +333,8 @@ Public Class startupalert
     
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         y = y - 2
-        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Right - Me.Width, y)
+        If y <= Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height Then
             If My.Settings.bgsound = True Then
                 My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
             Else

@@ -200,7 +200,7 @@ Public Class suspalert
         ' With the 258-pixel client height, the slide takes 129 ticks.
         y = y - 2
         Me.Location = New Point(Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        If y = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        If y <= Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.bgsound Then
                 ' The sound plays once, at the end of the slide, and only if the file still
                 ' exists.
@@ -256,10 +256,9 @@ Public Class suspalert
         '''''''''''''''''''''''''''''''''''''''''''''''''''''
         Try
             If System.IO.File.Exists(Label1.Text) Then
-                ' The name is the file name plus day-month-year-h-mm-ss plus ".infected". The hour
-                ' is 12-hour with no AM/PM, and File.Copy does not overwrite, so a clash throws
-                ' into deletef.
-                Dim qpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss") & ".infected"
+                ' The name is the file name plus day-month-year-HH-mm-ss plus ".infected". File.Copy
+                ' does not overwrite, so a clash throws into deletef.
+                Dim qpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & System.DateTime.Now.Day & "-" & System.DateTime.Now.Month & "-" & System.DateTime.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
                 System.IO.File.Copy(Label1.Text, qpath)
                 ' Each record is appended as original path|quarantine copy|label.
                 Dim qdata As String = Label1.Text & "|" & qpath & "|" & "Suspicious:NewThreat"
@@ -312,13 +311,12 @@ Public Class suspalert
         Try
             For Each prc As Process In Process.GetProcesses
 
-                If prc.MainModule.FileName = Label1.Text Then
-                    ' Only the first process with that name is resumed. A MainModule access error
-                    ' ends the whole scan through the Catch.
-                    Dim pp() As Process = Process.GetProcessesByName(prc.ProcessName)
-                    ResumeProcess(pp(0))
-
-                End If
+                Try
+                    If prc.MainModule.FileName = Label1.Text Then
+                        ResumeProcess(prc)
+                    End If
+                Catch ex As Exception
+                End Try
 
             Next
         Catch ex As Exception
@@ -337,10 +335,12 @@ Public Class suspalert
         writer.Close()
         Try
             For Each prc As Process In Process.GetProcesses
-                If prc.MainModule.FileName = Label1.Text Then
-                    Dim pp() As Process = Process.GetProcessesByName(prc.ProcessName)
-                    ResumeProcess(pp(0))
-                End If
+                Try
+                    If prc.MainModule.FileName = Label1.Text Then
+                        ResumeProcess(prc)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -420,10 +420,12 @@ Public Class suspalert
                 Try
                     ' Suspension happens after the slide has begun.
                     For Each prc As Process In Process.GetProcesses
-                        If prc.MainModule.FileName = Label1.Text Then
-                            Dim pp() As Process = Process.GetProcessesByName(prc.ProcessName)
-                            SuspendProcess(pp(0))
-                        End If
+                        Try
+                            If prc.MainModule.FileName = Label1.Text Then
+                                SuspendProcess(prc)
+                            End If
+                        Catch ex As Exception
+                        End Try
                     Next
                 Catch ex As Exception
                 End Try

@@ -285,9 +285,21 @@ Public Class usbscan
         End Try
         Try
             Dim fullpath As String = path
-            ' GetFiles with AllDirectories throws if any folder cannot be read, and the whole scan
-            ' then ends in the error box below.
-            Dim criticalfiles() As String = Directory.GetFiles(fullpath, "*", SearchOption.AllDirectories)
+            ' Folder by folder: one that cannot be read, such as System Volume Information, is passed
+            ' over and the rest of the drive is still scanned.
+            Dim criticalfiles As New List(Of String)
+            Dim folders As New Queue(Of String)
+            folders.Enqueue(fullpath)
+            While folders.Count > 0
+                Dim folder As String = folders.Dequeue()
+                Try
+                    criticalfiles.AddRange(Directory.GetFiles(folder))
+                    For Each subfolder As String In Directory.GetDirectories(folder)
+                        folders.Enqueue(subfolder)
+                    Next
+                Catch ex2 As Exception
+                End Try
+            End While
             Dim criticalfile As String
             For Each criticalfile In criticalfiles
                 Dim info As New FileInfo(criticalfile)
@@ -437,12 +449,15 @@ Public Class usbscan
     End Sub
     Private Sub dela(ByRef target As String)
         Try
-            ' Any exception, for example from reading MainModule, leaves the loop at once and goes
-            ' on to the quarantine step.
+            ' A process whose MainModule cannot be read is passed over; the loop goes on to the
+            ' next one and then to the quarantine step.
             For Each prog As Process In System.Diagnostics.Process.GetProcesses
-                If prog.MainModule.FileName = target Then
-                    ZwTerminateProcess(prog.Handle, 0)
-                End If
+                Try
+                    If prog.MainModule.FileName = target Then
+                        ZwTerminateProcess(prog.Handle, 0)
+                    End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
 
@@ -459,8 +474,8 @@ Public Class usbscan
             End If
         Catch ex As Exception
             ' MOVEFILE_DELAY_UNTIL_REBOOT makes Windows perform the move at the next restart
-            ' instead of now.
-            MoveFileEx(target, quarantine, MOVEFILE_DELAY_UNTIL_REBOOT)
+            ' instead of now; &H1 (MOVEFILE_REPLACE_EXISTING) replaces a copy made above.
+            MoveFileEx(target, quarantine, MOVEFILE_DELAY_UNTIL_REBOOT Or &H1)
         End Try
 
     End Sub
@@ -532,9 +547,12 @@ Public Class usbscan
                 If ListView1.Items(index).Checked Then
                     Try
                         For Each prog As Process In System.Diagnostics.Process.GetProcesses
-                            If prog.MainModule.FileName = ListView1.Items(index).Text Then
-                                ZwTerminateProcess(prog.Handle, 0)
-                            End If
+                            Try
+                                If prog.MainModule.FileName = ListView1.Items(index).Text Then
+                                    ZwTerminateProcess(prog.Handle, 0)
+                                End If
+                            Catch ex As Exception
+                            End Try
                         Next
                     Catch ex As Exception
 
@@ -574,9 +592,12 @@ Public Class usbscan
                 If ListView1.Items(index).Checked Then
                     Try
                         For Each prog As Process In System.Diagnostics.Process.GetProcesses
-                            If prog.MainModule.FileName = ListView1.Items(index).Text Then
-                                ZwTerminateProcess(prog.Handle, 0)
-                            End If
+                            Try
+                                If prog.MainModule.FileName = ListView1.Items(index).Text Then
+                                    ZwTerminateProcess(prog.Handle, 0)
+                                End If
+                            Catch ex As Exception
+                            End Try
                         Next
                     Catch ex As Exception
 
@@ -591,7 +612,7 @@ Public Class usbscan
 
                     Catch ex As Exception
                         Dim item = ListView1.Items(index)
-                        MoveFileEx(item.Text, Application.StartupPath & "\quarantine\", MOVEFILE_DELAY_UNTIL_REBOOT)
+                        MoveFileEx(item.Text, Application.StartupPath & "\quarantine\" & getfilenameonly(item.Text) & ".infected", MOVEFILE_DELAY_UNTIL_REBOOT Or &H1)
                         rebootneed.Show()
                     End Try
                 End If
