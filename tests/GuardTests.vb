@@ -112,6 +112,8 @@ Public Class GuardTests
             StartupKeysSeen()
             Registry.CurrentUser.OpenSubKey(RunKey, True).SetValue(firstname, """" & first & """")
             Dim a = StartupAlert(first, firstname)
+            ' The alert slides into view and stops there.
+            Assert.True(App.Until(Function() Not App.OnUi(Function() a.Timer1.Enabled), 10))
             Assert.Equal("2", App.OnUi(Function() a.Label2.Text))
             ' Move to quarantine: the entry and the file go, a copy waits in the quarantine.
             Assert.True(Frees(a.Button2))
@@ -247,6 +249,8 @@ Public Class GuardTests
             Arrive(driver, "TalraRa driver " & driver)
             Assert.True(App.Until(Function() Alert(Of TalraRa.driveralert)(driver) IsNot Nothing))
             Dim a = Alert(Of TalraRa.driveralert)(driver)
+            ' The alert slides into view and stops there.
+            Assert.True(App.Until(Function() Not App.OnUi(Function() a.Timer1.Enabled), 10))
             App.OnUi(Sub() a.Button2.PerformClick())
             Assert.False(App.OnUi(Function() a.Visible))
             Assert.False(File.Exists(driver))
