@@ -128,14 +128,14 @@ Module CompInfoMod
                     If Right(Left(Replaced, 3), 1) = "," Then
                         item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 2) + " MB")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(d.TotalSize, 0), ",")(0) + " MB")
+                        item.SubItems.Add(Split(Replaced, ",")(0) + " MB")
                     End If
 
                 Else
                     If Right(Left(Replaced, 3), 1) = "," Then
                         item.SubItems.Add(Left(FormatNumber(d.TotalSize, 0), 2) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB"))
                     Else
-                        item.SubItems.Add(Split(FormatNumber(d.TotalSize, 0), ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB"))
+                        item.SubItems.Add(Split(Replaced, ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB"))
                     End If
                 End If
 
@@ -147,14 +147,14 @@ Module CompInfoMod
                         ' 500,000,000,000 gives 24 %.
                         item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
+                        item.SubItems.Add(Split(Replaced, ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
 
                     End If
                 Else
                     If Right(Left(Replaced, 3), 1) = "," Then
                         item.SubItems.Add(Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
+                        item.SubItems.Add(Split(Replaced, ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %")
                     End If
                 End If
 
@@ -259,13 +259,13 @@ Module CompInfoMod
                     If Right(Left(TSReplace, 3), 1) = "," Then
                         TSReplace = Left(FormatNumber(d.TotalSize, 0), 2) + " MB"
                     Else
-                        TSReplace = Split(FormatNumber(d.TotalSize, 0), ",")(0) + " MB"
+                        TSReplace = Split(TSReplace, ",")(0) + " MB"
                     End If
                 Else
                     If Right(Left(TSReplace, 3), 1) = "," Then
                         TSReplace = Left(FormatNumber(d.TotalSize, 0), 2) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB")
                     Else
-                        TSReplace = Split(FormatNumber(d.TotalSize, 0), ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB")
+                        TSReplace = Split(TSReplace, ",")(0) + " " & If(d.TotalSize >= 1000000000000, "TB", "GB")
                     End If
                 End If
 
@@ -275,13 +275,13 @@ Module CompInfoMod
                     If Right(Left(FSReplace, 3), 1) = "," Then
                         FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     Else
-                        FSReplace = Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
+                        FSReplace = Split(FSReplace, ",")(0) + " MB   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     End If
                 Else
                     If Right(Left(FSReplace, 3), 1) = "," Then
                         FSReplace = Left(FormatNumber(d.TotalFreeSpace, 0), 2) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     Else
-                        FSReplace = Split(FormatNumber(d.TotalFreeSpace, 0), ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
+                        FSReplace = Split(FSReplace, ",")(0) + " " & If(d.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " + CStr(Math.Round((d.TotalFreeSpace / d.TotalSize) * 100)) + " %"
                     End If
                 End If
 

@@ -19,7 +19,7 @@ Partial Public Class Form1
 
                 End Try
             Next
-            ' Counts backup-name clashes for the whole batch, not per item.
+            ' Counts name clashes (registry backups and quarantined files) for the whole batch, not per item.
             Dim regcount As Integer = 1
             For i As Integer = 0 To ListView1.Items.Count - 1
                 If ListView1.Items(i).Checked Then

@@ -59,13 +59,13 @@ Public Class Sysinfo
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     Else
-                        item.SubItems.Add(Split(FormatNumber(hdd.TotalSize, 0), ",")(0) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
+                        item.SubItems.Add(Split(fb, ",")(0) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     End If
                 Else 'MB
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " MB")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(hdd.TotalSize, 0), ",")(0) & " MB")
+                        item.SubItems.Add(Split(fb, ",")(0) & " MB")
                     End If
                 End If
                 fb = FormatNumber(hdd.TotalFreeSpace, 0)
@@ -73,13 +73,13 @@ Public Class Sysinfo
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(hdd.TotalFreeSpace, 0), ",")(0) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(fb, ",")(0) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 Else
                     If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Split(FormatNumber(hdd.TotalFreeSpace, 0), ",")(0) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(fb, ",")(0) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 End If
                 item.ImageIndex = 7
