@@ -5,11 +5,11 @@
 # program's update settings are pointed at.
 set -e
 cd "$(dirname "$0")"
-for p in 001_TalraRa/src/TalraRa.vbproj stubs/reg/reg.vbproj stubs/updateserver/updateserver.vbproj; do
+for p in TalraRa/TalraRa.vbproj stubs/reg/reg.vbproj stubs/updateserver/updateserver.vbproj; do
     dotnet build "$p" -nologo -v q > /dev/null
 done
 . stubs/windows-host.sh
-out=001_TalraRa/src/bin/Debug/net48
+out=TalraRa/bin/Debug/net48
 sed -i 's#http://version.example/#http://127.0.0.1:8790/#; s#https://updates.example/#http://127.0.0.1:8790/#' $out/TalraRa.exe.config
 mono stubs/updateserver/bin/updateserver.exe 8790 > /dev/null &
 server=$!
