@@ -5,12 +5,12 @@ Public Class Form1
         Me.Hide()
         Try
             Dim processes As Process() = Process.GetProcesses()
-            For Each temp As Process In processes
+            For Each proc As Process In processes
 
-                If temp.ProcessName = "TalraRa" Then
+                If proc.ProcessName = "TalraRa" Then
                     ' The guard is stopped first so it no longer holds open the files deleted
                     ' below.
-                    temp.Kill()
+                    proc.Kill()
                 End If
 
             Next
@@ -64,12 +64,12 @@ Public Class Form1
 
         Try
             Dim appdata As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData)
-            If (System.IO.Directory.Exists(appdata & "\xvirus\antivirus")) = True Then
+            If System.IO.Directory.Exists(appdata & "\xvirus\antivirus") Then
                 System.IO.Directory.Delete(appdata & "\xvirus\antivirus", True)
             End If
         Catch ex As Exception
         End Try
-        MsgBox("Xvirus has been uninstalled successfully", MsgBoxStyle.Information, Title:=Nothing)
+        MsgBox("Xvirus has been uninstalled successfully", MsgBoxStyle.Information)
         Try
             Dim system32 As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.SystemX86)
             Dim psi As New ProcessStartInfo
