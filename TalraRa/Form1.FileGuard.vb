@@ -472,9 +472,9 @@ swm:
                     End If
                 Catch ex2 As Exception
                     If IO.File.Exists(virus) Then
-                        ' With flag 4 (MOVEFILE_DELAY_UNTIL_REBOOT) and no target, Windows deletes
+                        ' With MOVEFILE_DELAY_UNTIL_REBOOT and no target, Windows deletes
                         ' the file at the next restart.
-                        MoveFileEx(virus, Nothing, 4)
+                        MoveFileEx(virus, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                         rtpdb.Add(virus)
                         rebootneed.Show()
                     End If
@@ -501,7 +501,7 @@ swm:
                 If IO.File.Exists(virus) Then
                     ' The file is moved to its quarantine name at restart instead of being
                     ' deleted; flag 1 (MOVEFILE_REPLACE_EXISTING) lets it replace a copy made above.
-                    MoveFileEx(virus, quar, 4 Or 1)
+                    MoveFileEx(virus, quar, MOVEFILE_DELAY_UNTIL_REBOOT Or 1)
                     rtpdb.Add(virus)
                     rebootneed.Show()
                 End If
@@ -520,7 +520,7 @@ swm:
                     End If
                 Catch ex2 As Exception
                     If IO.File.Exists(virus) Then
-                        MoveFileEx(virus, Nothing, 4)
+                        MoveFileEx(virus, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                         rtpdb.Add(virus)
                         rebootneed.Show()
                     End If

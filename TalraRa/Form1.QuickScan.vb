@@ -249,9 +249,9 @@ Partial Public Class Form1
 
             If IO.File.Exists(aa) = True Then
                 rtpdb.Add(aa)
-                ' Flag &H4 with no destination asks Windows to delete the file at the next
+                ' MOVEFILE_DELAY_UNTIL_REBOOT with no destination asks Windows to delete the file at the next
                 ' restart.
-                MoveFileEx(aa, Nothing, &H4)
+                MoveFileEx(aa, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
             End If
         End Try
 

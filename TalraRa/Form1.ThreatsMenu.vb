@@ -68,7 +68,7 @@ Partial Public Class Form1
                         End If
                     Catch ex As Exception
                         If File.Exists(i.Text) Then
-                            MoveFileEx(i.Text, vbNullString, 4)
+                            MoveFileEx(i.Text, vbNullString, MOVEFILE_DELAY_UNTIL_REBOOT)
                             rebootneed.Show()
                         End If
                     End Try
@@ -186,7 +186,7 @@ Partial Public Class Form1
                     Catch ex As Exception
                         If File.Exists(i.Text) Then
                             ' Flag 1 (MOVEFILE_REPLACE_EXISTING) replaces a copy made above.
-                            MoveFileEx(i.Text, quarantinefile, 4 Or 1)
+                            MoveFileEx(i.Text, quarantinefile, MOVEFILE_DELAY_UNTIL_REBOOT Or 1)
                             Dim sr As New System.IO.StreamReader(Application.StartupPath + "\quarantine\quarantinedata.txt")
                             Dim m As String = sr.ReadToEnd()
                             sr.Close()

@@ -167,7 +167,7 @@ Partial Public Class Form1
                                 ' Reached when the copy or delete throws, usually because the file
                                 ' is locked. The original is moved into the quarantine path at the
                                 ' next reboot instead, replacing a copy already made (flag 1).
-                                MoveFileEx(ListView1.Items(i).Text, newfilepath, 4 Or 1)
+                                MoveFileEx(ListView1.Items(i).Text, newfilepath, MOVEFILE_DELAY_UNTIL_REBOOT Or 1)
                                 Dim stringcheck As String
                                 Dim myReader As New IO.StreamReader(Application.StartupPath & "\quarantine\quarantinedata.txt")
                                 stringcheck = myReader.ReadToEnd()
@@ -295,7 +295,7 @@ Partial Public Class Form1
                             If File.Exists(ListView1.Items(i).Text) Then
                                 ' A null destination makes Windows delete the file at the next
                                 ' reboot instead of moving it.
-                                MoveFileEx(ListView1.Items(i).Text, vbNullString, 4)
+                                MoveFileEx(ListView1.Items(i).Text, vbNullString, MOVEFILE_DELAY_UNTIL_REBOOT)
                                 rebootneed.Show()
                             End If
                         End Try
