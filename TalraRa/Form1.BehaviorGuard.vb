@@ -69,10 +69,10 @@ Partial Public Class Form1
                                     ' characters with no separators; for example, bytes 0A FF give
                                     ' "0AFF". whitelist entries must use the same form or Contains
                                     ' will never match.
-                                    Dim pidm5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+                                    Dim pimd5 As New System.Security.Cryptography.MD5CryptoServiceProvider
                                     Dim pifile As New System.IO.FileStream(currentprocess.MainModule.FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
-                                    pidm5.ComputeHash(pifile)
-                                    Dim pihash() As Byte = pidm5.Hash
+                                    pimd5.ComputeHash(pifile)
+                                    Dim pihash() As Byte = pimd5.Hash
                                     Dim pisb As New System.Text.StringBuilder
                                     Dim pii As Integer
 
@@ -204,10 +204,10 @@ Partial Public Class Form1
                                             ' A path with no file behind it skips hashing and
                                             ' raises the invalid-entry alert below.
                                             If IO.File.Exists(value) Then
-                                                Dim pidm5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+                                                Dim pimd5 As New System.Security.Cryptography.MD5CryptoServiceProvider
                                                 Dim pifile As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
-                                                pidm5.ComputeHash(pifile)
-                                                Dim pihash() As Byte = pidm5.Hash
+                                                pimd5.ComputeHash(pifile)
+                                                Dim pihash() As Byte = pimd5.Hash
                                                 Dim pisb As New System.Text.StringBuilder
                                                 Dim pii As Integer
                                                 For pii = 0 To pihash.Length - 1
@@ -294,10 +294,10 @@ Partial Public Class Form1
                                     If Not behdb.Contains(value) Then
                                         If My.Settings.gamemode = False Then
                                             If IO.File.Exists(value) Then
-                                                Dim pidm5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+                                                Dim pimd5 As New System.Security.Cryptography.MD5CryptoServiceProvider
                                                 Dim pifile As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
-                                                pidm5.ComputeHash(pifile)
-                                                Dim pihash() As Byte = pidm5.Hash
+                                                pimd5.ComputeHash(pifile)
+                                                Dim pihash() As Byte = pimd5.Hash
                                                 Dim pisb As New System.Text.StringBuilder
                                                 Dim pii2 As Integer
                                                 For pii2 = 0 To pihash.Length - 1
@@ -368,10 +368,10 @@ Partial Public Class Form1
                                         If My.Settings.gamemode = False Then
 
                                             If IO.File.Exists(value) Then
-                                                Dim pidm5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+                                                Dim pimd5 As New System.Security.Cryptography.MD5CryptoServiceProvider
                                                 Dim pifile As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
-                                                pidm5.ComputeHash(pifile)
-                                                Dim pihash() As Byte = pidm5.Hash
+                                                pimd5.ComputeHash(pifile)
+                                                Dim pihash() As Byte = pimd5.Hash
                                                 Dim pisb As New System.Text.StringBuilder
                                                 Dim pii3 As Integer
                                                 For pii3 = 0 To pihash.Length - 1
@@ -445,10 +445,10 @@ Partial Public Class Form1
                                         If My.Settings.gamemode = False Then
 
                                             If IO.File.Exists(value) Then
-                                                Dim pidm5 As New System.Security.Cryptography.MD5CryptoServiceProvider
+                                                Dim pimd5 As New System.Security.Cryptography.MD5CryptoServiceProvider
                                                 Dim pifile As New System.IO.FileStream(value, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
-                                                pidm5.ComputeHash(pifile)
-                                                Dim pihash() As Byte = pidm5.Hash
+                                                pimd5.ComputeHash(pifile)
+                                                Dim pihash() As Byte = pimd5.Hash
                                                 Dim pisb As New System.Text.StringBuilder
                                                 Dim pii4 As Integer
                                                 For pii4 = 0 To pihash.Length - 1

@@ -170,7 +170,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub regdownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles regdownlaod.DownloadFileCompleted
+    Private Sub regdownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles regdownload.DownloadFileCompleted
         ' canceled = 0 means the download ran to completion; only then is the new file moved into
         ' place.
         If canceled = 0 Then
@@ -195,7 +195,7 @@ Partial Public Class Form1
     ''' Runs on every opening of any of these five menus, so labels always show the current field
     ''' values without rebuilding the menus.
     ''' </summary>
-    Private Sub TranslatingContect(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip2.Opening, ContextMenuStrip1.Opening, ContextMenuStrip3.Opening, ContextMenuStrip5.Opening, ContextMenuStrip4.Opening
+    Private Sub TranslatingContext(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip2.Opening, ContextMenuStrip1.Opening, ContextMenuStrip3.Opening, ContextMenuStrip5.Opening, ContextMenuStrip4.Opening
         ' Each item takes the field with the same name minus "ToolStrip", e.g. ToolStripMenuItem2
         ' takes MenuItem2.
         ToolStripMenuItem2.Text = MenuItem2

@@ -46,13 +46,13 @@ Partial Public Class Form1
     ''' A WebClient throws if a second operation starts while one is still running, so one download
     ''' kind should not reuse another's client.
     ''' </summary>
-    Private WithEvents ddownlaod As New WebClient
-    Private WithEvents mdownlaod As New WebClient
-    Private WithEvents hdownlaod As New WebClient
-    Private WithEvents wdownlaod As New WebClient
-    Private WithEvents webdownlaod As New WebClient
-    Private WithEvents regdownlaod As New WebClient
-    Private WithEvents vendordownlaod As New WebClient
+    Private WithEvents ddownload As New WebClient
+    Private WithEvents mdownload As New WebClient
+    Private WithEvents hdownload As New WebClient
+    Private WithEvents wdownload As New WebClient
+    Private WithEvents webdownload As New WebClient
+    Private WithEvents regdownload As New WebClient
+    Private WithEvents vendordownload As New WebClient
     Private mupdatec As Boolean = True
     Private dupdatec As Boolean = True
     Private hupdatec As Boolean = True
@@ -68,7 +68,7 @@ Partial Public Class Form1
 
     Public rtpalert As Boolean = 0
     Public cloudal As Boolean = 0
-    Private loadingg As Boolean = True
+    Private isloading As Boolean = True
     Private rcount As String = 0
     Private r2count As String = 0
     Private r3count As String = 0

@@ -509,7 +509,7 @@ Partial Public Class Form1
             checkdb()
             loadcomplete = 1
             ' prepproc runs here, so a later update does not run it again.
-            loadingg = False
+            isloading = False
             Try
                 prepproc()
             Catch ex As Exception

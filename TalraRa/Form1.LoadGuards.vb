@@ -82,22 +82,22 @@ Partial Public Class Form1
             My.Settings.first = False
             If File.Exists(Application.StartupPath + "\initialscan.exe") Then
                 File.Delete(Application.StartupPath + "\initialscan.exe")
-                Dim starinitial As Thread
-                For Each RunnningProc As Process In Process.GetProcesses
+                Dim startinitial As Thread
+                For Each RunningProc As Process In Process.GetProcesses
                     ' MainModule throws for processes this program cannot open, such as system
                     ' processes. On Error Resume Next keeps the loop going and stays in effect for
                     ' the rest of the sub, so later failures are also passed over.
                     On Error Resume Next
-                    If Not RunnningProc.MainModule.FileName = Nothing Then
-                        If Not rtpdb.Contains(RunnningProc.MainModule.FileName) Then
-                            rtpdb.Add(RunnningProc.MainModule.FileName)
+                    If Not RunningProc.MainModule.FileName = Nothing Then
+                        If Not rtpdb.Contains(RunningProc.MainModule.FileName) Then
+                            rtpdb.Add(RunningProc.MainModule.FileName)
                         End If
                     End If
                 Next
-                starinitial = New Thread(AddressOf initialscana)
-                starinitial.IsBackground = True
-                starinitial.Priority = ThreadPriority.Normal
-                starinitial.Start()
+                startinitial = New Thread(AddressOf initialscana)
+                startinitial.IsBackground = True
+                startinitial.Priority = ThreadPriority.Normal
+                startinitial.Start()
                 initialscan.Show()
             End If
         Else
@@ -116,13 +116,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub loadbh()
-        For Each RunnningProc As Process In Process.GetProcesses
+        For Each RunningProc As Process In Process.GetProcesses
             ' As in prepproc, On Error Resume Next also covers the FileSystemWatcher2 lines after
             ' the loop.
             On Error Resume Next
-            If Not RunnningProc.MainModule.FileName = Nothing Then
-                If Not behdb.Contains(RunnningProc.MainModule.FileName) Then
-                    behdb.Add(RunnningProc.MainModule.FileName)
+            If Not RunningProc.MainModule.FileName = Nothing Then
+                If Not behdb.Contains(RunningProc.MainModule.FileName) Then
+                    behdb.Add(RunningProc.MainModule.FileName)
                 End If
             End If
         Next
@@ -140,94 +140,93 @@ Partial Public Class Form1
         Dim i As Integer
         Dim hklm As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
         Dim hkcu As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
-        ' Despite their names, hklmX86 and hkcuX86 hold the RunOnce keys, not a 32-bit view.
-        Dim hklmX86 As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
-        Dim hkcuX86 As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
+        Dim hklmonce As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
+        Dim hkcuonce As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce")
         ' OpenSubKey returns Nothing when the key does not exist. The jump skips both the loop and
         ' Close for that key, so Close only runs on keys that opened.
         If hklm Is Nothing Then
-            GoTo eksehklm
+            GoTo afterhklm
         End If
 
         For i = 0 To hklm.ValueCount - 1
             ' Each value's data, the command line, is read. For example, the data
             ' "C:\Tools\a.exe" /s loses its quotes, and the split at the first "/" leaves
             ' C:\Tools\a.exe with its trailing space still attached.
-            Dim hklmarray As String = CStr(hklm.GetValue(hklm.GetValueNames().GetValue(i)))
-            If hklmarray.Contains("""") Then
-                hklmarray = hklmarray.Replace("""", "")
+            Dim hklmentry As String = CStr(hklm.GetValue(hklm.GetValueNames().GetValue(i)))
+            If hklmentry.Contains("""") Then
+                hklmentry = hklmentry.Replace("""", "")
             End If
-            If hklmarray.Contains("/") Then
-                Dim split As String() = hklmarray.Split("/")
-                hklmarray = split(0)
+            If hklmentry.Contains("/") Then
+                Dim split As String() = hklmentry.Split("/")
+                hklmentry = split(0)
             End If
-            If behdb.Contains(hklmarray) Then
+            If behdb.Contains(hklmentry) Then
             Else
-                behdb.Add(hklmarray)
+                behdb.Add(hklmentry)
             End If
         Next
         i = 0
         hklm.Close()
-eksehklm:
+afterhklm:
         If hkcu Is Nothing Then
-            GoTo eksehkcu
+            GoTo afterhkcu
         End If
         For i = 0 To hkcu.ValueCount - 1
-            Dim hkcuarray As String = CStr(hkcu.GetValue(hkcu.GetValueNames().GetValue(i)))
-            If hkcuarray.Contains("""") Then
-                hkcuarray = hkcuarray.Replace("""", "")
+            Dim hkcuentry As String = CStr(hkcu.GetValue(hkcu.GetValueNames().GetValue(i)))
+            If hkcuentry.Contains("""") Then
+                hkcuentry = hkcuentry.Replace("""", "")
             End If
-            If hkcuarray.Contains("/") Then
-                Dim split As String() = hkcuarray.Split("/")
-                hkcuarray = split(0)
+            If hkcuentry.Contains("/") Then
+                Dim split As String() = hkcuentry.Split("/")
+                hkcuentry = split(0)
             End If
-            If behdb.Contains(hkcuarray) Then
+            If behdb.Contains(hkcuentry) Then
             Else
-                behdb.Add(hkcuarray)
+                behdb.Add(hkcuentry)
             End If
         Next
         i = 0
         hkcu.Close()
-eksehkcu:
-        If hklmX86 Is Nothing Then
-            GoTo eksehklmx86
+afterhkcu:
+        If hklmonce Is Nothing Then
+            GoTo afterhklmonce
         End If
-        For i = 0 To hklmX86.ValueCount - 1
-            Dim hklmx86array As String = CStr(hklmX86.GetValue(hklmX86.GetValueNames().GetValue(i)))
-            If hklmx86array.Contains("""") Then
-                hklmx86array = hklmx86array.Replace("""", "")
+        For i = 0 To hklmonce.ValueCount - 1
+            Dim hklmonceentry As String = CStr(hklmonce.GetValue(hklmonce.GetValueNames().GetValue(i)))
+            If hklmonceentry.Contains("""") Then
+                hklmonceentry = hklmonceentry.Replace("""", "")
             End If
-            If hklmx86array.Contains("/") Then
-                Dim split As String() = hklmx86array.Split("/")
-                hklmx86array = split(0)
+            If hklmonceentry.Contains("/") Then
+                Dim split As String() = hklmonceentry.Split("/")
+                hklmonceentry = split(0)
             End If
-            If behdb.Contains(hklmx86array) Then
+            If behdb.Contains(hklmonceentry) Then
             Else
-                behdb.Add(hklmx86array)
+                behdb.Add(hklmonceentry)
             End If
         Next
         i = 0
-        hklmX86.Close()
-eksehklmx86:
-        If hkcuX86 Is Nothing Then
-            GoTo ekse
+        hklmonce.Close()
+afterhklmonce:
+        If hkcuonce Is Nothing Then
+            GoTo afterhkcuonce
         End If
-        For i = 0 To hkcuX86.ValueCount - 1
-            Dim hkcux86array As String = CStr(hkcuX86.GetValue(hkcuX86.GetValueNames().GetValue(i)))
-            If hkcux86array.Contains("""") Then
-                hkcux86array = hkcux86array.Replace("""", "")
+        For i = 0 To hkcuonce.ValueCount - 1
+            Dim hkcuonceentry As String = CStr(hkcuonce.GetValue(hkcuonce.GetValueNames().GetValue(i)))
+            If hkcuonceentry.Contains("""") Then
+                hkcuonceentry = hkcuonceentry.Replace("""", "")
             End If
-            If hkcux86array.Contains("/") Then
-                Dim split As String() = hkcux86array.Split("/")
-                hkcux86array = split(0)
+            If hkcuonceentry.Contains("/") Then
+                Dim split As String() = hkcuonceentry.Split("/")
+                hkcuonceentry = split(0)
             End If
-            If behdb.Contains(hkcux86array) Then
+            If behdb.Contains(hkcuonceentry) Then
             Else
-                behdb.Add(hkcux86array)
+                behdb.Add(hkcuonceentry)
             End If
         Next
-        hkcuX86.Close()
-ekse:
+        hkcuonce.Close()
+afterhkcuonce:
         ' The behavior thread starts even when none of the four keys could be opened.
         Try
             behaviorguard = New System.Threading.Thread(AddressOf behaviorthread)

@@ -249,8 +249,8 @@ Partial Public Class Form1
 
             If IO.File.Exists(aa) = True Then
                 rtpdb.Add(aa)
-                ' MOVEFILE_DELAY_UNTIL_REBOOT with no destination asks Windows to delete the file at the next
-                ' restart.
+                ' MOVEFILE_DELAY_UNTIL_REBOOT with no destination asks Windows to delete the file at
+                ' the next restart.
                 MoveFileEx(aa, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
             End If
         End Try
@@ -548,9 +548,9 @@ Partial Public Class Form1
 
             PictureBox4.Image = My.Resources.appbar_cloud
 
-            ' prepproc runs at most once, on the first completed update after loadingg is set.
-            If loadingg = True Then
-                loadingg = False
+            ' prepproc runs at most once, on the first completed update after isloading is set.
+            If isloading = True Then
+                isloading = False
                 Try
                     prepproc()
                 Catch ex As Exception

@@ -262,12 +262,12 @@ Partial Public Class Form1
             ' Each local whitelist entry other than a three-character one such as D:\ gets a
             ' trailing separator. For example, C:\Tools then excludes C:\Tools\a.exe but not
             ' C:\Toolsbox\a.exe.
-            For Each locall As String In localwhitelist
-                If locall <> "" Then
-                    If locall.Length <> 3 Then
-                        locall = locall & IO.Path.DirectorySeparatorChar
+            For Each localentry As String In localwhitelist
+                If localentry <> "" Then
+                    If localentry.Length <> 3 Then
+                        localentry = localentry & IO.Path.DirectorySeparatorChar
                     End If
-                    If filepath.StartsWith(locall) Then
+                    If filepath.StartsWith(localentry) Then
                         blm = 1
                     End If
                 End If

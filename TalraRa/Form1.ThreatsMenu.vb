@@ -217,7 +217,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub wdownlaod_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles wdownlaod.DownloadFileCompleted
+    Private Sub wdownload_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles wdownload.DownloadFileCompleted
         If (canceled = 0) Then
             Try
                 If e.Error Is Nothing Then

@@ -58,8 +58,8 @@ Partial Public Class Form1
             Invoke(Sub()
                        End_loading("main")
                    End Sub)
-            If loadingg = True Then
-                loadingg = False
+            If isloading = True Then
+                isloading = False
                 Try
                     Invoke(Sub()
                                Form1.splash.mainprog.Value = 100
@@ -202,8 +202,8 @@ Partial Public Class Form1
             Invoke(Sub()
                        End_loading("malvendor")
                    End Sub)
-            If loadingg = True Then
-                loadingg = False
+            If isloading = True Then
+                isloading = False
                 Try
                     Invoke(Sub()
                                Form1.splash.mainprog.Value = 100
@@ -317,17 +317,17 @@ Partial Public Class Form1
                 PictureBox4.Image = My.Resources.appbar_cloud_download
                 Timer3.Start()
             ElseIf kind = "maindb" Then
-                mdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/viruslist.db"), Application.StartupPath & "\viruslist2.db")
+                mdownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/viruslist.db"), Application.StartupPath & "\viruslist2.db")
             ElseIf kind = "daily" Then
-                ddownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/dailylist.db"), Application.StartupPath & "\dailylist2.db")
+                ddownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/dailylist.db"), Application.StartupPath & "\dailylist2.db")
             ElseIf kind = "heurdb" Then
-                hdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/heurlist.db"), Application.StartupPath & "\heurlist2.db")
+                hdownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/heurlist.db"), Application.StartupPath & "\heurlist2.db")
             ElseIf kind = "whitedb" Then
-                wdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/whitelist.db"), Application.StartupPath & "\whitelist2.db")
+                wdownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/whitelist.db"), Application.StartupPath & "\whitelist2.db")
             ElseIf kind = "regdb" Then
-                regdownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/reglist.db"), Application.StartupPath & "\reglist2.db")
+                regdownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/reglist.db"), Application.StartupPath & "\reglist2.db")
             ElseIf kind = "vendordb" Then
-                vendordownlaod.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/malvendor.db"), Application.StartupPath & "\malvendor2.db")
+                vendordownload.DownloadFileAsync(New Uri(My.Settings.updateurl & "db/malvendor.db"), Application.StartupPath & "\malvendor2.db")
             End If
         Catch ex As Exception
         End Try
@@ -335,7 +335,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Ends the loading state when no download is pending (otherwise Timer3 ends it). prepproc, which
-    ''' starts the file guard, runs on the first end only; Timer3_Tick clears the same loadingg flag.
+    ''' starts the file guard, runs on the first end only; Timer3_Tick clears the same isloading flag.
     ''' </summary>
     Private Sub End_loading(ByVal kind As String)
         Try
@@ -343,8 +343,8 @@ Partial Public Class Form1
                 Button9.Enabled = True
                 PictureBox4.Image = My.Resources.appbar_cloud
                 Label44.Text = uptodate
-                If loadingg = True Then
-                    loadingg = False
+                If isloading = True Then
+                    isloading = False
                     prepproc()
                 End If
             End If
@@ -397,7 +397,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ddownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ddownlaod.DownloadFileCompleted
+    Private Sub ddownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ddownload.DownloadFileCompleted
         If canceled = 0 Then
             Try
                 If e.Error Is Nothing Then
@@ -414,7 +414,7 @@ Partial Public Class Form1
         canceled = 0
     End Sub
 
-    Private Sub mdownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles mdownlaod.DownloadFileCompleted
+    Private Sub mdownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles mdownload.DownloadFileCompleted
         If canceled = 0 Then
             Try
                 If e.Error Is Nothing Then
@@ -431,7 +431,7 @@ Partial Public Class Form1
         canceled = 0
     End Sub
 
-    Private Sub hdownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles hdownlaod.DownloadFileCompleted
+    Private Sub hdownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles hdownload.DownloadFileCompleted
         If canceled = 0 Then
             Try
                 If e.Error Is Nothing Then
@@ -449,7 +449,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub vendordownlaod_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles vendordownlaod.DownloadFileCompleted
+    Private Sub vendordownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles vendordownload.DownloadFileCompleted
         If canceled = 0 Then
             Try
                 If e.Error Is Nothing Then
