@@ -36,13 +36,13 @@ Partial Public Class Form1
     Private Sub behaviorthread()
         While 1
             If My.Settings.fileguard = True Or My.Settings.behaviorg = True Then
-                Dim me_live As Process()
+                Dim allprocesses As Process()
                 Dim currentprocess As Process
-                me_live = Process.GetProcesses()
+                allprocesses = Process.GetProcesses()
                 ' Any exception from here on, such as a process whose MainModule cannot be read,
                 ' does not end the thread. Execution carries on at the next statement.
                 On Error Resume Next
-                For Each currentprocess In me_live
+                For Each currentprocess In allprocesses
                     ' A process whose MainModule cannot be read leaves modulename empty and is
                     ' passed over, rather than resuming into the checks below.
                     Dim modulename As String = Nothing

@@ -6,7 +6,7 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public xx As String = ""
+    Public autoquarfile As String = ""
 
 
     ''' <summary>

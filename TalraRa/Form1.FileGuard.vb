@@ -20,14 +20,14 @@ Partial Public Class Form1
 
                     For Each item In rtpfs
 
-leerer:
+waitalert:
 
                         ' Processing pauses while an alert is pending. Every detection below sets
                         ' rtpalert first, so the next file waits in two-second steps until the
                         ' flag is cleared.
                         If rtpalert = True Then
                             Thread.Sleep(2000)
-                            GoTo leerer
+                            GoTo waitalert
                         End If
 
                         ' Items are collected here and removed from rtpfs only after the loop,
@@ -40,7 +40,7 @@ leerer:
                         Dim exists As Boolean
                         exists = False
 
-                        Dim htmap As Integer = 0
+                        Dim inwhitefolder As Integer = 0
 
                         Dim ext1 As String = System.IO.Path.GetExtension(item).ToLower
 
@@ -55,11 +55,11 @@ leerer:
                                     ' ends in a separator. "C:\foo" becomes "C:\foo\", so it
                                     ' covers "C:\foo\a.exe" but not "C:\foobar.exe".
                                     If key.Length <> 3 Then key = key & IO.Path.DirectorySeparatorChar
-                                    If item.StartsWith(key) Then htmap = 1
+                                    If item.StartsWith(key) Then inwhitefolder = 1
                                 End If
                             Next
 
-                            If htmap = 1 Then Continue For
+                            If inwhitefolder = 1 Then Continue For
 
                             ' Quarantine copies (.infected) and the quarantine log (.txt) are
                             ' skipped here, so the scanner does not pick up its own output.
@@ -198,7 +198,7 @@ leerer:
                             ' hex, matching the X2 format.
                             If whitelist.Contains(Str.ToString).Equals(True) Then
                                 byt = ""
-                                GoTo swm
+                                GoTo nextitem
                             End If
                             If md5s.Contains(Str.ToString).Equals(True) Then
                                 ' In game mode the chosen action still runs but no alert is shown.
@@ -223,7 +223,7 @@ leerer:
                                 End If
 
                                 byt = ""
-                                GoTo swm
+                                GoTo nextitem
                             End If
 
 
@@ -272,7 +272,7 @@ leerer:
                                 byt = ""
                             Else
                                 If byt = "" Then
-                                    GoTo swm
+                                    GoTo nextitem
                                 End If
                                 ' Files containing this byte sequence anywhere skip the heuristic
                                 ' pattern scan entirely; the earlier hash and certificate checks
@@ -385,7 +385,7 @@ leerer:
                             End If
 
 
-swm:
+nextitem:
                         End If
                     Next
 
@@ -461,8 +461,8 @@ swm:
                     Dim repor As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "\quarantine\quarantinedata.txt", True)
                     repor.WriteLine(virinfo)
                     repor.Close()
-                    ' xx holds the quarantine path of the most recent capture.
-                    xx = quar
+                    ' autoquarfile holds the quarantine path of the most recent capture.
+                    autoquarfile = quar
                     IO.File.Delete(virus)
                 End If
             Catch ex As Exception
@@ -493,7 +493,7 @@ swm:
                     Dim repor As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "\quarantine\quarantinedata.txt", True)
                     repor.WriteLine(virinfo)
                     repor.Close()
-                    xx = quar
+                    autoquarfile = quar
                     IO.File.Copy(virus, quar)
                     IO.File.Delete(virus)
                 End If

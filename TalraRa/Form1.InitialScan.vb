@@ -248,31 +248,31 @@ Partial Public Class Form1
         ' Any runtime error resumes at the next statement, so an unreadable process or file never
         ' stops the scan. That includes processes whose MainModule cannot be read.
         On Error Resume Next
-        Dim brain As New List(Of String)
-        Dim kill As New List(Of String)
+        Dim procpaths As New List(Of String)
+        Dim scannedpaths As New List(Of String)
         Dim lw As New List(Of String)
         Dim proc() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcesses()
         For Each proces As System.Diagnostics.Process In proc
             On Error Resume Next
 
-            If Not proces.MainModule.FileName = Nothing Then brain.Add(proces.MainModule.FileName)
+            If Not proces.MainModule.FileName = Nothing Then procpaths.Add(proces.MainModule.FileName)
         Next
-        For Each processp In brain
+        For Each processp In procpaths
             Threading.Thread.Sleep(500)
             ' Scanning pauses while an alert is pending. This method only ever sets rtpalert to
             ' True, so the loop resumes only when something else sets it back to False.
             While rtpalert = True
                 Threading.Thread.Sleep(2000)
             End While
-            Dim exenot As Boolean = False
+            Dim bytecheck As Boolean = False
 
             Dim ext As String = Path.GetExtension(processp).ToLower()
-            ' kill de-duplicates the list, so a program running as several processes is scanned
-            ' once. Paths already in the local allow-list are never rescanned.
-            If localwhitelist.Contains(processp) Or kill.Contains(processp) Then
+            ' scannedpaths de-duplicates the list, so a program running as several processes is
+            ' scanned once. Paths already in the local allow-list are never rescanned.
+            If localwhitelist.Contains(processp) Or scannedpaths.Contains(processp) Then
                 Continue For
             End If
-            kill.Add(processp)
+            scannedpaths.Add(processp)
             rtpfile = processp
             ' Every scanned path starts in lw and is removed on a detection, reported or not (game
             ' mode), or when it cannot be hashed. Paths
@@ -285,38 +285,38 @@ Partial Public Class Form1
             Dim fileSize As String = info.Length 'This is in bytes 
             ' With a limit chosen, only files under it get their bytes read for heuristics, and
             ' larger files are skipped entirely. For example, "5MB" means under 5 * 1024 * 1024 =
-            ' 5,242,880 bytes. An fgsize value not listed here leaves exenot False, so the file is
+            ' 5,242,880 bytes. An fgsize value not listed here leaves bytecheck False, so the file is
             ' still hashed.
             If My.Settings.fgsizet = True Then
                 If My.Settings.fgsize = "5MB" Then
                     If (fileSize < 5 * 1024 * 1024) Then
-                        exenot = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
 
                 ElseIf My.Settings.fgsize = "10MB" Then
                     If (fileSize < 10 * 1024 * 1024) Then
-                        exenot = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
 
                 ElseIf My.Settings.fgsize = "25MB" Then
                     If (fileSize < 25 * 1024 * 1024) Then
-                        exenot = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.fgsize = "50MB" Then
                     If (fileSize < 50 * 1024 * 1024) Then
-                        exenot = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.fgsize = "100MB" Then
                     If (fileSize < 100 * 1024 * 1024) Then
-                        exenot = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
@@ -325,7 +325,7 @@ Partial Public Class Form1
                 ' Without a chosen limit, files of 25 MB or more are not skipped. They are still
                 ' hashed but get no byte heuristics.
                 If fileSize < 25 * 1024 * 1024 Then
-                    exenot = True
+                    bytecheck = True
                 End If
             End If
 
@@ -333,7 +333,7 @@ Partial Public Class Form1
             If Not File.Exists(processp) Then
                 Continue For
             End If
-            If exenot = True Then
+            If bytecheck = True Then
 
                 Dim info1 As New System.IO.FileInfo(processp)
                 Dim iSize As Long
@@ -345,8 +345,8 @@ Partial Public Class Form1
                 ' The whole file is read into memory. BitConverter produces "4D-5A-90-..." with
                 ' three characters per byte, so a 20 MB file becomes a string of about 60 million
                 ' characters.
-                Dim asd() As Byte = BReader.ReadBytes(iSize)
-                byt = BitConverter.ToString(asd)
+                Dim filebytes() As Byte = BReader.ReadBytes(iSize)
+                byt = BitConverter.ToString(filebytes)
                 BReader.Close()
                 FStream.Close()
                 If My.Settings.fgexe = True Then
@@ -354,7 +354,7 @@ Partial Public Class Form1
                     ' are skipped. With it off, they are still hashed but get no heuristics.
                     If Not byt.StartsWith("4D-5A") Then byt = "" : Continue For
                 Else
-                    If Not byt.StartsWith("4D-5A") Then exenot = False
+                    If Not byt.StartsWith("4D-5A") Then bytecheck = False
                 End If
 
 
@@ -423,7 +423,7 @@ Partial Public Class Form1
 
             Else
                 If My.Settings.fgheur = True Then
-                    If exenot Then
+                    If bytecheck Then
                         If System.IO.File.Exists(processp) Then
                             ' Each bytelist entry is "pattern,name". The pattern must use the same
                             ' dashed uppercase hex form as byt, and an entry with an empty name is
@@ -485,10 +485,10 @@ Partial Public Class Form1
         Next
         objWriter.Close()
         lw.Clear()
-        brain.Clear()
-        kill.Clear()
+        procpaths.Clear()
+        scannedpaths.Clear()
 
-        Invoke(New MethodInvoker(AddressOf noav))
+        Invoke(New MethodInvoker(AddressOf closeinitialscan))
         Invoke(New MethodInvoker(AddressOf postinitial))
 
 
@@ -499,7 +499,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The first-run scan is over: its window closes.
     ''' </summary>
-    Private Sub noav()
+    Private Sub closeinitialscan()
         initialscan.Close()
     End Sub
 

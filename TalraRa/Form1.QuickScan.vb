@@ -7,7 +7,7 @@ Partial Public Class Form1
     Private Sub regscan()
 
         ' UI changes must go through Invoke because this runs off the UI thread.
-        Me.Invoke(New MethodInvoker(AddressOf Flr))
+        Me.Invoke(New MethodInvoker(AddressOf setregstatus))
 
 
         ' Any failure, including a missing key for a value line, is skipped so one bad entry never
@@ -27,31 +27,31 @@ Partial Public Class Form1
                         ' Key whitelist entries use the full hive name plus path, e.g.
                         ' "HKEY_LOCAL_MACHINE\" & "Software\X" → "HKEY_LOCAL_MACHINE\Software\X".
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc))
+                            Me.Invoke(New MethodInvoker(AddressOf addregkey))
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
                     If My.Computer.Registry.Users.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_USERS\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc))
+                            Me.Invoke(New MethodInvoker(AddressOf addregkey))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
                     If My.Computer.Registry.CurrentUser.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc))
+                            Me.Invoke(New MethodInvoker(AddressOf addregkey))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
                     If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc))
+                            Me.Invoke(New MethodInvoker(AddressOf addregkey))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
                     If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2)) IsNot Nothing Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc))
+                            Me.Invoke(New MethodInvoker(AddressOf addregkey))
                         End If
                     End If
                 End If
@@ -61,31 +61,31 @@ Partial Public Class Form1
                     ' whitelist form appends "\" & valuename to the key path.
                     If My.Computer.Registry.LocalMachine.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" & line(2) & "\" & line(3)) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inv))
+                            Me.Invoke(New MethodInvoker(AddressOf addhklmvalue))
                         End If
                     End If
                 ElseIf line(1) = "hku" Then
                     If Not localwhitelist.Contains("HKEY_USERS\" & line(2) & "\" & line(3)) Then
                         If My.Computer.Registry.Users.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inu))
+                            Me.Invoke(New MethodInvoker(AddressOf addhkuvalue))
                         End If
                     End If
                 ElseIf line(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" & line(2) & "\" & line(3)) Then
                         If My.Computer.Registry.CurrentUser.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inr))
+                            Me.Invoke(New MethodInvoker(AddressOf addhkcuvalue))
                         End If
                     End If
                 ElseIf line(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" & line(2) & "\" & line(3)) Then
                         If My.Computer.Registry.ClassesRoot.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inc1))
+                            Me.Invoke(New MethodInvoker(AddressOf addhkcrvalue))
                         End If
                     End If
                 ElseIf line(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" & line(2) & "\" & line(3)) Then
                         If My.Computer.Registry.CurrentConfig.OpenSubKey(line(2))?.GetValue(line(3), Nothing) = line(4) Then
-                            Me.Invoke(New MethodInvoker(AddressOf Inreg))
+                            Me.Invoke(New MethodInvoker(AddressOf addhkccvalue))
                         End If
                     End If
                 End If
@@ -109,14 +109,14 @@ Partial Public Class Form1
     ''' <summary>
     ''' Status text of the scanner page during the registry pass.
     ''' </summary>
-    Private Sub Flr()
+    Private Sub setregstatus()
         viruss = Registryscan
     End Sub
 
     ''' <summary>
     ''' Lists the key of the current reglist entry as a "Registry.Key" row, "HKEY_...\path".
     ''' </summary>
-    Private Sub Inc()
+    Private Sub addregkey()
         Dim hive As String
         Select Case regline(1)
             Case "hkml" : hive = "HKEY_LOCAL_MACHINE"
@@ -129,26 +129,27 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Inv, Inu, Inr, Inc1 and Inreg list the value of the current reglist entry as a
-    ''' "Registry.Value" row, "HKEY_...\path|valuename|data", for HKLM, HKU, HKCU, HKCR and HKCC.
+    ''' addhklmvalue, addhkuvalue, addhkcuvalue, addhkcrvalue and addhkccvalue list the value of
+    ''' the current reglist entry as a "Registry.Value" row, "HKEY_...\path|valuename|data", for
+    ''' HKLM, HKU, HKCU, HKCR and HKCC.
     ''' </summary>
-    Private Sub Inv()
+    Private Sub addhklmvalue()
         regvaluerow("HKEY_LOCAL_MACHINE")
     End Sub
 
-    Private Sub Inu()
+    Private Sub addhkuvalue()
         regvaluerow("HKEY_USERS")
     End Sub
 
-    Private Sub Inr()
+    Private Sub addhkcuvalue()
         regvaluerow("HKEY_CURRENT_USER")
     End Sub
 
-    Private Sub Inc1()
+    Private Sub addhkcrvalue()
         regvaluerow("HKEY_CLASSES_ROOT")
     End Sub
 
-    Private Sub Inreg()
+    Private Sub addhkccvalue()
         regvaluerow("HKEY_CURRENT_CONFIG")
     End Sub
 
@@ -159,7 +160,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Sets the progress bar for the gathered files; Timer1 then moves it with scanned.
     ''' </summary>
-    Private Sub Prd()
+    Private Sub resetprogress()
         ProgressBar2.Style = ProgressBarStyle.Continuous
         ProgressBar2.Value = 0
         ProgressBar2.Maximum = scannerlist.Count
@@ -168,7 +169,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Scanner page before the scan thread starts: it can be cancelled, not yet paused.
     ''' </summary>
-    Private Sub Slp()
+    Private Sub scanstarting()
         Button10.Enabled = True
         Button14.Enabled = False
         Button14.Text = pause
@@ -177,7 +178,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Scanner page once the scan thread runs: pause works too.
     ''' </summary>
-    Private Sub Sld()
+    Private Sub scanstarted()
         Button14.Enabled = True
     End Sub
 
@@ -186,8 +187,8 @@ Partial Public Class Form1
     ''' to pause.
     ''' </summary>
     Private Sub resetcheck()
-        Slp()
-        Sld()
+        scanstarting()
+        scanstarted()
     End Sub
 
     Private Sub savelog()
@@ -396,9 +397,9 @@ Partial Public Class Form1
         scannerThread = New Thread(AddressOf scanner)
         ' A background thread does not keep the process alive after the form closes.
         scannerThread.IsBackground = True
-        Me.Invoke(New MethodInvoker(AddressOf Prd))
+        Me.Invoke(New MethodInvoker(AddressOf resetprogress))
 
-        Me.Invoke(New MethodInvoker(AddressOf Slp))
+        Me.Invoke(New MethodInvoker(AddressOf scanstarting))
 
         ' scanprior is compared against the English priority names ComboBox3 stores; a value
         ' matching none leaves the thread at default priority.
@@ -417,11 +418,11 @@ Partial Public Class Form1
         End If
 
 
-        ' The thread is started only after Prd and Slp have run on the UI thread.
+        ' The thread is started only after resetprogress and scanstarting have run on the UI thread.
         scannerThread.Start()
 
 
-        Me.Invoke(New MethodInvoker(AddressOf Sld))
+        Me.Invoke(New MethodInvoker(AddressOf scanstarted))
 
     End Sub
 

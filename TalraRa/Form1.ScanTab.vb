@@ -94,7 +94,7 @@ Partial Public Class Form1
                     ' The list is cleared above before this single path is added, so the scanner
                     ' thread sees only the clicked file. Keep that order.
                     scannerlist.Add(rscan)
-                    Prd()
+                    resetprogress()
                     scannerThread = New Thread(AddressOf scanner)
                     scannerThread.IsBackground = True
                     ' Both Invoke calls set the priority before the thread starts, and the second

@@ -101,8 +101,8 @@ Partial Public Class Form1
         scannerThread.IsBackground = True
         scanpry = My.Settings.scanpriort
         scanprylev = My.Settings.scanprior
-        Invoke(New MethodInvoker(AddressOf Prd))
-        Invoke(New MethodInvoker(AddressOf Slp))
+        Invoke(New MethodInvoker(AddressOf resetprogress))
+        Invoke(New MethodInvoker(AddressOf scanstarting))
         ' scanprylev must equal one of the five English names ComboBox3 stores to change the
         ' priority. Otherwise the thread keeps the default Normal priority.
         If scanpry = True Then
@@ -121,7 +121,7 @@ Partial Public Class Form1
         ' scannerList must be complete before this start, since scanner enumerates it from the
         ' first line.
         scannerThread.Start()
-        Invoke(New MethodInvoker(AddressOf Sld))
+        Invoke(New MethodInvoker(AddressOf scanstarted))
     End Sub
 
     ''' <summary>
@@ -154,8 +154,8 @@ Partial Public Class Form1
             scannerThread.IsBackground = True
             scanpry = My.Settings.scanpriort
             scanprylev = My.Settings.scanprior
-            Invoke(New MethodInvoker(AddressOf Prd))
-            Invoke(New MethodInvoker(AddressOf Slp))
+            Invoke(New MethodInvoker(AddressOf resetprogress))
+            Invoke(New MethodInvoker(AddressOf scanstarting))
             If scanpry = True Then
                 If scanprylev = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
@@ -170,7 +170,7 @@ Partial Public Class Form1
                 End If
             End If
             scannerThread.Start()
-            Invoke(New MethodInvoker(AddressOf Sld))
+            Invoke(New MethodInvoker(AddressOf scanstarted))
         Catch ex As Exception
             Return
         End Try
@@ -204,8 +204,8 @@ Partial Public Class Form1
             scannerThread.IsBackground = True
             scanpry = My.Settings.scanpriort
             scanprylev = My.Settings.scanprior
-            Invoke(New MethodInvoker(AddressOf Prd))
-            Invoke(New MethodInvoker(AddressOf Slp))
+            Invoke(New MethodInvoker(AddressOf resetprogress))
+            Invoke(New MethodInvoker(AddressOf scanstarting))
             If scanpry = True Then
                 If scanprylev = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
@@ -220,7 +220,7 @@ Partial Public Class Form1
                 End If
             End If
             scannerThread.Start()
-            Invoke(New MethodInvoker(AddressOf Sld))
+            Invoke(New MethodInvoker(AddressOf scanstarted))
         Catch ex As Exception
             Return
         End Try
@@ -247,10 +247,10 @@ Partial Public Class Form1
         For Each filepath As String In scannerlist
             Dim virusname As String
             viruss = filepath
-            Dim Processor As Boolean = False
+            Dim bytecheck As Boolean = False
             Dim infected As Boolean = False
             Dim certificate As Integer = 0
-            Dim blm As Integer = 0
+            Dim inwhitefolder As Integer = 0
             Dim virus As Boolean = False
             Dim extension As String = Path.GetExtension(filepath).ToLower
             ' scanned is a String used as a counter, converted to a number and back on each add.
@@ -268,11 +268,11 @@ Partial Public Class Form1
                         localentry = localentry & IO.Path.DirectorySeparatorChar
                     End If
                     If filepath.StartsWith(localentry) Then
-                        blm = 1
+                        inwhitefolder = 1
                     End If
                 End If
             Next
-            If blm = 1 Then
+            If inwhitefolder = 1 Then
                 Continue For
             End If
             ' Path.GetExtension returns ".infected" for names like a..infected, so files already
@@ -289,35 +289,35 @@ Partial Public Class Form1
             If My.Settings.scansizet = True Then
                 ' The limits are binary megabytes: 5MB is 5×1024×1024 = 5242880 bytes, and 10, 25,
                 ' 50 and 100 MB scale the same way. A file at or above the chosen limit is
-                ' skipped. An unrecognised scansize value leaves Processor False, and the file
+                ' skipped. An unrecognised scansize value leaves bytecheck False, and the file
                 ' goes on without a byte read.
                 If My.Settings.scansize = "5MB" Then
                     If fsize < 5242880 Then
-                        Processor = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "10MB" Then
                     If fsize < 10485760 Then
-                        Processor = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "25MB" Then
                     If fsize < 26214400 Then
-                        Processor = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "50MB" Then
                     If fsize < 52428800 Then
-                        Processor = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "100MB" Then
                     If fsize < 104857600 Then
-                        Processor = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
@@ -326,13 +326,13 @@ Partial Public Class Form1
                 ' With the size limit switched off, 26214400 (25 MB) still decides whether the
                 ' file is read into bytes. Larger files are not skipped; they are only hashed.
                 If fsize < 26214400 Then
-                    Processor = True
+                    bytecheck = True
                 End If
             End If
             If File.Exists(filepath) = False Then
                 Continue For
             End If
-            If Processor = True Then
+            If bytecheck = True Then
                 Dim bytelen As New FileInfo(filepath)
                 Dim numBytes As Long = bytelen.Length
                 Dim fsr As New FileStream(filepath, FileMode.Open, FileAccess.Read, FileShare.Read)
@@ -356,7 +356,7 @@ Partial Public Class Form1
                     ' With scanexe off, such a file is still hashed and signer-checked, but it
                     ' skips the byte-pattern stage.
                     If bytes.StartsWith("4D-5A") = False Then
-                        Processor = False
+                        bytecheck = False
                     End If
                 End If
             Else
@@ -423,7 +423,7 @@ Partial Public Class Form1
                     ' content. A file that contains it skips the whole byte-pattern stage, so only
                     ' the hash and signer results apply to it.
                     If bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") = False Then
-                        If Processor = True Then
+                        If bytecheck = True Then
                             If File.Exists(filepath) Then
                                 num = 0
                                 ' Each bytelist line is "pattern,name", with the pattern in the

@@ -318,10 +318,10 @@ Partial Public Class Form1
     Private Sub getfil()
         Try
             rslts = New List(Of String)
-            foo(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData))
+            listfiles(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData))
             scannerlist.AddRange(rslts.ToArray())
             rslts = New List(Of String)
-            foo(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData))
+            listfiles(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData))
             scannerlist.AddRange(rslts.ToArray())
         Catch ex As Exception
 

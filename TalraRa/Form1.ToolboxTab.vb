@@ -270,7 +270,7 @@ Partial Public Class Form1
     ''' One handler covers all three quarantine controls, whereas the other tiles use one handler
     ''' per control.
     ''' </summary>
-    Private Sub Label30_Click_PictureBox17_Click_Panel30_Click(sender As Object, e As EventArgs) Handles Panel30.Click, Label30.Click, PictureBox17.Click
+    Private Sub Panel30_Click(sender As Object, e As EventArgs) Handles Panel30.Click, Label30.Click, PictureBox17.Click
         quarantine.Show()
     End Sub
 

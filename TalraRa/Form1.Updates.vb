@@ -488,8 +488,8 @@ Partial Public Class Form1
         Try
             scannerThread = New System.Threading.Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            Invoke(New MethodInvoker(AddressOf Prd))
-            Invoke(New MethodInvoker(AddressOf Slp))
+            Invoke(New MethodInvoker(AddressOf resetprogress))
+            Invoke(New MethodInvoker(AddressOf scanstarting))
 
             If My.Settings.scanpriort = True Then
                 If My.Settings.scanprior = "Highest Priority" Then
@@ -505,7 +505,7 @@ Partial Public Class Form1
                 End If
             End If
             scannerThread.Start()
-            Invoke(New MethodInvoker(AddressOf Sld))
+            Invoke(New MethodInvoker(AddressOf scanstarted))
         Catch ex As Exception
 
         End Try

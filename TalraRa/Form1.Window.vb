@@ -59,7 +59,7 @@ Partial Public Class Form1
     ''' calls accumulate. A folder whose listing fails adds none of its files and is skipped. Its
     ''' siblings and parent still finish because each level catches its own errors.
     ''' </summary>
-    Private Sub foo(ByVal aDir As String)
+    Private Sub listfiles(ByVal aDir As String)
         Try
             Dim root As New DirectoryInfo(aDir)
             ' Both listings are read before any path is added, so a failure here leaves rslts
@@ -71,7 +71,7 @@ Partial Public Class Form1
             Next
 
             For Each nextD As DirectoryInfo In rDirs
-                foo(nextD.FullName)
+                listfiles(nextD.FullName)
             Next
         Catch ex As Exception
 

@@ -5,7 +5,7 @@ Public Class Updated
     ''' This counts Timer2 ticks of 1000 ms, so the form closes about twenty seconds after the slide
     ''' ends.
     ''' </summary>
-    Dim lol As String = 20
+    Dim countdown As Integer = 20
     Private drag As Boolean
     Private mousex As Integer
     Private mousey As Integer
@@ -168,9 +168,9 @@ Public Class Updated
     End Sub
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
-        lol -= 1
-        If lol = 0 Then
-            lol = 20
+        countdown -= 1
+        If countdown = 0 Then
+            countdown = 20
             Close()
         End If
     End Sub

@@ -73,8 +73,8 @@ Public Class askalert
             Form1.delab(Label1.Text, action)
         Catch ex As Exception
         End Try
-        ' xx is autoalert's check of an automatic quarantine; none follows this one.
-        Form1.xx = ""
+        ' autoquarfile is autoalert's check of an automatic quarantine; none follows this one.
+        Form1.autoquarfile = ""
         Try
             If quarantine.IsHandleCreated Then
                 quarantine.Button13.PerformClick()

@@ -12,7 +12,7 @@ Public Class autoalert
     ''' Seconds left before the alert closes itself. Timer2 ticks every 1000 ms, so it closes after
     ''' 20 ticks.
     ''' </summary>
-    Dim lol As String = 20
+    Dim countdown As Integer = 20
     Dim drag As Boolean
     Dim mousex As Integer
     Dim mousey As Integer
@@ -150,9 +150,9 @@ Public Class autoalert
         Try
 
 
-            If Form1.xx <> "" Then
+            If Form1.autoquarfile <> "" Then
 
-                If Not System.IO.File.Exists(Form1.xx) Then
+                If Not System.IO.File.Exists(Form1.autoquarfile) Then
                     Form1.rtpalert = False
 
                     stop_load = 1
@@ -161,7 +161,7 @@ Public Class autoalert
                 End If
 
                 Dim md5 As New MD5CryptoServiceProvider()
-                Dim stream As New FileStream(Form1.xx, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
+                Dim stream As New FileStream(Form1.autoquarfile, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
                 md5.ComputeHash(stream)
                 Dim bytes As Byte() = md5.Hash
                 Dim sb As New StringBuilder()
@@ -176,8 +176,8 @@ Public Class autoalert
                     Form1.rtpalert = False
 
                     stop_load = 1
-                    File.Delete(Form1.xx)
-                    Form1.xx = ""
+                    File.Delete(Form1.autoquarfile)
+                    Form1.autoquarfile = ""
                     Me.Close()
                     Exit Sub
                 End If
@@ -186,14 +186,14 @@ Public Class autoalert
                     Form1.rtpalert = False
 
                     stop_load = 1
-                    File.Delete(Form1.xx)
-                    Form1.xx = ""
+                    File.Delete(Form1.autoquarfile)
+                    Form1.autoquarfile = ""
                     Me.Close()
                     Exit Sub
                 End If
 
 
-                Form1.xx = ""
+                Form1.autoquarfile = ""
 
             End If
         Catch ex As Exception
@@ -250,9 +250,9 @@ Public Class autoalert
     End Sub
 
     Private Sub Timer2_Tick(sender As System.Object, e As System.EventArgs) Handles Timer2.Tick
-        lol -= 1
-        If lol = 0 Then
-            lol = 20
+        countdown -= 1
+        If countdown = 0 Then
+            countdown = 20
             Form1.rtpalert = False
             Me.Close()
         End If

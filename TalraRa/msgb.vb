@@ -8,7 +8,7 @@ Public Class msgb
     ''' <summary>
     ''' Seconds left before auto-close; Timer2 ticks every 1000 ms, so 20 ticks give twenty seconds.
     ''' </summary>
-    Dim lol As String = 20
+    Dim countdown As Integer = 20
 
 #Region "formmove"
     Dim drag As Boolean
@@ -51,10 +51,10 @@ Public Class msgb
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        lol = lol - 1
-        If lol = 0 Then
+        countdown = countdown - 1
+        If countdown = 0 Then
             ' Reset before closing so a reused instance counts twenty seconds again.
-            lol = 20
+            countdown = 20
             Me.Close()
         End If
     End Sub

@@ -2,9 +2,9 @@ Imports System.IO
 Public Class scancomplete
     ''' <summary>
     ''' y tracks the form's top edge and starts at the bottom of the working area, just out of view.
-    ''' lol counts the seconds left before auto-close.
+    ''' countdown counts the seconds left before auto-close.
     ''' </summary>
-    Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Height, lol As String = 20, drag As Boolean, mousex As Integer, mousey As Integer
+    Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Height, countdown As Integer = 20, drag As Boolean, mousex As Integer, mousey As Integer
     Private Sub FormMenu_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FormMenu.MouseDown
         drag = True
         mousex = Cursor.Position.X - Me.Left
@@ -121,10 +121,10 @@ Public Class scancomplete
         End If
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        lol = lol - 1
+        countdown = countdown - 1
         ' 20 ticks of 1000 ms give 20 seconds.
-        If lol = 0 Then
-            lol = 20
+        If countdown = 0 Then
+            countdown = 20
             Me.Close()
         End If
     End Sub
