@@ -9,20 +9,16 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The work the behaviour guard hands to the UI thread through Invoke.
-    ''' </summary>
-    Delegate Sub MessageReceivedDelegate()
 
     ''' <summary>
-    ''' Path of the unknown program the behaviour guard has just ended, for startupalert2.
+    ''' Path of the unknown program the behaviour guard has just ended, for showsuspalert.
     ''' </summary>
     Private susppath As String
 
     ''' <summary>
     ''' Shows the unknown-program alert for the program in susppath. Runs on the UI thread.
     ''' </summary>
-    Private Sub startupalert2()
+    Private Sub showsuspalert()
         Dim alert As New suspalert
         alert.Label1.Text = susppath
         alert.Show()
@@ -136,10 +132,10 @@ Partial Public Class Form1
                                                                 ' marshalled to the UI thread and finish before the
                                                                 ' path is recorded and the alert form is shown.
                                                                 susppath = currentprocess.MainModule.FileName
-                                                                Me.Invoke(New MessageReceivedDelegate(AddressOf currentprocess.Kill))
-                                                                Me.Invoke(New MessageReceivedDelegate(AddressOf currentprocess.Close))
+                                                                Me.Invoke(New MethodInvoker(AddressOf currentprocess.Kill))
+                                                                Me.Invoke(New MethodInvoker(AddressOf currentprocess.Close))
                                                                 behdb.Add(susppath)
-                                                                Me.Invoke(New MessageReceivedDelegate(AddressOf startupalert2))
+                                                                Me.Invoke(New MethodInvoker(AddressOf showsuspalert))
                                                             Else
                                                                 behdb.Add(currentprocess.MainModule.FileName)
                                                             End If
@@ -227,12 +223,12 @@ Partial Public Class Form1
                                                     ' in this order.
                                                     alert.key = key
                                                     alert.valuename = key.GetValueNames().GetValue(i)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.untick))
 
 
                                                 Else
@@ -249,12 +245,12 @@ Partial Public Class Form1
 
                                                 alert.key = key
                                                 alert.valuename = key.GetValueNames().GetValue(i)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.untick))
 
 
                                             End If
@@ -311,12 +307,12 @@ Partial Public Class Form1
 
                                                     alert.key = key2
                                                     alert.valuename = key2.GetValueNames().GetValue(i)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -326,12 +322,12 @@ Partial Public Class Form1
 
                                                 alert.key = key2
                                                 alert.valuename = key2.GetValueNames().GetValue(i)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                             End If
                                         End If
                                     End If
@@ -385,12 +381,12 @@ Partial Public Class Form1
 
                                                     alert.key = key3
                                                     alert.valuename = key3.GetValueNames().GetValue(i)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -401,12 +397,12 @@ Partial Public Class Form1
 
                                                 alert.key = key3
                                                 alert.valuename = key3.GetValueNames().GetValue(i)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                             End If
 
 
@@ -462,12 +458,12 @@ Partial Public Class Form1
 
                                                     alert.key = key4
                                                     alert.valuename = key4.GetValueNames().GetValue(i)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.description))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.description))
                                                     behdb.Add(value)
-                                                    Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                    Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                                 Else
                                                     behdb.Add(value)
                                                 End If
@@ -478,12 +474,12 @@ Partial Public Class Form1
 
                                                 alert.key = key4
                                                 alert.valuename = key4.GetValueNames().GetValue(i)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.pathname))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.Show))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.value))
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.invalidreg))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.pathname))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.Show))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.value))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.invalidreg))
                                                 behdb.Add(value)
-                                                Me.Invoke(New MessageReceivedDelegate(AddressOf alert.untick))
+                                                Me.Invoke(New MethodInvoker(AddressOf alert.untick))
                                             End If
                                         End If
                                     End If

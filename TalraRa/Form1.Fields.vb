@@ -10,15 +10,14 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Numeric and Boolean initializers are converted here, so this field holds "0" and customsca
-    ''' holds "False".
+    ''' Numeric initializers are converted here, so this field holds "0".
     ''' </summary>
     Private sigdetect1 As String = 0
     Private loadcomplete As Integer = 0
     Private canceled As Integer = 0
     Public partial1 As String = "Protection is partially disabled"
     Private properform As String = 0
-    Private customsca As String = False
+    Private skipregscan As Boolean = False
     Private vendorupdatec As Boolean = True
     Private silent As String = "1"
 

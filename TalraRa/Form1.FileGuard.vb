@@ -37,8 +37,8 @@ waitalert:
                         rtpfile = item
 
 
-                        Dim exists As Boolean
-                        exists = False
+                        Dim bytecheck As Boolean
+                        bytecheck = False
 
                         Dim inwhitefolder As Integer = 0
 
@@ -78,13 +78,13 @@ waitalert:
 
                             ' The limits are binary megabytes, for example 5MB = 5 × 1024 × 1024 =
                             ' 5242880 bytes. An fgsize value outside the five listed ones leaves
-                            ' exists False, so the file gets only the extension filter and the
+                            ' bytecheck False, so the file gets only the extension filter and the
                             ' hash check.
                             If My.Settings.fgsizet = True Then
                                 If My.Settings.fgsize = "5MB" Then
 
                                     If sz < 5242880 Then
-                                        exists = True
+                                        bytecheck = True
 
                                     Else
                                         Continue For
@@ -94,7 +94,7 @@ waitalert:
                                 ElseIf My.Settings.fgsize = "10MB" Then
 
                                     If sz < 10485760 Then
-                                        exists = True
+                                        bytecheck = True
 
                                     Else
                                         Continue For
@@ -104,7 +104,7 @@ waitalert:
                                 ElseIf My.Settings.fgsize = "25MB" Then
 
                                     If sz < 26214400 Then
-                                        exists = True
+                                        bytecheck = True
 
                                     Else
                                         Continue For
@@ -114,7 +114,7 @@ waitalert:
                                 ElseIf My.Settings.fgsize = "50MB" Then
 
                                     If sz < 52428800 Then
-                                        exists = True
+                                        bytecheck = True
 
                                     Else
                                         Continue For
@@ -124,7 +124,7 @@ waitalert:
                                 ElseIf My.Settings.fgsize = "100MB" Then
 
                                     If sz < 104857600 Then
-                                        exists = True
+                                        bytecheck = True
 
                                     Else
                                         Continue For
@@ -135,16 +135,16 @@ waitalert:
 
                             Else
                                 ' Without a chosen limit, 25 MB (26214400 bytes) applies, and
-                                ' larger files fall through with exists False rather than being
+                                ' larger files fall through with bytecheck False rather than being
                                 ' skipped.
                                 If sz < 26214400 Then
-                                    exists = True
+                                    bytecheck = True
 
                                 End If
                             End If
 
 
-                            If exists = True Then
+                            If bytecheck = True Then
 
                                 If Not System.IO.File.Exists(item) Then Continue For
                                 Dim f As New System.IO.FileInfo(item)
@@ -170,7 +170,7 @@ waitalert:
                                         Continue For
                                     End If
                                 Else
-                                    If Not byt.StartsWith("4D-5A") Then exists = False
+                                    If Not byt.StartsWith("4D-5A") Then bytecheck = False
 
 
                                 End If
@@ -227,7 +227,7 @@ waitalert:
                             End If
 
 
-                            If exists = True Then
+                            If bytecheck = True Then
                                 If checkfile(item) = True Then
                                     If Not System.IO.File.Exists(item) Then Continue For
                                     Dim oCert As System.Security.Cryptography.X509Certificates.X509Certificate = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromSignedFile(item)
@@ -282,7 +282,7 @@ waitalert:
                                     If sigdetect1 = 0 Then
 
                                         If My.Settings.fgheur Then
-                                            If exists = True Then
+                                            If bytecheck = True Then
 
 
                                                 Dim heur As Integer = 0

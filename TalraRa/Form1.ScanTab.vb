@@ -17,7 +17,7 @@ Partial Public Class Form1
                 ' While a scan runs, the request file is left on disk. A later tick picks it up
                 ' once isscanning is False, so requests wait rather than being dropped.
                 If Not isscanning = True Then
-                    customsca = True
+                    skipregscan = True
                     ' rightclickfol takes the folder from the rscan field.
                     rscan = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfol.txt").ToString
                     ' The file is deleted right after it is read, so each request starts only one
@@ -73,7 +73,7 @@ Partial Public Class Form1
             End If
             If File.Exists(appData & "\telvevik\antivirus\rightclickscanfil.txt") = True Then
                 If Not isscanning = True Then
-                    customsca = True
+                    skipregscan = True
                     Dim rscan As String = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfil.txt").ToString
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfil.txt")
                     viruss = loadingscan
@@ -317,7 +317,7 @@ Partial Public Class Form1
                     Panel7.BackColor = Color.Transparent
                     scannertab.BringToFront()
                 Else
-                    customsca = True
+                    skipregscan = True
                     viruss = loadingscan
                     ListView1.Items.Clear()
                     scanned = "0"
@@ -391,7 +391,7 @@ Partial Public Class Form1
                     ' Nothing is reset if the dialog is cancelled. Counters and the view change
                     ' only after OK.
                     If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                        customsca = True
+                        skipregscan = True
                         viruss = loadingscan
                         ListView1.Items.Clear()
                         scanned = "0"

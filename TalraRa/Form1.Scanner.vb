@@ -237,19 +237,19 @@ Partial Public Class Form1
         ' does not end the run. When the failure is inside an If condition, VB continues with the
         ' first statement inside that If.
         On Error Resume Next
-        ' customsca set to True skips regscan for this run only. It is reset so the next run calls
-        ' regscan again.
-        If customsca <> True Then
+        ' skipregscan set to True skips regscan for this run only. It is reset so the next run
+        ' calls regscan again.
+        If skipregscan <> True Then
             regscan()
         Else
-            customsca = False
+            skipregscan = False
         End If
         For Each filepath As String In scannerlist
             Dim virusname As String
             viruss = filepath
             Dim bytecheck As Boolean = False
             Dim infected As Boolean = False
-            Dim certificate As Integer = 0
+            Dim signermatch As Integer = 0
             Dim inwhitefolder As Integer = 0
             Dim virus As Boolean = False
             Dim extension As String = Path.GetExtension(filepath).ToLower
@@ -396,28 +396,27 @@ Partial Public Class Form1
                     Dim array() As String = s.Split(New Char() {"|"c})
                     Dim ca As X509Certificate = X509Certificate.CreateFromSignedFile(filepath)
                     Dim certt As X509Certificate2 = New X509Certificate2(ca)
-                    Dim ctrue As String
-                    ctrue = certt.SubjectName.Name
-                    If ctrue.Contains(array(0)) Then
-                        certificate = 1
+                    Dim subject As String = certt.SubjectName.Name
+                    If subject.Contains(array(0)) Then
+                        signermatch = 1
                         virusname = array(1)
                         Exit For
                     End If
                 Next
             End If
             ' The md5s lookup runs only when no malvendor line matched.
-            If certificate = 0 Then
+            If signermatch = 0 Then
                 If md5s.Contains(strBuilder.ToString) Then
                     infected = True
                 End If
             End If
             ' A signer match is only listed. infected stays False, so such a file is never cleaned
             ' or quarantined.
-            If certificate = 1 Then
+            If signermatch = 1 Then
                 addrow(filepath, virusname)
             End If
             Dim num As String
-            If certificate = 0 Then
+            If signermatch = 0 Then
                 If My.Settings.scanheur = True Then
                     ' This fixed hyphenated byte sequence is searched for in the dumped file
                     ' content. A file that contains it skips the whole byte-pattern stage, so only

@@ -450,8 +450,8 @@ Partial Public Class Form1
             Label58.ForeColor = Color.FromArgb(28, 147, 64)
             ' Every open form gets the status icon. The assignment after the loop also sets this
             ' form's own Icon directly.
-            For Each Firstform As Form In Application.OpenForms
-                Firstform.Icon = My.Resources.Xgreen
+            For Each frm As Form In Application.OpenForms
+                frm.Icon = My.Resources.Xgreen
             Next
             Icon = My.Resources.Xgreen
             ' Transparent quarantine panels are left untouched; only panels that are already
@@ -487,8 +487,8 @@ Partial Public Class Form1
             Panel39.BackColor = Color.FromArgb(226, 63, 63)
             Label35.ForeColor = Color.FromArgb(226, 63, 63)
             Label58.ForeColor = Color.FromArgb(226, 63, 63)
-            For Each Firstform As Form In Application.OpenForms
-                Firstform.Icon = My.Resources.Xred
+            For Each frm As Form In Application.OpenForms
+                frm.Icon = My.Resources.Xred
             Next
             Icon = My.Resources.Xred
             If quarantine.Panel18.BackColor = Color.Transparent Then
@@ -517,8 +517,8 @@ Partial Public Class Form1
             Panel39.BackColor = Color.FromArgb(230, 130, 0)
             Label58.ForeColor = Color.FromArgb(230, 130, 0)
             Label35.ForeColor = Color.FromArgb(230, 130, 0)
-            For Each Firstform As Form In Application.OpenForms
-                Firstform.Icon = My.Resources.Xorange
+            For Each frm As Form In Application.OpenForms
+                frm.Icon = My.Resources.Xorange
             Next
             Icon = My.Resources.Xorange
             If quarantine.Panel18.BackColor = Color.Transparent Then

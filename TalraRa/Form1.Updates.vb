@@ -158,8 +158,8 @@ Partial Public Class Form1
 
         End Try
         Try
-            Dim vendorurl As WebClient = New WebClient()
-            vendordb = vendorurl.DownloadString(My.Settings.updateurl & "db/vendornumber.txt")
+            Dim vendorclient As WebClient = New WebClient()
+            vendordb = vendorclient.DownloadString(My.Settings.updateurl & "db/vendornumber.txt")
             If My.Settings.malvendor = vendordb Then
                 check5 = True
             Else
