@@ -110,8 +110,8 @@ Public Class Sysinfo
         Dim fsr As New IO.StreamReader((Application.StartupPath + "\language\") + My.Settings.lang + ".lng")
         Dim file_contents As String = fsr.ReadToEnd
         fsr.Close()
-        Dim read_form As String
-        Dim read_control As String
+        Dim properform As String
+        Dim placement As String
         ' One Try wraps the whole loop, so a malformed line ends parsing of the rest of the file.
         ' Examples are a placement line with no "=" or a non-numeric coordinate.
         Try
@@ -124,27 +124,27 @@ Public Class Sysinfo
                 If line.Length = 0 Then
                     Continue For
                 End If
-                If read_form <> 1 Then
+                If properform <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower.Contains(Me.Name.ToLower) = True Then
-                            read_form = 1
+                            properform = 1
                         Else
-                            read_form = 0
+                            properform = 0
                         End If
                     Else
-                        read_form = 0
+                        properform = 0
                     End If
                 End If
-                If read_control <> 1 Then
+                If placement <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                            read_control = 1
-                            read_form = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            read_control = 0
+                            placement = 0
                         End If
                     Else
-                        read_control = 0
+                        placement = 0
                     End If
                 End If
                 ' After this and the next block, a header containing the form name starts text
@@ -152,22 +152,22 @@ Public Class Sysinfo
                 ' any other header ends both modes.
                 If line.Contains("[") Then
                     If line.ToLower.Contains(Me.Name.ToLower) = True Then
-                        read_form = 1
+                        properform = 1
                     Else
-                        read_form = 0
+                        properform = 0
                     End If
                 End If
                 If line.Contains("[") Then
                     If line.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                        read_control = 1
+                        placement = 1
                         ' The placement header also contains the form name, so text mode has to be
                         ' switched off again here.
-                        read_form = 0
+                        properform = 0
                     Else
-                        read_control = 0
+                        placement = 0
                     End If
                 End If
-                If read_control = 1 Then
+                If placement = 1 Then
                     If line.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
                         Dim line_splitted As String() = line.Split(CType("=", Char))
                         Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
@@ -179,7 +179,7 @@ Public Class Sysinfo
                         End If
                     End If
                 End If
-                If read_form = 1 Then
+                If properform = 1 Then
                     Dim line_splitted As String() = line.Split(CType("=", Char))
                     Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
                     If control_name.Count = 1 Then

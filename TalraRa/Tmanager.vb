@@ -87,8 +87,8 @@ Public Class Tmanager
         Dim reader As New IO.StreamReader(Application.StartupPath + "\language\" + My.Settings.lang + ".lng")
         Dim text As String = reader.ReadToEnd
         reader.Close()
-        Dim found As String
-        Dim donotread As String
+        Dim placement As String
+        Dim properform As String
         Try
             ' Split gets only the first character of vbNewLine. Each piece keeps a leading line
             ' feed, which Trim removes.
@@ -96,31 +96,31 @@ Public Class Tmanager
                 txt = txt.Trim.Replace("\n", vbNewLine)
                 If txt.Length = 0 Then
                 Else
-                    If donotread = 1 Then
+                    If properform = 1 Then
                     Else
                         If txt.Contains("[") Then
                             If txt.ToLower.Contains(Me.Name.ToLower) Then
-                                donotread = 1
+                                properform = 1
                             Else
-                                donotread = 0
+                                properform = 0
                             End If
                         Else
-                            donotread = 0
+                            properform = 0
                         End If
                     End If
 
 
-                    If found = 1 Then
+                    If placement = 1 Then
                     Else
                         If txt.Contains("[") Then
                             If txt.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                                found = 1
-                                donotread = 0
+                                placement = 1
+                                properform = 0
                             Else
-                                found = 0
+                                placement = 0
                             End If
                         Else
-                            found = 0
+                            placement = 0
                         End If
                     End If
 
@@ -128,24 +128,24 @@ Public Class Tmanager
                     ' switches on caption mode, which lasts until the next header.
                     If txt.Contains("[") Then
                         If txt.ToLower.Contains(Me.Name.ToLower) Then
-                            donotread = 1
+                            properform = 1
                         Else
-                            donotread = 0
+                            properform = 0
                         End If
                     End If
 
                     If txt.Contains("[") Then
                         If txt.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            found = 1
+                            placement = 1
                             ' The placement header also contains the form name, so caption mode
                             ' set just above is switched off again here.
-                            donotread = 0
+                            properform = 0
                         Else
-                            found = 0
+                            placement = 0
                         End If
                     End If
 
-                    If found = 1 Then
+                    If placement = 1 Then
                         ' Placement lines have the form "ControlName=x,y". The header itself is
                         ' skipped because it has no "=".
                         If Not txt.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
@@ -161,7 +161,7 @@ Public Class Tmanager
                     End If
 
 
-                    If donotread = 1 Then
+                    If properform = 1 Then
                         ' Only the text before the second "=" is used, so a caption containing "="
                         ' is cut short.
                         Dim parts As String() = txt.Split("=")

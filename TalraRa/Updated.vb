@@ -29,10 +29,10 @@ Public Class Updated
 
     Sub load_lng()
         Dim SR As New IO.StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
-        Dim Products As String
-        Dim First As String
-        Dim SNL As String
-        Products = SR.ReadToEnd()
+        Dim lng As String
+        Dim placement As String
+        Dim properform As String
+        lng = SR.ReadToEnd()
         SR.Close()
 
         ' Any exception, such as a line without "=" or a bad number, ends reading here. Lines
@@ -40,28 +40,28 @@ Public Class Updated
         Try
             ' A String passed to Split becomes its first Char, so lines split on CR only. The
             ' leftover LF is removed by Trim below.
-            Dim myarray() As String = Products.Split(vbCrLf)
+            Dim myarray() As String = lng.Split(vbCrLf)
             For Each element As String In myarray
                 element = element.Trim().Replace("\n", vbCrLf)
                 If element.Length = 0 Then
                 Else
                     ' language specific part                                  
-                    If (SNL = 1) Then
+                    If (properform = 1) Then
                     Else
 
                         If element.Contains("[") Then
                             If element.ToLower.Contains(Me.Name.ToLower) Then
-                                SNL = 1
+                                properform = 1
                             Else
-                                SNL = 0
+                                properform = 0
                             End If
                         Else
-                            SNL = 0
+                            properform = 0
                         End If
                     End If
 
                     ' placement specific part                                  
-                    If (First = 1) Then
+                    If (placement = 1) Then
                     Else
 
                         If element.Contains("[") Then
@@ -69,34 +69,34 @@ Public Class Updated
                             ' mode off again. Otherwise "name=x,y" lines would become control
                             ' text.
                             If element.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                                First = 1
-                                SNL = 0
+                                placement = 1
+                                properform = 0
                             Else
-                                First = 0
+                                placement = 0
                             End If
                         Else
-                            First = 0
+                            placement = 0
                         End If
                     End If
                     ' Headers are checked again here because the checks above are skipped once a
                     ' mode is on. A header must also end a section that is already active.
                     If element.Contains("[") Then
                         If element.ToLower.Contains(Me.Name.ToLower) Then
-                            SNL = 1
+                            properform = 1
                         Else
-                            SNL = 0
+                            properform = 0
                         End If
                     End If
                     If element.Contains("[") Then
                         If element.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            First = 1
-                            SNL = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            First = 0
+                            placement = 0
                         End If
                     End If
                     ' placement control                         
-                    If (First = 1) Then
+                    If (placement = 1) Then
                         If element.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
                         Else
                             ' Placement lines read "Control=x,y". Controls.Find also searches
@@ -113,7 +113,7 @@ Public Class Updated
 
                     End If
                     ' language control                                        
-                    If (SNL = 1) Then
+                    If (properform = 1) Then
                         Dim sPart() As String = element.Split("=")
                         Dim a As Control() = Nothing
                         a = Me.Controls.Find(sPart(0), True)

@@ -46,57 +46,57 @@ Public Class areyousure
         Dim sr As IO.StreamReader = New IO.StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
         Dim sContents As String = sr.ReadToEnd
         sr.Close()
-        Dim load, form_ As String
+        Dim placement, properform As String
         Try
             ' Each line is "Name=value" under a bracketed section header; a literal "\n" in a
             ' value becomes a line break.
             For Each line In sContents.Split(vbCr)
                 line = line.Trim.Replace("\n", vbCrLf)
                 If line.Length = 0 Then Continue For
-                If form_ <> 1 Then
+                If properform <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower.Contains(Me.Name.ToLower) Then
-                            form_ = 1
+                            properform = 1
                         Else
-                            form_ = 0
+                            properform = 0
                         End If
                     Else
-                        form_ = 0
+                        properform = 0
                     End If
                 End If
-                If load <> 1 Then
+                If placement <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            load = 1
-                            form_ = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            load = 0
+                            placement = 0
                         End If
                     Else
-                        load = 0
+                        placement = 0
                     End If
                 End If
                 If line.Contains("[") Then
                     If line.ToLower.Contains(Me.Name.ToLower) Then
-                        form_ = 1
+                        properform = 1
                     Else
-                        form_ = 0
+                        properform = 0
                     End If
                 End If
-                ' The placement header also contains the form name, so form_ is reset here; lines
-                ' in that section set positions, not texts.
+                ' The placement header also contains the form name, so properform is reset here;
+                ' lines in that section set positions, not texts.
                 If line.Contains("[") Then
                     If line.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                        load = 1
-                        form_ = 0
+                        placement = 1
+                        properform = 0
                     Else
-                        load = 0
+                        placement = 0
                     End If
                 End If
                 ' A placement line reads "Name=x,y"; for example "Button3=39,140" moves Button3 to
                 ' (39, 140). A line without "=" or "," throws, and the Catch skips the rest of the
                 ' file.
-                If load = 1 AndAlso line.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
+                If placement = 1 AndAlso line.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
                     Dim key = line.Split("=")
                     ' The search includes child controls, so Label5 is found inside FormMenu. A
                     ' name must match exactly one control.
@@ -106,7 +106,7 @@ Public Class areyousure
                         control(0).Location = New Point(pointsplit(0), pointsplit(1))
                     End If
                 End If
-                If form_ = 1 Then
+                If properform = 1 Then
                     Dim key = line.Split("=")
                     Dim control = Me.Controls.Find(key(0), True)
                     If control.Count = 1 Then

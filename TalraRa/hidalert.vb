@@ -108,7 +108,7 @@ Public Class hidalert
         Dim sr As New System.IO.StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
         Dim filestring As String = sr.ReadToEnd()
         sr.Close()
-        Dim lang_user, placement As String
+        Dim properform, placement As String
         Try
             ' The split runs on the first character of the pair only. Trim then strips the
             ' leftover line feed.
@@ -117,26 +117,26 @@ Public Class hidalert
                 Replace("\n", ControlChars.NewLine)
                 ' A nonzero length converts to True, so blank lines are skipped.
                 If line.Length() Then
-                    If lang_user <> 1 Then
+                    If properform <> 1 Then
                         If line.Contains("[") = True Then
                             If line.ToLower.Contains(Name.ToLower) = True Then
-                                lang_user = 1
+                                properform = 1
                             Else
-                                lang_user = 0
+                                properform = 0
                             End If
                         Else
-                            lang_user = 0
+                            properform = 0
                         End If
                     End If
 
                     If placement <> 1 Then
                         If line.Contains("[") = True Then
-                            ' The placement header also contains the form name, so lang_user has
+                            ' The placement header also contains the form name, so properform has
                             ' just been set to 1. Resetting it here keeps coordinate lines from
                             ' being applied as label text.
                             If line.ToLower = "[" & Name.ToLower & "_placement]" Then
                                 placement = 1
-                                lang_user = 0
+                                properform = 0
                             Else
                                 placement = 0
                             End If
@@ -148,16 +148,16 @@ Public Class hidalert
 
                     If line.Contains("[") = True Then
                         If line.ToLower.Contains(Name.ToLower) = True Then
-                            lang_user = 1
+                            properform = 1
                         Else
-                            lang_user = 0
+                            properform = 0
                         End If
                     End If
 
                     If line.Contains("[") = True Then
                         If line.ToLower = "[" & Name.ToLower & "_placement]" Then
                             placement = 1
-                            lang_user = 0
+                            properform = 0
                         Else
                             placement = 0
                         End If
@@ -174,7 +174,7 @@ Public Class hidalert
                         End If
                     End If
 
-                    If lang_user = 1 Then
+                    If properform = 1 Then
                         Dim split() As String = line.Split("=")
                         Dim find() As Control = Controls.Find(split(0), True)
                         If find.Count = 1 Then

@@ -64,64 +64,64 @@ Public Class msgb
         Dim reader As New StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
         Dim lng As String = reader.ReadToEnd()
         reader.Close()
-        Dim getit As String
-        Dim geting As String
+        Dim placement As String
+        Dim properform As String
         Try
             For Each item As String In lng.Split(vbCrLf)
                 item = item.Trim.Replace("\n", vbCrLf)
                 If item.Length = 0 Then Continue For
-                If geting <> 1 Then
+                If properform <> 1 Then
                     If item.Contains("[") = True Then
                         If item.ToLower.Contains(Me.Name.ToLower) = True Then
-                            geting = 1
+                            properform = 1
                         Else
-                            geting = 0
+                            properform = 0
                         End If
                     Else
-                        geting = 0
+                        properform = 0
                     End If
                 End If
-                If getit <> 1 Then
+                If placement <> 1 Then
                     If item.Contains("[") = True Then
                         ' Only the exact "[msgb_placement]" header selects positions, and it
                         ' switches text mode off.
                         If item.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            getit = 1
-                            geting = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            getit = 0
+                            placement = 0
                         End If
                     Else
-                        getit = 0
+                        placement = 0
                     End If
                 End If
 
                 If item.Contains("[") = True Then
                     If item.ToLower.Contains(Me.Name.ToLower) = True Then
-                        geting = 1
+                        properform = 1
                     Else
-                        geting = 0
+                        properform = 0
                     End If
                 End If
 
                 If item.Contains("[") = True Then
                     If item.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                        getit = 1
-                        geting = 0
+                        placement = 1
+                        properform = 0
                     Else
-                        getit = 0
+                        placement = 0
                     End If
                 End If
 
                 ' Placement lines read "Name=x,y"; the position is set only when exactly one
                 ' control, nested ones included, has that name.
-                If getit = 1 AndAlso item.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
+                If placement = 1 AndAlso item.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
                     Dim x() As String = item.Split("=")
                     Dim z() As Control = Me.Controls.Find(x(0), True)
                     Dim y() As String = x(1).Split(",")
                     If z.Count = 1 Then z(0).Location = New Point(y(0), y(1))
                 End If
-                If geting = 1 Then
+                If properform = 1 Then
                     Dim x() As String = item.Split("=")
                     Dim z() As Control = Me.Controls.Find(x(0), True)
                     If z.Count = 1 Then

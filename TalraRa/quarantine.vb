@@ -88,8 +88,8 @@ Public Class quarantine
         lng.Close()
 
 
-        Dim tab As String
-        Dim ruleoftab As String
+        Dim placement As String
+        Dim properform As String
 
         Try
             ' Split takes only the first character of vbNewLine here, so every line after the
@@ -104,27 +104,27 @@ Public Class quarantine
                     Continue For
                 End If
 
-                If ruleoftab <> 1 Then
+                If properform <> 1 Then
                     If line.Contains("[") Then
                         If (line.ToLower.Contains(Me.Name.ToLower)) = True Then
-                            ruleoftab = 1
+                            properform = 1
                         Else
-                            ruleoftab = 0
+                            properform = 0
                         End If
                     Else
-                        ruleoftab = 0
+                        properform = 0
                     End If
                 End If
-                If tab <> 1 Then
+                If placement <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                            tab = 1
-                            ruleoftab = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            tab = 0
+                            placement = 0
                         End If
                     Else
-                        tab = 0
+                        placement = 0
                     End If
                 End If
 
@@ -132,24 +132,24 @@ Public Class quarantine
                 ' "[" therefore ends the current section.
                 If line.Contains("[") Then
                     If (line.ToLower.Contains(Me.Name.ToLower)) = True Then
-                        ruleoftab = 1
+                        properform = 1
                     Else
-                        ruleoftab = 0
+                        properform = 0
                     End If
                 End If
 
                 ' This check runs after the caption check on purpose. The placement header also
                 ' contains the form name and would switch caption mode on, so it must clear
-                ' ruleoftab afterwards.
+                ' properform afterwards.
                 If line.Contains("[") Then
                     If line.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                        tab = 1
-                        ruleoftab = 0
+                        placement = 1
+                        properform = 0
                     Else
-                        tab = 0
+                        placement = 0
                     End If
                 End If
-                If tab = 1 Then
+                If placement = 1 Then
                     If line.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
 
                         ' Placement lines have the form Name=x,y, for example "Button3=306,184". A
@@ -164,7 +164,7 @@ Public Class quarantine
                     End If
                 End If
 
-                If ruleoftab = 1 Then
+                If properform = 1 Then
 
                     ' Only the text between the first and second "=" is used. For example,
                     ' "removed=a=b" gives the caption "a". A line without "=" throws, which

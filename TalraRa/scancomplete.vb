@@ -26,53 +26,53 @@ Public Class scancomplete
         Dim sr1 As New StreamReader(Application.StartupPath + "\language\" + My.Settings.lang + ".lng")
         Dim lng As String = sr1.ReadToEnd
         sr1.Close()
-        Dim med, noname As String
+        Dim properform, placement As String
         Try
             ' Split with vbCrLf splits on the CR only. Trim then strips the leftover LF.
             For Each linee In lng.Split(vbCrLf)
                 linee = linee.Trim.Replace("\n", vbCrLf)
                 If linee.Length = 0 Then Continue For
-                If Not med = 1 Then
+                If Not properform = 1 Then
                     If linee.Contains("[") Then
                         If linee.ToLower.Contains(Me.Name.ToLower) Then
-                            med = 1
+                            properform = 1
                         Else
-                            med = 0
+                            properform = 0
                         End If
                     Else
-                        med = 0
+                        properform = 0
                     End If
                 End If
-                If Not noname = 1 Then
+                If Not placement = 1 Then
                     If linee.Contains("[") Then
                         If linee.ToLower = "[" + Me.Name.ToLower() + "_placement]" Then
-                            noname = 1
-                            med = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            noname = 0
+                            placement = 0
                         End If
                     Else
-                        noname = 0
+                        placement = 0
                     End If
                 End If
                 If linee.Contains("[") Then
                     If linee.ToLower.Contains(Me.Name.ToLower) Then
-                        med = 1
+                        properform = 1
                     Else
-                        med = 0
+                        properform = 0
                     End If
                 End If
                 If linee.Contains("[") Then
                     If linee.ToLower = "[" + Me.Name.ToLower() + "_placement]" Then
-                        noname = 1
-                        ' The placement header also contains the form name and sets med above, so
-                        ' med is cleared here to keep coordinates from being read as text.
-                        med = 0
+                        placement = 1
+                        ' The placement header also contains the form name and sets properform above,
+                        ' so properform is cleared here to keep coordinates from being read as text.
+                        properform = 0
                     Else
-                        noname = 0
+                        placement = 0
                     End If
                 End If
-                If noname = 1 AndAlso Not linee.ToLower = "[" + Me.Name.ToLower() + "_placement]" Then
+                If placement = 1 AndAlso Not linee.ToLower = "[" + Me.Name.ToLower() + "_placement]" Then
                     Dim cris = linee.Split("=")
                     ' Find searches nested controls too, so Label5 inside FormMenu is found. A
                     ' name is applied only on exactly one match.
@@ -84,7 +84,7 @@ Public Class scancomplete
                         bul(0).Location = New Point(cris1(0), cris1(1))
                     End If
                 End If
-                If med = 1 Then
+                If properform = 1 Then
                     Dim smej = linee.Split("=")
                     Dim sent = Me.Controls.Find(smej(0), True)
                     If sent.Count = 1 Then

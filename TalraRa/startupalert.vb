@@ -50,45 +50,45 @@ Public Class startupalert
                 ' Splitting on CR leaves each LF at the line start, and Trim removes it. A literal
                 ' \n in the file becomes a real line break.
                 l = l.Trim.Replace("\n", vbNewLine)
-                Dim bs, bp As String
+                Dim properform, placement As String
                 If l.Length <> 0 Then
-                    If bs = 1 Then
+                    If properform = 1 Then
                     ElseIf l.Contains("[") Then
                         If l.ToLower.Contains(Me.Name.ToLower) Then
-                            bs = 1
+                            properform = 1
                         Else
-                            bs = 0
+                            properform = 0
                         End If
                     Else
-                        bs = 0
+                        properform = 0
                     End If
-                    If bp = 1 Then
+                    If placement = 1 Then
                     ElseIf l.Contains("[") Then
                         If l.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            bp = 1
-                            bs = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            bp = 0
+                            placement = 0
                         End If
                     Else
-                        bp = 0
+                        placement = 0
                     End If
                     If l.Contains("[") Then
                         If l.ToLower.Contains(Me.Name.ToLower) Then
-                            bs = 1
+                            properform = 1
                         Else
-                            bs = 0
+                            properform = 0
                         End If
                     End If
                     If l.Contains("[") Then
                         If l.ToLower = "[" & Me.Name.ToLower & "_placement]" Then
-                            bp = 1
-                            bs = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            bp = 0
+                            placement = 0
                         End If
                     End If
-                    If bp = 1 Then
+                    If placement = 1 Then
                         If l.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
                             ' Placement lines are "ControlName=x,y". A line without "=" or a comma
                             ' throws, and the Catch ends the whole loop, so no later lines are
@@ -101,7 +101,7 @@ Public Class startupalert
                             End If
                         End If
                     End If
-                    If bs = 1 Then
+                    If properform = 1 Then
                         ' Text lines are "ControlName=text". A Label5 entry also sets the window
                         ' title.
                         Dim ms() As String = l.Split(CChar("="))

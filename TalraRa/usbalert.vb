@@ -37,8 +37,8 @@ Public Class usbalert
         ' before it stay applied.
         Try
             Dim a As String
-            Dim whichform As String
-            Dim whereilookfor As String
+            Dim properform As String
+            Dim placement As String
             Dim splitted As String()
             Dim format As String()
             Dim foundcontrols() As Control
@@ -52,27 +52,27 @@ Public Class usbalert
             For Each a In lang.Split(Chr(13))
                 a = a.Trim().Replace("\n", vbNewLine)
                 If a.Length = 0 Then Continue For
-                If whichform <> 1 Then
+                If properform <> 1 Then
                     If a.Contains("[") Then
                         If a.ToLower.Contains(Me.Name.ToLower) Then
-                            whichform = 1
+                            properform = 1
                         Else
-                            whichform = 0
+                            properform = 0
                         End If
                     Else
-                        whichform = 0
+                        properform = 0
                     End If
                 End If
-                If whereilookfor <> 1 Then
+                If placement <> 1 Then
                     If a.Contains("[") Then
                         If a.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                            whereilookfor = 1
-                            whichform = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            whereilookfor = 0
+                            placement = 0
                         End If
                     Else
-                        whereilookfor = 0
+                        placement = 0
                     End If
                 End If
                 ' Any header line that names this form turns on text mode. The exact placement
@@ -80,21 +80,21 @@ Public Class usbalert
                 ' clear text mode again.
                 If a.Contains("[") Then
                     If a.ToLower.Contains(Me.Name.ToLower) Then
-                        whichform = 1
+                        properform = 1
                     Else
-                        whichform = 0
+                        properform = 0
                     End If
                 End If
                 If a.Contains("[") Then
                     If a.ToLower = "[" + Me.Name.ToLower + "_placement]" Then
-                        whereilookfor = 1
-                        whichform = 0
+                        placement = 1
+                        properform = 0
                     Else
-                        whereilookfor = 0
+                        placement = 0
                     End If
                 End If
                 ' Placement lines have the form Name=x,y and move the one control with that name.
-                If whereilookfor = 1 Then
+                If placement = 1 Then
                     If a.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
                         splitted = a.Split("=")
                         foundcontrols = Me.Controls.Find(splitted(0), True)
@@ -106,7 +106,7 @@ Public Class usbalert
                 End If
                 ' Text lines have the form Name=text. The key anotherscan holds the busy message,
                 ' and Label5 also sets the window title.
-                If whichform = 1 Then
+                If properform = 1 Then
                     splitted2 = a.Split("=")
                     foundcontrols2 = Me.Controls.Find(splitted2(0), True)
                     If foundcontrols2.Count = 1 Then

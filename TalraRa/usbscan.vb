@@ -59,7 +59,7 @@ Public Class usbscan
         Dim sR As New System.IO.StreamReader(Application.StartupPath & "\language\" & My.Settings.lang & ".lng")
         Dim data As String = sR.ReadToEnd()
         sR.Close()
-        Dim tag1, tag2, line As String
+        Dim placement, properform, line As String
         Dim tmp() As String
         Dim placementControls() As Control
         Dim tmp2() As String
@@ -71,47 +71,47 @@ Public Class usbscan
                 ' A literal \n in the language file becomes a line break.
                 line = line.Trim().Replace("\n", vbNewLine)
                 If line.Length = 0 Then Continue For
-                If tag2 <> 1 Then
+                If properform <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower.Contains(Name.ToLower) Then
-                            tag2 = 1
+                            properform = 1
                         Else
-                            tag2 = 0
+                            properform = 0
                         End If
                     Else
-                        tag2 = 0
+                        properform = 0
                     End If
                 End If
-                If tag1 <> 1 Then
+                If placement <> 1 Then
                     If line.Contains("[") Then
                         If line.ToLower = "[" & Name.ToLower & "_placement]" Then
-                            tag1 = 1
-                            tag2 = 0
+                            placement = 1
+                            properform = 0
                         Else
-                            tag1 = 0
+                            placement = 0
                         End If
                     Else
-                        tag1 = 0
+                        placement = 0
                     End If
                 End If
                 If line.Contains("[") Then
                     If line.ToLower.Contains(Name.ToLower) Then
-                        tag2 = 1
+                        properform = 1
                     Else
-                        tag2 = 0
+                        properform = 0
                     End If
                 End If
                 ' This check runs after the text check above, so a "[usbscan_placement]" header,
                 ' which also contains the form name, turns text mode back off.
                 If line.Contains("[") Then
                     If line.ToLower = "[" & Name.ToLower & "_placement]" Then
-                        tag1 = 1
-                        tag2 = 0
+                        placement = 1
+                        properform = 0
                     Else
-                        tag1 = 0
+                        placement = 0
                     End If
                 End If
-                If tag1 = 1 Then
+                If placement = 1 Then
                     If line.ToLower <> "[" & Name.ToLower & "_placement]" Then
                         tmp = line.Split("=")
                         placementControls = Controls.Find(tmp(0), True)
@@ -123,7 +123,7 @@ Public Class usbscan
                         End If
                     End If
                 End If
-                If tag2 = 1 Then
+                If properform = 1 Then
                     tmp = line.Split("=")
                     textControls = Controls.Find(tmp(0), True)
                     If textControls.Count = 1 Then
