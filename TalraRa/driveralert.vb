@@ -114,11 +114,11 @@ Public Class driveralert
         On Error Resume Next
         Dim ps As Process
 
-        Dim mdo As ProcessModule
+        Dim CurrentModule As ProcessModule
         For Each ps In Process.GetProcesses
-            For Each mdo In ps.Modules
-                If Not (mdo.FileName = "") Then
-                    If (mdo.FileName = Label1.Text) Then
+            For Each CurrentModule In ps.Modules
+                If Not (CurrentModule.FileName = "") Then
+                    If (CurrentModule.FileName = Label1.Text) Then
                         ZwTerminateProcess(ps.Handle, 0)
                         Exit For
                     End If
@@ -145,9 +145,9 @@ Public Class driveralert
                 System.IO.File.Copy(Label1.Text, movepath)
                 ' The log line is original path|quarantine path|reason, appended to
                 ' quarantinedata.txt.
-                Dim addtoserver = Label1.Text & "|" & movepath & "|" & "Behav:DriverInstall"
+                Dim qdata = Label1.Text & "|" & movepath & "|" & "Behav:DriverInstall"
                 Dim s As New StreamWriter(System.Windows.Forms.Application.StartupPath + "\quarantine\quarantinedata.txt", True)
-                s.WriteLine(addtoserver)
+                s.WriteLine(qdata)
                 s.Close()
                 System.IO.File.Delete(Label1.Text)
                 Me.Close()
@@ -291,21 +291,21 @@ Public Class driveralert
                         ' A line without "=" or without a comma throws here, and the catch skips
                         ' the rest of the file. A value after a second "=" is dropped.
                         Dim s() As String = line.Split("=")
-                        Dim FindCount = Me.Controls.Find(s(0), True)
+                        Dim matches = Me.Controls.Find(s(0), True)
                         Dim s1() As String = s(1).Split(",")
-                        If FindCount.Count = 1 Then
-                            FindCount(0).Location = New Point(s1(0), s1(1))
+                        If matches.Count = 1 Then
+                            matches(0).Location = New Point(s1(0), s1(1))
                         End If
                     End If
                 End If
 
                 If whereform = 1 Then
                     Dim s() As String = line.Split("=")
-                    Dim FindCount = Me.Controls.Find(s(0), True)
+                    Dim matches = Me.Controls.Find(s(0), True)
 
-                    If FindCount.Count = 1 Then
+                    If matches.Count = 1 Then
 
-                        FindCount(0).Text = s(1)
+                        matches(0).Text = s(1)
                     End If
                     ' Label5's translation also becomes the window title.
                     If (s(0) = "Label5") Then

@@ -313,17 +313,17 @@ Public Class hidalert
         Catch ex As Exception
 
         End Try
-        Dim newpath, inff As String
+        Dim newpath, qdata As String
         Try
             If IO.File.Exists(Label1.Text) Then
                 newpath = System.Windows.Forms.Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & "." & Date.Now.Day & "-" & DateAndTime.Month(System.DateTime.Now) & "-" & DateAndTime.Year(System.DateTime.Now) & "-" & DateAndTime.TimeOfDay.ToString("HH-mm-ss") & ".infected"
                 IO.File.Copy(Label1.Text, newpath)
                 ' Record format: original path|quarantine path|detection type, appended one line
                 ' per file.
-                inff = Label1.Text & "|" & newpath & "|Behav:HideProcess"
-                Dim secondreporter As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                secondreporter.WriteLine(inff)
-                secondreporter.Close()
+                qdata = Label1.Text & "|" & newpath & "|Behav:HideProcess"
+                Dim writer As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "\quarantine\quarantinedata.txt", True)
+                writer.WriteLine(qdata)
+                writer.Close()
                 ' The original is deleted only after the copy and the record are written. A
                 ' failure at any step falls through to deletef.
                 IO.File.Delete(Label1.Text)

@@ -30,11 +30,11 @@ Public Class quarantine
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim dirinfo As Integer
+        Dim filecount As Integer
         ' The quarantine folder must exist here, since nothing catches a failure. When it holds no
         ' files, quarantine.db is recreated empty.
-        dirinfo = Directory.GetFiles(Application.StartupPath + "\quarantine").Length
-        If dirinfo = 0 Then
+        filecount = Directory.GetFiles(Application.StartupPath + "\quarantine").Length
+        If filecount = 0 Then
             IO.File.Delete(Application.StartupPath + "\quarantine.db")
             IO.File.CreateText(Application.StartupPath + "\quarantine.db").Close()
         End If

@@ -214,22 +214,22 @@ Public Class startupalert
         Dim procProcess As Process
         Dim intCounter As Integer
         Dim procArray() As Process
-        Dim objFrames As ProcessModuleCollection
-        Dim frame As ProcessModule
+        Dim modules As ProcessModuleCollection
+        Dim CurrentModule As ProcessModule
         'Get the array of the processes running on the machine
         procArray = Process.GetProcesses
         intCounter = 0
 
         While intCounter < procArray.Length
-            'Get the process frame window
+            'Get the process modules
             procProcess = procArray(intCounter)
             'Get the process module collection from the targeted pid
-            objFrames = procProcess.Modules()
-            For Each frame In objFrames
-                If frame.FileName <> "" Then
+            modules = procProcess.Modules()
+            For Each CurrentModule In modules
+                If CurrentModule.FileName <> "" Then
                     ' Windows paths ignore case. Any process with this file loaded as a module
                     ' is terminated, not just one whose main program is the file.
-                    If frame.FileName.ToLower = Label1.Text.ToLower Then
+                    If CurrentModule.FileName.ToLower = Label1.Text.ToLower Then
                         ' The process is ended so the file is no longer locked when it is copied
                         ' and deleted.
                         ZwTerminateProcess(procProcess.Handle, 0)
@@ -275,12 +275,12 @@ Public Class startupalert
                 ' The name is the file name, then day-month-year, then a 24-hour HH-mm-ss time,
                 ' then ".infected". If the same file is quarantined again at a matching name,
                 ' File.Copy throws and deletef deletes the file without keeping a copy.
-                Dim Currentpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
-                System.IO.File.Copy(Label1.Text, Currentpath)
+                Dim qpath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(Label1.Text) & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("HH-mm-ss") & ".infected"
+                System.IO.File.Copy(Label1.Text, qpath)
                 ' Each record is "original|quarantine copy|reason", appended one per line.
-                Dim lostdata As String = Label1.Text & "|" & Currentpath & "|Behav:StartupAdd"
+                Dim qdata As String = Label1.Text & "|" & qpath & "|Behav:StartupAdd"
                 Dim mystreamwriter As New System.IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                mystreamwriter.WriteLine(lostdata)
+                mystreamwriter.WriteLine(qdata)
                 mystreamwriter.Close()
                 ' The delete runs only after the copy and the record are written. If it fails,
                 ' deletef retries and closes the form.

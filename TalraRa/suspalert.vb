@@ -384,7 +384,7 @@ Public Class suspalert
                     Form1.startupalertb = False : founded = 1 : Me.Close() : Exit Sub
                 End Try
                 Dim bytFile As Byte()
-                Dim hkey As String
+                Dim bytesHex As String
                 Try
                     Dim fl1 As New IO.FileInfo(Label1.Text)
                     Dim Info1 As Long = fl1.Length
@@ -393,13 +393,13 @@ Public Class suspalert
                     ' Reads the whole file into memory. CInt throws on files over 2 GB, which also
                     ' ends in the Catch below.
                     bytFile = brdr1.ReadBytes(CInt(Info1))
-                    hkey = BitConverter.ToString(bytFile)
+                    bytesHex = BitConverter.ToString(bytFile)
                     brdr1.Close()
                     ' BitConverter.ToString writes bytes as hyphen-joined hex pairs, so the first
                     ' five characters are the first two bytes; "4D-5A" is the "MZ" header of
                     ' Windows executables. Files shorter than two bytes make Substring throw, and
                     ' the Catch closes the form without an alert.
-                    If Not hkey.Substring(0, 5) = "4D-5A" Then
+                    If Not bytesHex.Substring(0, 5) = "4D-5A" Then
                         Form1.startupalertb = False
                         Me.Close()
                         Exit Sub

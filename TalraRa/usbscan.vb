@@ -329,7 +329,7 @@ Public Class usbscan
         On Error Resume Next
         For Each line As String In filestoscan
             viruss = line
-            Dim isntinwhitelist As Boolean = False
+            Dim bytecheck As Boolean = False
             Dim extension_ = Path.GetExtension(line).ToLower
             ' Every file is counted before any skip check, so scanned ends equal to
             ' filestoscan.Count and the progress bar reaches its maximum.
@@ -345,38 +345,38 @@ Public Class usbscan
                 Dim Info = New System.IO.FileInfo(line)
                 Dim size1 As Long = Info.Length
                 Dim size2 As String = size1.ToString()
-                ' If scansizet is on but scansize holds any other text, isntinwhitelist stays
+                ' If scansizet is on but scansize holds any other text, bytecheck stays
                 ' False and the file is counted but never hashed.
                 If My.Settings.scansizet = True Then
                     If My.Settings.scansize = "5MB" Then
                         ' size2 is a string, so the comparison converts it back to a number. The
                         ' limits are binary megabytes: 5 * 1024 * 1024 = 5242880.
                         If size2 < 5242880 Then
-                            isntinwhitelist = True
+                            bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "10MB" Then
                         If size2 < 10485760 Then
-                            isntinwhitelist = True
+                            bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "25MB" Then
                         If size2 < 26214400 Then
-                            isntinwhitelist = True
+                            bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "50MB" Then
                         If size2 < 52428800 Then
-                            isntinwhitelist = True
+                            bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "100MB" Then
                         If size2 < 104857600 Then
-                            isntinwhitelist = True
+                            bytecheck = True
                         Else
                             Continue For
                         End If
@@ -385,14 +385,14 @@ Public Class usbscan
                     ' With the size limit turned off in settings, files still stop at 25 MB
                     ' (26214400 bytes).
                     If size2 < 26214400 Then
-                        isntinwhitelist = True
+                        bytecheck = True
                     Else
                         Continue For
                     End If
                 End If
 
                 If File.Exists(line) Then
-                    If isntinwhitelist = True Then
+                    If bytecheck = True Then
 
 
                         Dim hasher = New MD5CryptoServiceProvider
@@ -464,18 +464,18 @@ Public Class usbscan
         End Try
         ' Files with the same name from different folders map to the same quarantine path, and the
         ' copy overwrites the earlier one.
-        Dim quarantine As String = Application.StartupPath & "\quarantine\" & getfilenameonly(target) & ".infected"
+        Dim quarantinepath As String = Application.StartupPath & "\quarantine\" & getfilenameonly(target) & ".infected"
         Try
             If System.IO.File.Exists(target) = True Then
                 ' Copy comes before Delete, so when Delete fails the quarantined copy already
                 ' exists and the move is also scheduled for the next reboot.
-                System.IO.File.Copy(target, quarantine, True)
+                System.IO.File.Copy(target, quarantinepath, True)
                 System.IO.File.Delete(target)
             End If
         Catch ex As Exception
             ' MOVEFILE_DELAY_UNTIL_REBOOT makes Windows perform the move at the next restart
             ' instead of now; &H1 (MOVEFILE_REPLACE_EXISTING) replaces a copy made above.
-            MoveFileEx(target, quarantine, MOVEFILE_DELAY_UNTIL_REBOOT Or &H1)
+            MoveFileEx(target, quarantinepath, MOVEFILE_DELAY_UNTIL_REBOOT Or &H1)
         End Try
 
     End Sub
