@@ -23,13 +23,12 @@ Partial Public Class Form1
                     ' here.
                     SaveFromResources(Application.StartupPath & "\heurlist3.db", My.Resources.heurlist)
                     Dim tempFile As String = Application.StartupPath & "\heurlist3.db"
-                    Dim list As String
                     Using reader As StreamReader = New StreamReader(tempFile)
                         ' Cleared first so restored lines replace any partial content instead of
                         ' being appended to it.
                         bytelist.Clear()
-                        While (InlineAssignHelper(list, reader.ReadLine())) IsNot Nothing
-                            bytelist.Add(list)
+                        While Not reader.EndOfStream
+                            bytelist.Add(reader.ReadLine())
                         End While
                     End Using
                     ' The Using block has already closed the reader, so the temporary file can be
@@ -46,11 +45,10 @@ Partial Public Class Form1
             Try
                 SaveFromResources(Application.StartupPath & "\heurlist3.db", My.Resources.heurlist)
                 Dim tempFile As String = Application.StartupPath & "\heurlist3.db"
-                Dim list As String
                 Using reader As StreamReader = New StreamReader(tempFile)
                     bytelist.Clear()
-                    While (InlineAssignHelper(list, reader.ReadLine())) IsNot Nothing
-                        bytelist.Add(list)
+                    While Not reader.EndOfStream
+                        bytelist.Add(reader.ReadLine())
                     End While
                 End Using
                 File.Delete(Application.StartupPath & "\heurlist3.db")

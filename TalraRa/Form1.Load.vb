@@ -7,15 +7,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' VB has no assignment expression, so this stores the value and returns it, letting a While
-    ''' condition read a line and test it in one step.
-    ''' </summary>
-    Public Shared Function InlineAssignHelper(Of T)(ByRef target As T, ByVal value As T) As T
-        target = value
-        Return value
-    End Function
-
-    ''' <summary>
     ''' With type1 "load" this also takes the language handoff, loads the language and paints the
     ''' protection status; any other value only refreshes the controls from My.Settings.
     ''' </summary>
@@ -616,11 +607,9 @@ Partial Public Class Form1
                 ' The list is cleared only after the reader has opened, so a missing or unreadable
                 ' file leaves the previous whitelist as it was.
                 localwhitelist.Clear()
-                Dim line As String = Nothing
-                ' ReadLine returns Nothing only at end of file, so blank lines are still added, as
-                ' empty strings.
-                While (InlineAssignHelper(line, reader.ReadLine())) IsNot Nothing
-                    localwhitelist.Add(line)
+                ' Blank lines are still added, as empty strings.
+                While Not reader.EndOfStream
+                    localwhitelist.Add(reader.ReadLine())
                 End While
             End Using
         Catch ex As Exception

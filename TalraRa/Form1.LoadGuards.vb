@@ -8,16 +8,13 @@ Partial Public Class Form1
         Try
             Dim dbpath As String = Application.StartupPath & "\viruslist.db"
             Using sr As New StreamReader(dbpath)
-                Dim line As String
                 ' Clear runs only after the file has opened. A missing or locked viruslist.db
                 ' leaves md5s as it was, and the error is not reported. The other lists below
                 ' follow the same pattern.
                 md5s.Clear()
-                ' ReadLine returns Nothing at end of file. Every line is stored as it stands,
-                ' including blank lines and duplicates.
-                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
-                    Dim currentline As String = line
-                    md5s.Add(currentline)
+                ' Every line is stored as it stands, including blank lines and duplicates.
+                While Not sr.EndOfStream
+                    md5s.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -28,10 +25,8 @@ Partial Public Class Form1
         Try 'load update db(daily)
             Dim ddbpath As String = Application.StartupPath & "\dailylist.db"
             Using sr As New StreamReader(ddbpath)
-                Dim line As String
-                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
-                    Dim currentline As String = line
-                    md5s.Add(currentline)
+                While Not sr.EndOfStream
+                    md5s.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -39,11 +34,9 @@ Partial Public Class Form1
         Try
             Dim whitepath As String = Application.StartupPath & "\whitelist.db"
             Using sr As New StreamReader(whitepath)
-                Dim line As String
                 whitelist.Clear()
-                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
-                    Dim currentline As String = line
-                    whitelist.Add(currentline)
+                While Not sr.EndOfStream
+                    whitelist.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -51,11 +44,9 @@ Partial Public Class Form1
         Try
             Dim bytepath As String = Application.StartupPath & "\heurlist.db"
             Using sr As New StreamReader(bytepath)
-                Dim line As String
                 bytelist.Clear()
-                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
-                    Dim currentline As String = line
-                    bytelist.Add(currentline)
+                While Not sr.EndOfStream
+                    bytelist.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -63,11 +54,9 @@ Partial Public Class Form1
         Try
             Dim vendorpath As String = Application.StartupPath & "\malvendor.db"
             Using sr As New StreamReader(vendorpath)
-                Dim line As String
                 malvendor.Clear()
-                While ((InlineAssignHelper(line, sr.ReadLine())) IsNot Nothing)
-                    Dim currentline As String = line
-                    malvendor.Add(currentline)
+                While Not sr.EndOfStream
+                    malvendor.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception

@@ -44,14 +44,6 @@ Public Class usbscan
         drag = False
     End Sub
 
-    ''' <summary>
-    ''' Allows assigning inside a While condition, which VB does not allow directly.
-    ''' </summary>
-    Public Shared Function InlineAssignHelper(Of T)(ByRef target As T, ByVal value As T) As T
-        target = value
-        Return value
-    End Function
-
     Private Function getfilenameonly(ByVal fullpath As String) As String
         Return System.IO.Path.GetFileName(fullpath)
     End Function
@@ -208,23 +200,21 @@ Public Class usbscan
             ' Both signature lists are appended to one list. A list that fails to load is skipped
             ' and the scan goes on with what did load.
             scans.Clear()
-            Dim line As String
             Dim filepath As String = Application.StartupPath & "\viruslist.db"
             Using sr As New StreamReader(filepath)
-                While (InlineAssignHelper(line, sr.ReadLine) IsNot Nothing)
-                    scans.Add(line)
+                While Not sr.EndOfStream
+                    scans.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
 
         End Try
-        Dim line1 As String
         Try
 
             Dim filepath As String = Application.StartupPath & "\dailylist.db"
             Using sr As New StreamReader(filepath)
-                While (InlineAssignHelper(line1, sr.ReadLine) IsNot Nothing)
-                    scans.Add(line1)
+                While Not sr.EndOfStream
+                    scans.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -261,23 +251,21 @@ Public Class usbscan
         Invoke(Sub() path = Label1.Text)
         Try
             scans.Clear()
-            Dim line As String
             Dim filepath As String = Application.StartupPath & "\viruslist.db"
             Using sr As New StreamReader(filepath)
-                While (InlineAssignHelper(line, sr.ReadLine) IsNot Nothing)
-                    scans.Add(line)
+                While Not sr.EndOfStream
+                    scans.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
 
         End Try
-        Dim line1 As String
         Try
 
             Dim filepath As String = Application.StartupPath & "\dailylist.db"
             Using sr As New StreamReader(filepath)
-                While (InlineAssignHelper(line1, sr.ReadLine) IsNot Nothing)
-                    scans.Add(line1)
+                While Not sr.EndOfStream
+                    scans.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
