@@ -621,31 +621,31 @@ Partial Public Class Form1
             ' equals the "enable" string.
             If My.Settings.fileguard = False Then
                 Button8.Text = Disabled
-                Button8.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel34.BackColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                Button8.FlatAppearance.BorderColor = Color.FromArgb(226, 63, 63)
+                Panel34.BackColor = Color.FromArgb(226, 63, 63)
 
             End If
 
 
             If My.Settings.behaviorg = False Then
                 Button7.Text = Disabled
-                Button7.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel35.BackColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                Button7.FlatAppearance.BorderColor = Color.FromArgb(226, 63, 63)
+                Panel35.BackColor = Color.FromArgb(226, 63, 63)
 
             End If
 
 
             If My.Settings.webguard = False Then
                 Button22.Text = Disabled
-                Button22.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel31.BackColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                Button22.FlatAppearance.BorderColor = Color.FromArgb(226, 63, 63)
+                Panel31.BackColor = Color.FromArgb(226, 63, 63)
 
             End If
 
             If My.Settings.usbguard = False Then
                 Button3.Text = Disabled
-                Button3.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel36.BackColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                Button3.FlatAppearance.BorderColor = Color.FromArgb(226, 63, 63)
+                Panel36.BackColor = Color.FromArgb(226, 63, 63)
 
             End If
             ' Overall status uses the file, behaviour and USB guards only, so the web guard's
@@ -678,44 +678,44 @@ Partial Public Class Form1
             If Button8.Text = enable And Button7.Text = enable And Button3.Text = enable Then
                 PictureBox9.Image = My.Resources.appbar_check
 
-                PictureBox9.BackColor = System.Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
+                PictureBox9.BackColor = Color.FromArgb(28, 147, 64)
                 Label10.Text = secure
-                Label10.ForeColor = Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
-                Panel32.BackColor = Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
-                Panel39.BackColor = Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
-                Label35.ForeColor = Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
-                Label58.ForeColor = Drawing.Color.FromArgb(CType(CType(28, Byte), Integer), CType(CType(147, Byte), Integer), CType(CType(64, Byte), Integer))
+                Label10.ForeColor = Color.FromArgb(28, 147, 64)
+                Panel32.BackColor = Color.FromArgb(28, 147, 64)
+                Panel39.BackColor = Color.FromArgb(28, 147, 64)
+                Label35.ForeColor = Color.FromArgb(28, 147, 64)
+                Label58.ForeColor = Color.FromArgb(28, 147, 64)
                 ' Transparent quarantine panels stay transparent. Only coloured ones take the
                 ' shade matching the current status.
                 If quarantine.Panel18.BackColor <> Color.Transparent Then
-                    quarantine.Panel18.BackColor = Drawing.Color.FromArgb(CType(CType(34, Byte), Integer), CType(CType(194, Byte), Integer), CType(CType(84, Byte), Integer))
+                    quarantine.Panel18.BackColor = Color.FromArgb(34, 194, 84)
                 End If
                 If quarantine.Panel3.BackColor <> Color.Transparent Then
-                    quarantine.Panel3.BackColor = Drawing.Color.FromArgb(CType(CType(34, Byte), Integer), CType(CType(194, Byte), Integer), CType(CType(84, Byte), Integer))
+                    quarantine.Panel3.BackColor = Color.FromArgb(34, 194, 84)
                 End If
                 If quarantine.Panel4.BackColor <> Color.Transparent Then
-                    quarantine.Panel4.BackColor = Drawing.Color.FromArgb(CType(CType(34, Byte), Integer), CType(CType(194, Byte), Integer), CType(CType(84, Byte), Integer))
+                    quarantine.Panel4.BackColor = Color.FromArgb(34, 194, 84)
 
                 End If
                 NotifyIcon1.Icon = My.Resources.Xgreen
 
             ElseIf Button8.Text = Disabled And Button7.Text = Disabled And Button3.Text = Disabled Then
                 PictureBox9.Image = My.Resources.appbar_close
-                PictureBox9.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                PictureBox9.BackColor = Color.FromArgb(226, 63, 63)
                 Label10.Text = unsecure
-                Label10.ForeColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel32.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Panel39.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Label35.ForeColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
-                Label58.ForeColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                Label10.ForeColor = Color.FromArgb(226, 63, 63)
+                Panel32.BackColor = Color.FromArgb(226, 63, 63)
+                Panel39.BackColor = Color.FromArgb(226, 63, 63)
+                Label35.ForeColor = Color.FromArgb(226, 63, 63)
+                Label58.ForeColor = Color.FromArgb(226, 63, 63)
                 If Not quarantine.Panel18.BackColor = Color.Transparent Then
-                    quarantine.Panel18.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                    quarantine.Panel18.BackColor = Color.FromArgb(226, 63, 63)
                 End If
                 If quarantine.Panel3.BackColor <> Color.Transparent Then
-                    quarantine.Panel3.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                    quarantine.Panel3.BackColor = Color.FromArgb(226, 63, 63)
                 End If
                 If quarantine.Panel4.BackColor <> Color.Transparent Then
-                    quarantine.Panel4.BackColor = Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(63, Byte), Integer))
+                    quarantine.Panel4.BackColor = Color.FromArgb(226, 63, 63)
 
                 End If
 
@@ -723,21 +723,21 @@ Partial Public Class Form1
                 NotifyIcon1.Icon = My.Resources.Xred
             Else
                 PictureBox9.Image = My.Resources.appbar_close
-                PictureBox9.BackColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
+                PictureBox9.BackColor = Color.FromArgb(230, 130, 0)
                 Label10.Text = partial1
-                Label10.ForeColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
-                Panel32.BackColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
-                Panel39.BackColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
-                Label58.ForeColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
-                Label35.ForeColor = Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(0, Byte), Integer))
+                Label10.ForeColor = Color.FromArgb(230, 130, 0)
+                Panel32.BackColor = Color.FromArgb(230, 130, 0)
+                Panel39.BackColor = Color.FromArgb(230, 130, 0)
+                Label58.ForeColor = Color.FromArgb(230, 130, 0)
+                Label35.ForeColor = Color.FromArgb(230, 130, 0)
                 If Not quarantine.Panel18.BackColor = Color.Transparent Then
-                    quarantine.Panel18.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(174, Byte), Integer), CType(CType(0, Byte), Integer))
+                    quarantine.Panel18.BackColor = Color.FromArgb(255, 174, 0)
                 End If
                 If quarantine.Panel3.BackColor <> Color.Transparent Then
-                    quarantine.Panel3.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(174, Byte), Integer), CType(CType(0, Byte), Integer))
+                    quarantine.Panel3.BackColor = Color.FromArgb(255, 174, 0)
                 End If
                 If quarantine.Panel4.BackColor <> Color.Transparent Then
-                    quarantine.Panel4.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(174, Byte), Integer), CType(CType(0, Byte), Integer))
+                    quarantine.Panel4.BackColor = Color.FromArgb(255, 174, 0)
 
                 End If
                 NotifyIcon1.Icon = My.Resources.Xorange

@@ -19,7 +19,7 @@ Partial Public Class Form1
                 If Not isscanning = True Then
                     skipregscan = True
                     ' rightclickfol takes the folder from the rscan field.
-                    rscan = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfol.txt").ToString
+                    rscan = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfol.txt")
                     ' The file is deleted right after it is read, so each request starts only one
                     ' scan. If it were kept, every 100 ms tick would start the scan again.
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfol.txt")
@@ -31,7 +31,7 @@ Partial Public Class Form1
                     threats.Text = "0"
                     timesec.Text = "00:00:00"
                     scannerlist.Clear()
-                    ProgressBar2.Value = "0"
+                    ProgressBar2.Value = 0
                     PictureBox3.Image = My.Resources.appbar_magnify_browse
                     watch.Reset()
                     watch.Start()
@@ -74,7 +74,7 @@ Partial Public Class Form1
             If File.Exists(appData & "\telvevik\antivirus\rightclickscanfil.txt") = True Then
                 If Not isscanning = True Then
                     skipregscan = True
-                    Dim rscan As String = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfil.txt").ToString
+                    Dim rightclickfile As String = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfil.txt")
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfil.txt")
                     viruss = loadingscan
                     scanned = "0"
@@ -84,7 +84,7 @@ Partial Public Class Form1
                     threats.Text = "0"
                     timesec.Text = "00:00:00"
                     scannerlist.Clear()
-                    ProgressBar2.Value = "0"
+                    ProgressBar2.Value = 0
                     PictureBox3.Image = My.Resources.appbar_magnify_browse
                     watch.Reset()
                     watch.Start()
@@ -93,7 +93,7 @@ Partial Public Class Form1
                     showscanner = True
                     ' The list is cleared above before this single path is added, so the scanner
                     ' thread sees only the clicked file. Keep that order.
-                    scannerlist.Add(rscan)
+                    scannerlist.Add(rightclickfile)
                     resetprogress()
                     scannerThread = New Thread(AddressOf scanner)
                     scannerThread.IsBackground = True
@@ -185,7 +185,7 @@ Partial Public Class Form1
                     threats.Text = "0"
                     timesec.Text = "00:00:00"
                     scannerlist.Clear()
-                    ProgressBar2.Value = "0"
+                    ProgressBar2.Value = 0
                     getmemory()
                     watch.Reset()
                     watch.Start()
@@ -257,7 +257,7 @@ Partial Public Class Form1
                     threats.Text = "0"
                     timesec.Text = "00:00:00"
                     scannerlist.Clear()
-                    ProgressBar2.Value = "0"
+                    ProgressBar2.Value = 0
                     getmemory()
                     watch.Reset()
                     watch.Start()
@@ -326,7 +326,7 @@ Partial Public Class Form1
                     threats.Text = "0"
                     timesec.Text = "00:00:00"
                     scannerlist.Clear()
-                    ProgressBar2.Value = "0"
+                    ProgressBar2.Value = 0
                     PictureBox3.Image = My.Resources.appbar_magnify_browse
                     watch.Reset()
                     watch.Start()
@@ -400,7 +400,7 @@ Partial Public Class Form1
                         threats.Text = "0"
                         timesec.Text = "00:00:00"
                         scannerlist.Clear()
-                        ProgressBar2.Value = "0"
+                        ProgressBar2.Value = 0
                         PictureBox3.Image = My.Resources.appbar_magnify_browse
                         watch.Reset()
                         watch.Start()

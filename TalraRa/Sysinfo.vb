@@ -169,9 +169,9 @@ Public Class Sysinfo
                 End If
                 If placement = 1 Then
                     If line.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
-                        Dim line_splitted As String() = line.Split(CType("=", Char))
+                        Dim line_splitted As String() = line.Split("="c)
                         Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
-                        Dim point_array As String() = line_splitted(1).Split(CType(",", Char))
+                        Dim point_array As String() = line_splitted(1).Split(","c)
                         ' Find searches nested controls, and a value is applied only when exactly
                         ' one control matches.
                         If control_name.Count = 1 Then
@@ -180,7 +180,7 @@ Public Class Sysinfo
                     End If
                 End If
                 If properform = 1 Then
-                    Dim line_splitted As String() = line.Split(CType("=", Char))
+                    Dim line_splitted As String() = line.Split("="c)
                     Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
                     If control_name.Count = 1 Then
                         control_name(0).Text = line_splitted(1)
