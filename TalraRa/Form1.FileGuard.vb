@@ -74,7 +74,7 @@ waitalert:
 
                             Dim fl As New IO.FileInfo(item)
 
-                            Dim sz As String = fl.Length.ToString
+                            Dim sz As Long = fl.Length
 
                             ' The limits are binary megabytes, for example 5MB = 5 × 1024 × 1024 =
                             ' 5242880 bytes. An fgsize value outside the five listed ones leaves

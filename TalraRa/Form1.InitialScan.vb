@@ -280,9 +280,7 @@ Partial Public Class Form1
             ' allow-listed at the end too.
             lw.Add(processp)
             Dim info As New System.IO.FileInfo(processp)
-            ' This holds the byte count as a String, and the comparisons below convert it back to
-            ' a number.
-            Dim fileSize As String = info.Length 'This is in bytes 
+            Dim fileSize As Long = info.Length 'This is in bytes 
             ' With a limit chosen, only files under it get their bytes read for heuristics, and
             ' larger files are skipped entirely. For example, "5MB" means under 5 * 1024 * 1024 =
             ' 5,242,880 bytes. An fgsize value not listed here leaves bytecheck False, so the file is

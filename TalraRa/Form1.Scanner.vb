@@ -282,9 +282,6 @@ Partial Public Class Form1
             End If
             Dim finfo As New FileInfo(filepath)
             Dim size As Long = finfo.Length
-            ' fsize holds the length as text, and the comparisons below convert it back to a
-            ' number.
-            Dim fsize As String = size.ToString
             'File Size Scan
             If My.Settings.scansizet = True Then
                 ' The limits are binary megabytes: 5MB is 5×1024×1024 = 5242880 bytes, and 10, 25,
@@ -292,31 +289,31 @@ Partial Public Class Form1
                 ' skipped. An unrecognised scansize value leaves bytecheck False, and the file
                 ' goes on without a byte read.
                 If My.Settings.scansize = "5MB" Then
-                    If fsize < 5242880 Then
+                    If size < 5242880 Then
                         bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "10MB" Then
-                    If fsize < 10485760 Then
+                    If size < 10485760 Then
                         bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "25MB" Then
-                    If fsize < 26214400 Then
+                    If size < 26214400 Then
                         bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "50MB" Then
-                    If fsize < 52428800 Then
+                    If size < 52428800 Then
                         bytecheck = True
                     Else
                         Continue For
                     End If
                 ElseIf My.Settings.scansize = "100MB" Then
-                    If fsize < 104857600 Then
+                    If size < 104857600 Then
                         bytecheck = True
                     Else
                         Continue For
@@ -325,7 +322,7 @@ Partial Public Class Form1
             Else
                 ' With the size limit switched off, 26214400 (25 MB) still decides whether the
                 ' file is read into bytes. Larger files are not skipped; they are only hashed.
-                If fsize < 26214400 Then
+                If size < 26214400 Then
                     bytecheck = True
                 End If
             End If
@@ -415,7 +412,7 @@ Partial Public Class Form1
             If signermatch = 1 Then
                 addrow(filepath, virusname)
             End If
-            Dim num As String
+            Dim num As Integer
             If signermatch = 0 Then
                 If My.Settings.scanheur = True Then
                     ' This fixed hyphenated byte sequence is searched for in the dumped file

@@ -331,39 +331,37 @@ Public Class usbscan
             Else
 
                 Dim Info = New System.IO.FileInfo(line)
-                Dim size1 As Long = Info.Length
-                Dim size2 As String = size1.ToString()
+                Dim size As Long = Info.Length
                 ' If scansizet is on but scansize holds any other text, bytecheck stays
                 ' False and the file is counted but never hashed.
                 If My.Settings.scansizet = True Then
                     If My.Settings.scansize = "5MB" Then
-                        ' size2 is a string, so the comparison converts it back to a number. The
-                        ' limits are binary megabytes: 5 * 1024 * 1024 = 5242880.
-                        If size2 < 5242880 Then
+                        ' The limits are binary megabytes: 5 * 1024 * 1024 = 5242880.
+                        If size < 5242880 Then
                             bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "10MB" Then
-                        If size2 < 10485760 Then
+                        If size < 10485760 Then
                             bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "25MB" Then
-                        If size2 < 26214400 Then
+                        If size < 26214400 Then
                             bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "50MB" Then
-                        If size2 < 52428800 Then
+                        If size < 52428800 Then
                             bytecheck = True
                         Else
                             Continue For
                         End If
                     ElseIf My.Settings.scansize = "100MB" Then
-                        If size2 < 104857600 Then
+                        If size < 104857600 Then
                             bytecheck = True
                         Else
                             Continue For
@@ -372,7 +370,7 @@ Public Class usbscan
                 Else
                     ' With the size limit turned off in settings, files still stop at 25 MB
                     ' (26214400 bytes).
-                    If size2 < 26214400 Then
+                    If size < 26214400 Then
                         bytecheck = True
                     Else
                         Continue For
