@@ -240,9 +240,7 @@ waitalert:
                                         ' wins.
                                         For k = 0 To malvendor.Count - 1
 
-                                            Dim want = malvendor(k)
-
-                                            Dim wantArr = want.Split({"|"c})
+                                            Dim wantArr = malvendor(k).Split({"|"c})
 
 
                                             If Cert.Contains(wantArr(0)) Then
@@ -299,9 +297,7 @@ waitalert:
                                                 ' named match here. Any other level alerts on the
                                                 ' first named match.
                                                 For m = 0 To bytelist.Count - 1
-                                                    Dim wants = bytelist(m)
-
-                                                    Dim wantsarr = wants.Split(",")
+                                                    Dim wantsarr = bytelist(m).Split(",")
                                                     If byt.Contains(wantsarr(0)) Then
                                                         heur = heur + 1
                                                         If wantsarr(1) <> "" Then
@@ -405,17 +401,11 @@ nextitem:
         End While
     End Sub
     Private Function getfilenameonly(ByVal fullpath As String) As String
-
-        Dim filename As String
-        filename = IO.Path.GetFileName(fullpath)
-        Return filename
+        Return IO.Path.GetFileName(fullpath)
 
     End Function
     Private Function getfilenameonlywithoutext(ByVal fullpath As String) As String
-
-        Dim filename As String
-        filename = IO.Path.GetFileNameWithoutExtension(fullpath)
-        Return filename
+        Return IO.Path.GetFileNameWithoutExtension(fullpath)
 
     End Function
 

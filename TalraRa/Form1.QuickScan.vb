@@ -236,10 +236,9 @@ Partial Public Class Form1
                 ' record always exists before the file is gone.
                 IO.File.Copy(aa, destfile)
                 ' Record format: original path|quarantine path|Malware.
-                Dim quarfile As String = aa & "|" & destfile & "|Malware"
                 Dim sw As IO.StreamWriter
                 sw = New IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                sw.WriteLine(quarfile)
+                sw.WriteLine(aa & "|" & destfile & "|Malware")
                 sw.Close()
                 IO.File.Delete(aa)
                 Thread.Sleep(400)

@@ -453,10 +453,8 @@ Partial Public Class Form1
             Dim c4 As Double = Double.Parse(My.Settings.whitelist)
             Dim c5 As Double = Double.Parse(My.Settings.reglist)
             Dim c6 As Double = Double.Parse(My.Settings.malvendor)
-            Dim total3 As Double
             ' Label56 shows the total of all signature and list counts from settings.
-            total3 = c1 + c2 + c3 + c4 + c5 + c6
-            Label56.Text = total3
+            Label56.Text = c1 + c2 + c3 + c4 + c5 + c6
             scantab.BringToFront()
         Else
             Dim result = MessageBox.Show(cancelscan_confirmation, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -472,9 +470,7 @@ Partial Public Class Form1
                 Dim c4 As Double = Double.Parse(My.Settings.whitelist)
                 Dim c5 As Double = Double.Parse(My.Settings.reglist)
                 Dim c6 As Double = Double.Parse(My.Settings.malvendor)
-                Dim total3 As Double
-                total3 = c1 + c2 + c3 + c4 + c5 + c6
-                Label56.Text = total3
+                Label56.Text = c1 + c2 + c3 + c4 + c5 + c6
                 scantab.BringToFront()
             End If
         End If

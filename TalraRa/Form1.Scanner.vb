@@ -389,8 +389,7 @@ Partial Public Class Form1
             ' somewhere in the subject name. The first matching line wins.
             If checkfile(filepath) = True Then
                 For i As Integer = 0 To malvendor.Count - 1
-                    Dim s As String = malvendor(i)
-                    Dim array() As String = s.Split(New Char() {"|"c})
+                    Dim array() As String = malvendor(i).Split(New Char() {"|"c})
                     Dim ca As X509Certificate = X509Certificate.CreateFromSignedFile(filepath)
                     Dim certt As X509Certificate2 = New X509Certificate2(ca)
                     Dim subject As String = certt.SubjectName.Name
@@ -429,8 +428,7 @@ Partial Public Class Form1
                                 ' 2, and any other scanhlevel value needs 1. The name reported is
                                 ' the one on the entry that reached the threshold.
                                 For f As Integer = 0 To bytelist.Count - 1
-                                    Dim s As String = bytelist(f)
-                                    Dim array() As String = s.Split(New Char() {","c})
+                                    Dim array() As String = bytelist(f).Split(New Char() {","c})
                                     If bytes.Contains(array(0)) Then
                                         num = num + 1
                                         ' A matching entry with an empty name still raises num but

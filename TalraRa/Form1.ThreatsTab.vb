@@ -100,8 +100,7 @@ Partial Public Class Form1
                             ' The export runs hidden and is awaited before DeleteSubKeyTree, so the
                             ' backup file is complete before the key is removed. Quotes inside the key
                             ' path are escaped for the command line.
-                            Dim exportcommand As String = "reg.exe"
-                            Dim pi As New ProcessStartInfo(exportcommand, "export " & Chr(34) & ListView1.Items(i).Text.Replace(Chr(34), "\" & Chr(34)) & Chr(34) & " " & Chr(34) & regbkpath & ".reg" & Chr(34))
+                            Dim pi As New ProcessStartInfo("reg.exe", "export " & Chr(34) & ListView1.Items(i).Text.Replace(Chr(34), "\" & Chr(34)) & Chr(34) & " " & Chr(34) & regbkpath & ".reg" & Chr(34))
                             pi.WindowStyle = ProcessWindowStyle.Hidden
                             Dim myProc As Process = Process.Start(pi)
                             myProc.WaitForExit()
@@ -359,8 +358,7 @@ Partial Public Class Form1
 
                     ' For value entries the key path comes before the first "|", so parts(0) is
                     ' the key to open.
-                    Dim regpart As String = item.Text
-                    Dim parts As String() = regpart.Split(New [Char]() {"|"c})
+                    Dim parts As String() = item.Text.Split(New [Char]() {"|"c})
 
                     For Each proc In Process.GetProcesses
                         If proc.ProcessName = "regedit" Then

@@ -102,8 +102,7 @@ Public Class Updated
                             ' Placement lines read "Control=x,y". Controls.Find also searches
                             ' nested panels, and a control only moves on exactly one match.
                             Dim sPart() As String = element.Split("=")
-                            Dim a As Control() = Nothing
-                            a = Me.Controls.Find(sPart(0), True)
+                            Dim a As Control() = Me.Controls.Find(sPart(0), True)
                             Dim pts() As String = sPart(1).Split(",")
                             If a.Count = 1 Then
                                 a(0).Location = New Point(CInt(pts(0)), CInt(pts(1)))
@@ -115,8 +114,7 @@ Public Class Updated
                     ' language control                                        
                     If (properform = 1) Then
                         Dim sPart() As String = element.Split("=")
-                        Dim a As Control() = Nothing
-                        a = Me.Controls.Find(sPart(0), True)
+                        Dim a As Control() = Me.Controls.Find(sPart(0), True)
                         If a.Count = 1 Then
                             a(0).Text = sPart(1)
                         End If

@@ -63,7 +63,6 @@ Public Class autoalert
 
         Dim line_s As String
 
-        Dim temp_txt As String
         Dim loc_check, lang_check As String
 
 
@@ -84,26 +83,20 @@ Public Class autoalert
                 If line_s.Contains("[") Then If line_s.ToLower = "[" + Me.Name.ToLower + "_placement]" Then loc_check = 1 : lang_check = 0 Else loc_check = 0
                 If loc_check = 1 Then
                     If line_s.ToLower = "[" + Me.Name.ToLower + "_placement]" Then Continue For
-                    temp_txt = line_s
-                    Dim arrtext() As String = temp_txt.Split("=")
+                    Dim arrtext() As String = line_s.Split("=")
                     Dim foundcontrols() As Control = Me.Controls.Find(arrtext(0), True)
-                    Dim obj As Control
                     Dim points() As String = arrtext(1).Split(",")
                     ' Applied only when exactly one control, searched among nested controls too,
                     ' has that name.
                     If foundcontrols.Count = 1 Then
-                        obj = foundcontrols(0)
-                        obj.Location = New Point(points(0), points(1))
+                        foundcontrols(0).Location = New Point(points(0), points(1))
                     End If
                 End If
                 If lang_check = 1 Then
-                    temp_txt = line_s
-                    Dim arrtext() As String = temp_txt.Split("=")
+                    Dim arrtext() As String = line_s.Split("=")
                     Dim foundcontrols() As Control = Me.Controls.Find(arrtext(0), True)
-                    Dim obj As Control
                     If foundcontrols.Count = 1 Then
-                        obj = foundcontrols(0)
-                        obj.Text = arrtext(1)
+                        foundcontrols(0).Text = arrtext(1)
                     End If
                     ' Label5's text is also the window title.
                     If arrtext(0) = "Label5" Then Me.Text = arrtext(1)

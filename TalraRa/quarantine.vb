@@ -67,15 +67,11 @@ Public Class quarantine
         Me.WindowState = FormWindowState.Minimized
     End Sub
     Private Function getfilenameonly(ByVal fullpath As String) As String
-        Dim temp As String
-        temp = System.IO.Path.GetFileNameWithoutExtension(fullpath)
-        Return temp
+        Return System.IO.Path.GetFileNameWithoutExtension(fullpath)
     End Function
 
     Private Function getfilenamewithext(ByVal fullpath As String) As String
-        Dim temp As String
-        temp = System.IO.Path.GetFileName(fullpath)
-        Return temp
+        Return System.IO.Path.GetFileName(fullpath)
     End Function
     ''' <summary>
     ''' Reads the language file, which has two kinds of section. A header naming this form sets

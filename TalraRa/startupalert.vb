@@ -304,8 +304,7 @@ Public Class startupalert
         End Try
     End Sub
     Private Function getfilenameonly(ByVal fullpath As String) As String
-        Dim filename As String = IO.Path.GetFileName(fullpath)
-        Return filename
+        Return IO.Path.GetFileName(fullpath)
     End Function
     Public Const MOVEFILE_DELAY_UNTIL_REBOOT As Integer = &H4
     Public Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Int32) As Integer

@@ -214,13 +214,8 @@ Public Class suspalert
 #End Region
 #Region "getpath"
     Private Function getfilenameonly(ByVal fullpath As String) As String
-        Dim shortfilename As String
-
         ' use the Path class to get just the filename with its extension
-        shortfilename = System.IO.Path.GetFileName(fullpath)
-
-        ' output the results back 
-        Return shortfilename
+        Return System.IO.Path.GetFileName(fullpath)
     End Function
 #End Region
 #Region "killprocess"

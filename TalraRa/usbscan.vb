@@ -221,8 +221,7 @@ Public Class usbscan
 
         End Try
         Try
-            Dim fullpath As String = path
-            Dim criticalfiles() As String = Directory.GetFiles(fullpath, "*", SearchOption.TopDirectoryOnly)
+            Dim criticalfiles() As String = Directory.GetFiles(path, "*", SearchOption.TopDirectoryOnly)
             Dim criticalfile As String
             For Each criticalfile In criticalfiles
                 Dim info As New FileInfo(criticalfile)
@@ -272,12 +271,11 @@ Public Class usbscan
 
         End Try
         Try
-            Dim fullpath As String = path
             ' Folder by folder: one that cannot be read, such as System Volume Information, is passed
             ' over and the rest of the drive is still scanned.
             Dim criticalfiles As New List(Of String)
             Dim folders As New Queue(Of String)
-            folders.Enqueue(fullpath)
+            folders.Enqueue(path)
             While folders.Count > 0
                 Dim folder As String = folders.Dequeue()
                 Try
