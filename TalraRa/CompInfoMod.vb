@@ -1,11 +1,11 @@
 Imports System.Management
 Imports System.IO
 Module CompInfoMod
-    Public y As Integer
+    Public infoready As Integer
     Public sysinfotext As String
     Public Sub GetCompInfo()
         ' Clearing both values first keeps a second call from appending to an earlier report.
-        y = 0
+        infoready = 0
         sysinfotext = ""
 
         Dim mo As ManagementObject
@@ -166,11 +166,11 @@ Module CompInfoMod
         Next
         ' The report text is built before the box is shown, so it never appears half-filled.
         Sysinfo.rtbCompInfo.Visible = True
-        ' Holds y at 1 for about 100 ms before setting it back to 0. Anything watching y sees the
-        ' 1 only during that sleep.
-        y = 1
+        ' Holds infoready at 1 for about 100 ms before setting it back to 0. Anything watching
+        ' infoready sees the 1 only during that sleep.
+        infoready = 1
         System.Threading.Thread.Sleep(100)
-        y = 0
+        infoready = 0
     End Sub
 
     Public Sub meminfo()

@@ -5,21 +5,21 @@ Public Class Sysinfo
     Dim drag As Boolean
     Dim mousex As Integer
     Dim mousey As Integer
-    Dim y As Integer
+    Dim infoready As Integer
     Dim sysinfotext As String
     Dim loading As String = "Loading..."
     Public wait As New AutoResetEvent(False)
     Public Sub info()
-        ' y is the handoff flag to Timer1_Tick: 0 while collecting, 1 once sysinfotext is
+        ' infoready is the handoff flag to Timer1_Tick: 0 while collecting, 1 once sysinfotext is
         ' complete. The worker thread never touches controls itself.
-        y = 0
+        infoready = 0
         sysinfotext = ""
         Dim strq As String() = {"Win32_Processor", "Win32_Keyboard", "Win32_PointingDevice", "Win32_CDROMDrive", "Win32_DiskDrive", "Win32_FloppyDrive", "Win32_TapeDrive", "Win32_1394Controller", "Win32_BIOS", "Win32_FloppyController", "Win32_IDEController", "Win32_InfraredDevice", "Win32_ParallelPort", "Win32_PCMCIAController", "Win32_SCSIController", "Win32_SerialPort", "Win32_SMBIOSMemory", "Win32_SoundDevice", "Win32_USBController", "Win32_USBHub", "Win32_NetworkAdapter", "Win32_AssociatedBattery", "Win32_Battery", "Win32_CurrentProbe", "Win32_PortableBattery", "Win32_UninterruptiblePowerSupply", "Win32_VoltageProbe", "Win32_Printer", "Win32_POTSModem", "Win32_POTSModemToSerialPort", "Win32_DesktopMonitor", "Win32_DisplayConfiguration", "Win32_DisplayControllerConfiguration", "Win32_VideoConfiguration", "Win32_VideoController"}
         For i As Integer = 0 To strq.Length - 1
-            Dim fb As String = strq(i).Replace("Win32_", "")
+            Dim wmiclass As String = strq(i).Replace("Win32_", "")
             ' Each class gets a heading without its prefix, for example "Win32_BIOS" becomes
-            ' "BIOS". fb is then matched against "Processor" and "BIOS" below.
-            sysinfotext = sysinfotext & fb & vbNewLine & "==================" & vbNewLine
+            ' "BIOS". wmiclass is then matched against "Processor" and "BIOS" below.
+            sysinfotext = sysinfotext & wmiclass & vbNewLine & "==================" & vbNewLine
             Dim mos As New ManagementObjectSearcher("Select * from " & strq(i))
             For Each moj As ManagementObject In mos.Get
                 ' With On Error Resume Next, a property that is Nothing makes its .ToString throw
@@ -27,7 +27,7 @@ Public Class Sysinfo
                 ' field on that line, not just the missing one, and the loop goes on.
                 On Error Resume Next
                 sysinfotext = sysinfotext & "     " & moj("Caption").ToString & vbNewLine
-                If fb = "Processor" Then
+                If wmiclass = "Processor" Then
                     sysinfotext = sysinfotext & "        Speed: " & moj("CurrentClockSpeed").ToString & " MHz" & vbNewLine & "        Descr.: " & moj("Description").ToString & vbNewLine & "        ID: " & moj("DeviceID").ToString & vbNewLine & "        Ext. Clock: " & moj("ExtClock").ToString & vbNewLine & "        L2 Cache: " & moj("L2CacheSize").ToString & vbNewLine & "        Manuf.: " & moj("Manufacturer").ToString & vbNewLine & "        Name: " & moj("Name").ToString & vbNewLine & "        Socket: " & moj("SocketDesignation").ToString & vbNewLine & "        Status: " & moj("Status").ToString & vbNewLine
                     ' The string is converted for comparison with the integer cases. Values
                     ' outside 1 to 4 add no Type line.
@@ -42,7 +42,7 @@ Public Class Sysinfo
                             sysinfotext = sysinfotext & "        Type: Math Processor" & vbNewLine
                     End Select
                 End If
-                If fb = "BIOS" Then
+                If wmiclass = "BIOS" Then
                     sysinfotext = sysinfotext & "        Descr.: " & moj("Description").ToString & vbNewLine & "        Manuf.: " & moj("Manufacturer").ToString & vbNewLine & "        BIOS: " & moj("SMBIOSBIOSVersion").ToString & vbNewLine & "        Version: " & moj("Version").ToString & vbNewLine & "        Status: " & moj("Status").ToString & vbNewLine
                 End If
             Next
@@ -54,39 +54,39 @@ Public Class Sysinfo
                 item.Text = hdd.Name
                 item.SubItems.Add(hdd.DriveFormat)
                 item.SubItems.Add(hdd.VolumeLabel)
-                Dim fb As String = FormatNumber(hdd.TotalSize, 0)
+                Dim sizetext As String = FormatNumber(hdd.TotalSize, 0)
                 If hdd.TotalSize >= 1000000000 Then 'GB
-                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(sizetext, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     Else
-                        item.SubItems.Add(Split(fb, ",")(0) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
+                        item.SubItems.Add(Split(sizetext, ",")(0) & " " & If(hdd.TotalSize >= 1000000000000, "TB", "GB"))
                     End If
                 Else 'MB
-                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(sizetext, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalSize, 0), 2) & " MB")
                     Else
-                        item.SubItems.Add(Split(fb, ",")(0) & " MB")
+                        item.SubItems.Add(Split(sizetext, ",")(0) & " MB")
                     End If
                 End If
-                fb = FormatNumber(hdd.TotalFreeSpace, 0)
+                sizetext = FormatNumber(hdd.TotalFreeSpace, 0)
                 If hdd.TotalFreeSpace >= 1000000000 Then 'GB
-                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(sizetext, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Split(fb, ",")(0) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(sizetext, ",")(0) & " " & If(hdd.TotalFreeSpace >= 1000000000000, "TB", "GB") & "   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 Else
-                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(fb, 3), 1) = "," Then
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(sizetext, 3), 1) = "," Then
                         item.SubItems.Add(Microsoft.VisualBasic.Left(FormatNumber(hdd.TotalFreeSpace, 0), 2) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     Else
-                        item.SubItems.Add(Split(fb, ",")(0) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
+                        item.SubItems.Add(Split(sizetext, ",")(0) & " MB   " & Math.Round((hdd.TotalFreeSpace / hdd.TotalSize) * 100) & " %")
                     End If
                 End If
                 item.ImageIndex = 7
                 sysinfotext = sysinfotext & String.Join("     ", item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)) & vbNewLine
             End If
         Next
-        y = 1
+        infoready = 1
     End Sub
     Private Sub FormMenu_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles FormMenu.MouseDown
         drag = True
@@ -231,7 +231,7 @@ Public Class Sysinfo
         infoThread.IsBackground = True
         infoThread.Priority = Threading.ThreadPriority.AboveNormal
         infoThread.Start()
-        ' Polls every 10 ms on the UI thread until the worker sets y to 1.
+        ' Polls every 10 ms on the UI thread until the worker sets infoready to 1.
         Timer1.Interval = 10
         Timer1.Start()
     End Sub
@@ -265,10 +265,10 @@ Public Class Sysinfo
         Me.Close()
     End Sub
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
-        If y = 1 Then
-            ' The text is copied here on the UI thread, and y is reset so the copy happens once.
+        If infoready = 1 Then
+            ' The text is copied here on the UI thread, and infoready is reset so the copy happens once.
             rtbCompInfo.Text = sysinfotext
-            y = 0
+            infoready = 0
             Button9.Enabled = True
             ' From now on the hover handlers no longer change the color, so the button stays
             ' WhiteSmoke.

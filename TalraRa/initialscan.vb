@@ -26,9 +26,9 @@ Public Class initialscan
     Public Sub load_lng()
         ' This is outside the Try, so a missing language file reaches the caller. Load swallows
         ' it, and the designer texts stay.
-        Dim langdir As IO.StreamReader = New System.IO.StreamReader(Application.StartupPath + "\language\" + My.Settings.lang + ".lng")
-        Dim lang As String = langdir.ReadToEnd
-        langdir.Close()
+        Dim reader As IO.StreamReader = New System.IO.StreamReader(Application.StartupPath + "\language\" + My.Settings.lang + ".lng")
+        Dim lang As String = reader.ReadToEnd
+        reader.Close()
         Dim curline As String
         Dim forform As String
         Dim forplace As String
@@ -85,25 +85,25 @@ Public Class initialscan
                 End If
                 If forplace = 1 Then
                     If curline.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
-                        Dim a1 = curline.Split("=")
-                        Dim a2 As Control() = Me.Controls.Find(a1(0), True)
+                        Dim kv = curline.Split("=")
+                        Dim found As Control() = Me.Controls.Find(kv(0), True)
                         ' The value must be "x,y". A bad number throws, and the outer Catch stops
                         ' reading the rest of the file.
-                        Dim a32 As String() = a1(1).Split(",")
-                        If a2.Count = 1 Then
-                            a2(0).Location = New Point(CInt(a32(0)), CInt(a32(1)))
+                        Dim xy As String() = kv(1).Split(",")
+                        If found.Count = 1 Then
+                            found(0).Location = New Point(CInt(xy(0)), CInt(xy(1)))
                         End If
                     End If
                 End If
                 If forform = 1 Then
-                    Dim a1 = curline.Split("=")
-                    Dim a2 As Control() = Me.Controls.Find(a1(0), True)
-                    If a2.Count = 1 Then
-                        a2(0).Text = a1(1)
+                    Dim kv = curline.Split("=")
+                    Dim found As Control() = Me.Controls.Find(kv(0), True)
+                    If found.Count = 1 Then
+                        found(0).Text = kv(1)
                     End If
                     ' Label5's text also becomes the window title.
-                    If a1(0) = "Label5" Then
-                        Me.Text = a1(1)
+                    If kv(0) = "Label5" Then
+                        Me.Text = kv(1)
                     End If
                 End If
 NextOne:

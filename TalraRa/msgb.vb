@@ -116,20 +116,20 @@ Public Class msgb
                 ' Placement lines read "Name=x,y"; the position is set only when exactly one
                 ' control, nested ones included, has that name.
                 If placement = 1 AndAlso item.ToLower <> "[" & Me.Name.ToLower & "_placement]" Then
-                    Dim x() As String = item.Split("=")
-                    Dim z() As Control = Me.Controls.Find(x(0), True)
-                    Dim y() As String = x(1).Split(",")
-                    If z.Count = 1 Then z(0).Location = New Point(y(0), y(1))
+                    Dim kv() As String = item.Split("=")
+                    Dim found() As Control = Me.Controls.Find(kv(0), True)
+                    Dim xy() As String = kv(1).Split(",")
+                    If found.Count = 1 Then found(0).Location = New Point(xy(0), xy(1))
                 End If
                 If properform = 1 Then
-                    Dim x() As String = item.Split("=")
-                    Dim z() As Control = Me.Controls.Find(x(0), True)
-                    If z.Count = 1 Then
-                        z(0).Text = x(1)
+                    Dim kv() As String = item.Split("=")
+                    Dim found() As Control = Me.Controls.Find(kv(0), True)
+                    If found.Count = 1 Then
+                        found(0).Text = kv(1)
                     End If
                     ' The Label5 entry also becomes the window caption.
-                    If x(0) = "Label5" Then
-                        Me.Text = x(1)
+                    If kv(0) = "Label5" Then
+                        Me.Text = kv(1)
                     End If
                 End If
             Next

@@ -105,9 +105,9 @@ Public Class rpmanager
                         Dim loc As String = (line.Split("="))(0)
                         ' Searching all children also finds controls inside FormMenu; a name
                         ' matching zero or several controls is ignored.
-                        Dim location() As Control = Me.Controls.Find(loc, True)
+                        Dim found() As Control = Me.Controls.Find(loc, True)
                         Dim result() As String = (line.Split("="))(1).Split(",")
-                        If location.Count = 1 Then location(0).Location = New Point(result(0), result(1))
+                        If found.Count = 1 Then found(0).Location = New Point(result(0), result(1))
                     End If
                 End If
 
@@ -115,9 +115,9 @@ Public Class rpmanager
                     ' Every line in an active section must hold "="; otherwise index 1 throws and
                     ' the outer Catch stops reading the rest of the file.
                     Dim loc As String = (line.Split("="))(0)
-                    Dim location() As Control = Me.Controls.Find(loc, True)
+                    Dim found() As Control = Me.Controls.Find(loc, True)
                     Dim result As String = (line.Split("="))(1)
-                    If location.Count = 1 Then location(0).Text = result
+                    If found.Count = 1 Then found(0).Text = result
 
                     ' Keys that name no control are kept as message and type texts for later use.
                     If loc = "appinstall" Then appinstall = result

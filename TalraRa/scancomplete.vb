@@ -73,25 +73,25 @@ Public Class scancomplete
                     End If
                 End If
                 If placement = 1 AndAlso Not linee.ToLower = "[" + Me.Name.ToLower() + "_placement]" Then
-                    Dim cris = linee.Split("=")
+                    Dim kv = linee.Split("=")
                     ' Find searches nested controls too, so Label5 inside FormMenu is found. A
                     ' name is applied only on exactly one match.
-                    Dim bul = Me.Controls.Find(cris(0), True)
-                    Dim cris1 = cris(1).Split(",")
-                    If bul.Count = 1 Then
+                    Dim found = Me.Controls.Find(kv(0), True)
+                    Dim xy = kv(1).Split(",")
+                    If found.Count = 1 Then
                         ' A malformed line throws, and the Catch below ends the whole loop, so
                         ' later lines are skipped.
-                        bul(0).Location = New Point(cris1(0), cris1(1))
+                        found(0).Location = New Point(xy(0), xy(1))
                     End If
                 End If
                 If properform = 1 Then
-                    Dim smej = linee.Split("=")
-                    Dim sent = Me.Controls.Find(smej(0), True)
-                    If sent.Count = 1 Then
-                        sent(0).Text = smej(1)
+                    Dim kv = linee.Split("=")
+                    Dim found = Me.Controls.Find(kv(0), True)
+                    If found.Count = 1 Then
+                        found(0).Text = kv(1)
                     End If
                     ' Label5's text also becomes the window title.
-                    If smej(0) = "Label5" Then Me.Text = smej(1)
+                    If kv(0) = "Label5" Then Me.Text = kv(1)
                 End If
             Next
         Catch ex As Exception

@@ -40,7 +40,7 @@ Public Class usbalert
             Dim properform As String
             Dim placement As String
             Dim splitted As String()
-            Dim format As String()
+            Dim xy As String()
             Dim foundcontrols() As Control
 
             Dim splitted2 As String()
@@ -98,9 +98,9 @@ Public Class usbalert
                     If a.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
                         splitted = a.Split("=")
                         foundcontrols = Me.Controls.Find(splitted(0), True)
-                        format = splitted(1).Split(",")
+                        xy = splitted(1).Split(",")
                         If foundcontrols.Count = 1 Then
-                            foundcontrols(0).Location = New Point(CInt(format(0)), CInt(format(1)))
+                            foundcontrols(0).Location = New Point(CInt(xy(0)), CInt(xy(1)))
                         End If
                     End If
                 End If
@@ -149,10 +149,8 @@ Public Class usbalert
                 ' nothing is deleted.
                 files = IO.Directory.GetFiles(Label1.Text)
                 For Each f As String In files
-                    Dim sz As String = f
-                    Dim ort As String = getfilenameonly(sz)
-                    If ort.ToLower = "autorun.inf" Then
-                        File.Delete(sz)
+                    If getfilenameonly(f).ToLower = "autorun.inf" Then
+                        File.Delete(f)
                         Exit For
                     End If
                 Next
