@@ -110,7 +110,7 @@ Partial Public Class Form1
     ''' Status text of the scanner page during the registry pass.
     ''' </summary>
     Private Sub setregstatus()
-        viruss = Registryscan
+        scanstatus = Registryscan
     End Sub
 
     ''' <summary>

@@ -24,7 +24,7 @@ Partial Public Class Form1
                     ' scan. If it were kept, every 100 ms tick would start the scan again.
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfol.txt")
                     ListView1.Items.Clear()
-                    viruss = loadingscan
+                    scanstatus = loadingscan
                     scanned = "0"
                     Timer1.Start()
                     files.Text = "0"
@@ -76,7 +76,7 @@ Partial Public Class Form1
                     skipregscan = True
                     Dim rightclickfile As String = My.Computer.FileSystem.ReadAllText(appData & "\telvevik\antivirus\rightclickscanfil.txt")
                     File.Delete(appData & "\telvevik\antivirus\rightclickscanfil.txt")
-                    viruss = loadingscan
+                    scanstatus = loadingscan
                     scanned = "0"
                     Timer1.Start()
                     files.Text = "0"
@@ -177,7 +177,7 @@ Partial Public Class Form1
                     scannertab.BringToFront()
                 Else
                     PictureBox3.Image = My.Resources.appbar_magnify_browse
-                    viruss = loadingscan
+                    scanstatus = loadingscan
                     scanned = "0"
                     ListView1.Items.Clear()
                     Timer1.Start()
@@ -249,7 +249,7 @@ Partial Public Class Form1
 
 
                     PictureBox3.Image = My.Resources.appbar_magnify_browse
-                    viruss = loadingscan
+                    scanstatus = loadingscan
                     scanned = "0"
                     ListView1.Items.Clear()
                     Timer1.Start()
@@ -318,7 +318,7 @@ Partial Public Class Form1
                     scannertab.BringToFront()
                 Else
                     skipregscan = True
-                    viruss = loadingscan
+                    scanstatus = loadingscan
                     ListView1.Items.Clear()
                     scanned = "0"
                     Timer1.Start()
@@ -392,7 +392,7 @@ Partial Public Class Form1
                     ' only after OK.
                     If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                         skipregscan = True
-                        viruss = loadingscan
+                        scanstatus = loadingscan
                         ListView1.Items.Clear()
                         scanned = "0"
                         Timer1.Start()

@@ -246,7 +246,7 @@ Partial Public Class Form1
         End If
         For Each filepath As String In scannerlist
             Dim virusname As String
-            viruss = filepath
+            scanstatus = filepath
             Dim bytecheck As Boolean = False
             Dim infected As Boolean = False
             Dim signermatch As Integer = 0
@@ -573,11 +573,11 @@ Partial Public Class Form1
     Private Sub scanend()
         If isscanning = False Then Exit Sub
         isscanning = False
-        viruss = Complete
+        scanstatus = Complete
         Timer1.Stop()
         watch.Stop()
         watch.Reset()
-        TextBox1.Text = viruss
+        TextBox1.Text = scanstatus
         files.Text = scanned
         threats.Text = ListView1.Items.Count
         ProgressBar2.Value = ProgressBar2.Maximum

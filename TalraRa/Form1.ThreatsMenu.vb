@@ -177,9 +177,9 @@ Partial Public Class Form1
                         End If
                         If File.Exists(i.Text) Then
                             File.Copy(i.Text, quarantinefile)
-                            Dim quarantine As String = i.Text & "|" & quarantinefile & "|" & i.SubItems(1).Text
+                            Dim record As String = i.Text & "|" & quarantinefile & "|" & i.SubItems(1).Text
                             Dim obj As New System.IO.StreamWriter(Application.StartupPath + "\quarantine\quarantinedata.txt", True)
-                            obj.WriteLine(quarantine)
+                            obj.WriteLine(record)
                             obj.Close()
                             File.Delete(i.Text)
                         End If
@@ -190,10 +190,10 @@ Partial Public Class Form1
                             Dim sr As New System.IO.StreamReader(Application.StartupPath + "\quarantine\quarantinedata.txt")
                             Dim m As String = sr.ReadToEnd()
                             sr.Close()
-                            Dim quarantine As String = i.Text & "|" & quarantinefile & "|" & i.SubItems(1).Text
-                            If Not m.Contains(quarantine) Then
+                            Dim record As String = i.Text & "|" & quarantinefile & "|" & i.SubItems(1).Text
+                            If Not m.Contains(record) Then
                                 Dim obj As New System.IO.StreamWriter(Application.StartupPath + "\quarantine\quarantinedata.txt", True)
-                                obj.WriteLine(quarantine)
+                                obj.WriteLine(record)
                                 obj.Close()
 
                             End If

@@ -152,9 +152,9 @@ Partial Public Class Form1
                             ' still leaves the copy and its record in place.
                             If File.Exists(ListView1.Items(i).Text) Then
                                 System.IO.File.Copy(ListView1.Items(i).Text, newfilepath)
-                                Dim path As String = ListView1.Items(i).Text & "|" & newfilepath & "|" & ListView1.Items(i).SubItems(1).Text
+                                Dim record As String = ListView1.Items(i).Text & "|" & newfilepath & "|" & ListView1.Items(i).SubItems(1).Text
                                 Dim datafile As New IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                                datafile.WriteLine(path)
+                                datafile.WriteLine(record)
                                 datafile.Close()
                                 System.IO.File.Delete(ListView1.Items(i).Text)
                             End If
@@ -171,13 +171,13 @@ Partial Public Class Form1
                                 Dim myReader As New IO.StreamReader(Application.StartupPath & "\quarantine\quarantinedata.txt")
                                 stringcheck = myReader.ReadToEnd()
                                 myReader.Close()
-                                Dim path As String = ListView1.Items(i).Text & "|" & newfilepath & "|" & ListView1.Items(i).SubItems(1).Text
+                                Dim record As String = ListView1.Items(i).Text & "|" & newfilepath & "|" & ListView1.Items(i).SubItems(1).Text
                                 ' The file may already have been copied and recorded before
                                 ' File.Delete failed on a locked original, so the record is
                                 ' appended only if the same line is not already present.
-                                If Not stringcheck.Contains(path) Then
+                                If Not stringcheck.Contains(record) Then
                                     Dim datafile As New IO.StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                                    datafile.WriteLine(path)
+                                    datafile.WriteLine(record)
                                     datafile.Close()
                                 End If
 

@@ -361,7 +361,7 @@ Partial Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         threats.Text = ListView1.Items.Count
         files.Text = scanned
-        TextBox1.Text = viruss
+        TextBox1.Text = scanstatus
         ProgressBar2.Value = scanned
         timesec.Text = String.Format("{0}:{1}:{2}", watch.Elapsed.Hours.ToString("00"), watch.Elapsed.Minutes.ToString("00"), watch.Elapsed.Seconds.ToString("00"))
     End Sub

@@ -325,7 +325,7 @@ Partial Public Class Form1
     Dim full As Thread
     Dim custom As Thread
     Dim webguard As Thread
-    Dim viruss, scanned As String
+    Dim scanstatus, scanned As String
     ''' <summary>
     ''' Nothing until assigned. Compare these with String.IsNullOrEmpty rather than with an empty
     ''' string, since Nothing and an empty string both pass that check.

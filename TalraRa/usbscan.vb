@@ -11,7 +11,7 @@ Public Class usbscan
     Dim sscan As Thread
     Dim quick As Thread
     Dim full As Thread
-    Dim scans As New List(Of String)
+    Dim signatures As New List(Of String)
     Dim filestoscan As New List(Of String)
     ' The running Form1's local whitelist, taken on the UI thread at Load: on the scan thread
     ' Form1 would be a new, empty window of that thread.
@@ -182,7 +182,7 @@ Public Class usbscan
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         threats.Text = ListView1.Items.Count
         files.Text = scanned
-        TextBox1.Text = viruss
+        TextBox1.Text = currentfile
         ProgressBar2.Value = scanned
         ' Example: 1 h 2 min 5 s shows as "01:02:05". Only the Hours component is used, so the
         ' display wraps after 24 hours.
@@ -199,11 +199,11 @@ Public Class usbscan
         Try
             ' Both signature lists are appended to one list. A list that fails to load is skipped
             ' and the scan goes on with what did load.
-            scans.Clear()
+            signatures.Clear()
             Dim filepath As String = Application.StartupPath & "\viruslist.db"
             Using sr As New StreamReader(filepath)
                 While Not sr.EndOfStream
-                    scans.Add(sr.ReadLine())
+                    signatures.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -214,7 +214,7 @@ Public Class usbscan
             Dim filepath As String = Application.StartupPath & "\dailylist.db"
             Using sr As New StreamReader(filepath)
                 While Not sr.EndOfStream
-                    scans.Add(sr.ReadLine())
+                    signatures.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -249,11 +249,11 @@ Public Class usbscan
         Dim path As String
         Invoke(Sub() path = Label1.Text)
         Try
-            scans.Clear()
+            signatures.Clear()
             Dim filepath As String = Application.StartupPath & "\viruslist.db"
             Using sr As New StreamReader(filepath)
                 While Not sr.EndOfStream
-                    scans.Add(sr.ReadLine())
+                    signatures.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -264,7 +264,7 @@ Public Class usbscan
             Dim filepath As String = Application.StartupPath & "\dailylist.db"
             Using sr As New StreamReader(filepath)
                 While Not sr.EndOfStream
-                    scans.Add(sr.ReadLine())
+                    signatures.Add(sr.ReadLine())
                 End While
             End Using
         Catch ex As Exception
@@ -310,11 +310,11 @@ Public Class usbscan
     ''' ProgressBar2.Value.
     ''' </summary>
     Dim scanned As String = 0
-    Dim viruss As String = 0
+    Dim currentfile As String = 0
     Private Sub scan()
         On Error Resume Next
         For Each line As String In filestoscan
-            viruss = line
+            currentfile = line
             Dim bytecheck As Boolean = False
             Dim extension_ = Path.GetExtension(line).ToLower
             ' Every file is counted before any skip check, so scanned ends equal to
@@ -396,10 +396,10 @@ Public Class usbscan
                             sb.Append(String.Format("{0:X2}", h))
                         Next
                         fs.Close()
-                        If scans.Contains(sb.ToString) Then
+                        If signatures.Contains(sb.ToString) Then
                             If My.Settings.cleanauto = True Then
                                 dela(line)
-                                ' Invoke waits for the UI thread, so viruss still holds this
+                                ' Invoke waits for the UI thread, so currentfile still holds this
                                 ' file's path when the item is added.
                                 addrow("Quarantined")
                             Else
@@ -413,12 +413,12 @@ Public Class usbscan
         ' All found items start checked, so Remove and Quarantine act on every threat unless the
         ' user unchecks some.
         Invoke(New MethodInvoker(AddressOf checklist))
-        scans.Clear()
+        signatures.Clear()
         filestoscan.Clear()
         Invoke(New MethodInvoker(AddressOf scanend))
     End Sub
     Private Sub addrow(ByVal kind As String)
-        Invoke(Sub() ListView1.Items.Add(viruss).SubItems.Add(kind))
+        Invoke(Sub() ListView1.Items.Add(currentfile).SubItems.Add(kind))
     End Sub
     ' The end of a scan, on the UI thread.
     Private Sub scanend()
@@ -504,7 +504,7 @@ Public Class usbscan
                 sscan.Abort()
             End If
             threats.Text = ListView1.Items.Count
-            scans.Clear()
+            signatures.Clear()
             ProgressBar2.Value = 0
             filestoscan.Clear()
             Timer1.Stop()
