@@ -393,9 +393,9 @@ nextitem:
 
                     rtpremove.Clear()
                 End If
-                ' When protection is off the thread only polls the setting, every four seconds.
                 Thread.Sleep(2000)
             Else
+                ' When protection is off the thread only polls the setting, every four seconds.
                 Thread.Sleep(4000)
             End If
         End While

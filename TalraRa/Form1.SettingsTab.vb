@@ -271,9 +271,9 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Selects the first sub-tab of the scan settings. It has no Handles clause, so it runs only
-    ''' when called, from Label9_Click, Label2_Click and Panel6_Click. It never changes Label18's
-    ''' font, so callers make it bold themselves.
+    ''' Selects the first sub-tab of the protection settings (file guard). Label9_Click, Label2_Click
+    ''' and Panel6_Click call it too. It never changes Label18's font, so callers make it bold
+    ''' themselves.
     ''' </summary>
     Private Sub Label18_Click() Handles Label18.Click
         ' A DarkGray ForeColor marks the selected sub-tab. The MouseLeave handlers test for it to
@@ -379,8 +379,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Selects the general settings tab. It has no Handles clause and is called from Panel6_Click,
-    ''' which makes Label12 bold afterwards.
+    ''' Selects the general settings tab. Panel6_Click calls it too and makes Label12 bold
+    ''' afterwards.
     ''' </summary>
     Private Sub Label12_Click() Handles Label12.Click
         Label12.ForeColor = System.Drawing.Color.DarkGray

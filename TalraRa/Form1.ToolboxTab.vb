@@ -1,11 +1,8 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    '## Stats label
-    '######## 
-
     '## Monitors
-    '##-PadLock
+    '##-PassGuard
     Private Sub Label29_Click(sender As Object, e As EventArgs) Handles Label29.Click
         Try
             ' The path is built from the folder of this executable, not the working directory. A
@@ -69,7 +66,7 @@ Partial Public Class Form1
     Private Sub Panel29_MouseLeave(sender As Object, e As EventArgs) Handles Panel29.MouseLeave
         Panel29.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
-
+    '-- The Padlock
     Private Sub PictureBox14_Click(sender As Object, e As EventArgs) Handles PictureBox14.Click
         Try
             ' This tile starts a separate executable, so a failed start is caught here rather than
@@ -328,10 +325,10 @@ Partial Public Class Form1
         Panel28.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
     '###############
-    '## Settings tab
+    '## Protection tab
     '- Tab
     Private Sub Label7_MouseEnter(sender As Object, e As EventArgs) Handles Label7.MouseEnter
-        ' The settings tab uses its own shades: 25,25,25 on hover and 45,45,45 at rest, unlike the
+        ' The protection tab uses its own shades: 25,25,25 on hover and 45,45,45 at rest, unlike the
         ' tiles.
         Panel14.BackColor = Color.FromArgb(25, 25, 25)
     End Sub
@@ -392,7 +389,7 @@ Partial Public Class Form1
     Private Sub Panel15_MouseLeave() Handles Panel15.MouseLeave
         Panel14.BackColor = Color.FromArgb(45, 45, 45)
     End Sub
-    '-- Settings FCR
+    '-- USB guard switch
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' State lives in the button text. Only text equal to enable turns protection off. Any
         ' other text, including one matching neither string, turns it on.

@@ -136,9 +136,7 @@ Public Class driveralert
         End Try
         Try
             If System.IO.File.Exists(Label1.Text) Then
-                ' The name is the file name plus day-month-year-hour-minute-second. "h" is a
-                ' 12-hour hour, so two captures twelve hours apart on the same day produce the
-                ' same name.
+                ' The name is the file name plus day-month-year-hour-minute-second.
                 Dim movepath = System.Windows.Forms.Application.StartupPath + "\quarantine\" + getfilenameonly(Label1.Text) & System.DateTime.Now.Day & "-" & DateTime.Now.Month & "-" & DateTime.Now.Year & "-" & TimeOfDay.ToString("HH" & "-" & "mm" & "-" & "ss") & ".infected"
                 ' Copy does not overwrite. If the target exists it throws, and the catch deletes
                 ' the original with no quarantine copy.

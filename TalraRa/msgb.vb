@@ -1,7 +1,7 @@
 Imports System.IO
 Public Class msgb
     ''' <summary>
-    ''' Starts at the working-area bottom; Timer1 lowers it until the whole form is visible above
+    ''' Starts at the working-area bottom; Timer1 raises it until the whole form is visible above
     ''' the taskbar.
     ''' </summary>
     Private y As Integer = Screen.PrimaryScreen.WorkingArea.Height

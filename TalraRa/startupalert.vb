@@ -3,8 +3,6 @@ Imports System.Runtime.InteropServices
 Public Class startupalert
     ''' <summary>
     ''' The slide-in starts at the bottom edge of the working area and moves up 2 pixels per tick.
-    ''' Timer1_Tick stops only on exact equality, so the form's Height must stay even or the timer
-    ''' never stops.
     ''' </summary>
     Dim y As Integer = Screen.PrimaryScreen.WorkingArea.Bottom
 #Region "Movable Form"

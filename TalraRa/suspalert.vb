@@ -3,10 +3,6 @@ Imports System.Runtime.CompilerServices
 Public Class suspalert
     Inherits System.Windows.Forms.Form
 #Region "Fields"
-    ''' <summary>
-    ''' Timer1_Tick stops only when y equals WorkingArea.Height - Me.Height exactly. Stepping by 2
-    ''' from this start keeps that reachable only when the form height is even.
-    ''' </summary>
     Dim y As Integer = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height
 
     ''' <summary>
