@@ -293,7 +293,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Same flow as the quick and full scan buttons, but for one drive chosen by the caller.
     ''' </summary>
-    Public Sub usbscan3(deviceletter As String)
+    Public Sub drivescan(deviceletter As String)
         If Button9.Enabled = False Then
             MsgBox(checkingforupd, MsgBoxStyle.Information)
         Else

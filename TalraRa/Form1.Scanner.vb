@@ -18,8 +18,6 @@ Partial Public Class Form1
     ''' folders into scannerlist, then starts scanner on a new thread.
     ''' </summary>
     Private Sub fullscan()
-        Dim scanpry As String
-        Dim scanprylev As String
         On Error Resume Next
         Dim resourcepath As String
         resourcepath = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
@@ -99,22 +97,20 @@ Partial Public Class Form1
         scannerThread = New Thread(AddressOf scanner)
         ' As a background thread, the scan does not keep the process alive once the form closes.
         scannerThread.IsBackground = True
-        scanpry = My.Settings.scanpriort
-        scanprylev = My.Settings.scanprior
         Invoke(New MethodInvoker(AddressOf resetprogress))
         Invoke(New MethodInvoker(AddressOf scanstarting))
-        ' scanprylev must equal one of the five English names ComboBox3 stores to change the
+        ' scanprior must equal one of the five English names ComboBox3 stores to change the
         ' priority. Otherwise the thread keeps the default Normal priority.
-        If scanpry = True Then
-            If scanprylev = "Highest Priority" Then
+        If My.Settings.scanpriort = True Then
+            If My.Settings.scanprior = "Highest Priority" Then
                 scannerThread.Priority = ThreadPriority.Highest
-            ElseIf scanprylev = "High Priority" Then
+            ElseIf My.Settings.scanprior = "High Priority" Then
                 scannerThread.Priority = ThreadPriority.AboveNormal
-            ElseIf scanprylev = "Normal Priority" Then
+            ElseIf My.Settings.scanprior = "Normal Priority" Then
                 scannerThread.Priority = ThreadPriority.Normal
-            ElseIf scanprylev = "Low Priority" Then
+            ElseIf My.Settings.scanprior = "Low Priority" Then
                 scannerThread.Priority = ThreadPriority.BelowNormal
-            ElseIf scanprylev = "Lowest Priority" Then
+            ElseIf My.Settings.scanprior = "Lowest Priority" Then
                 scannerThread.Priority = ThreadPriority.Lowest
             End If
         End If
@@ -148,24 +144,20 @@ Partial Public Class Form1
             End Try
         End Try
         Try
-            Dim scanpry As String
-            Dim scanprylev As String
             scannerThread = New Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            scanpry = My.Settings.scanpriort
-            scanprylev = My.Settings.scanprior
             Invoke(New MethodInvoker(AddressOf resetprogress))
             Invoke(New MethodInvoker(AddressOf scanstarting))
-            If scanpry = True Then
-                If scanprylev = "Highest Priority" Then
+            If My.Settings.scanpriort = True Then
+                If My.Settings.scanprior = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
-                ElseIf scanprylev = "High Priority" Then
+                ElseIf My.Settings.scanprior = "High Priority" Then
                     scannerThread.Priority = ThreadPriority.AboveNormal
-                ElseIf scanprylev = "Normal Priority" Then
+                ElseIf My.Settings.scanprior = "Normal Priority" Then
                     scannerThread.Priority = ThreadPriority.Normal
-                ElseIf scanprylev = "Low Priority" Then
+                ElseIf My.Settings.scanprior = "Low Priority" Then
                     scannerThread.Priority = ThreadPriority.BelowNormal
-                ElseIf scanprylev = "Lowest Priority" Then
+                ElseIf My.Settings.scanprior = "Lowest Priority" Then
                     scannerThread.Priority = ThreadPriority.Lowest
                 End If
             End If
@@ -198,24 +190,20 @@ Partial Public Class Form1
             End Try
         End Try
         Try
-            Dim scanpry As String
-            Dim scanprylev As String
             scannerThread = New Thread(AddressOf scanner)
             scannerThread.IsBackground = True
-            scanpry = My.Settings.scanpriort
-            scanprylev = My.Settings.scanprior
             Invoke(New MethodInvoker(AddressOf resetprogress))
             Invoke(New MethodInvoker(AddressOf scanstarting))
-            If scanpry = True Then
-                If scanprylev = "Highest Priority" Then
+            If My.Settings.scanpriort = True Then
+                If My.Settings.scanprior = "Highest Priority" Then
                     scannerThread.Priority = ThreadPriority.Highest
-                ElseIf scanprylev = "High Priority" Then
+                ElseIf My.Settings.scanprior = "High Priority" Then
                     scannerThread.Priority = ThreadPriority.AboveNormal
-                ElseIf scanprylev = "Normal Priority" Then
+                ElseIf My.Settings.scanprior = "Normal Priority" Then
                     scannerThread.Priority = ThreadPriority.Normal
-                ElseIf scanprylev = "Low Priority" Then
+                ElseIf My.Settings.scanprior = "Low Priority" Then
                     scannerThread.Priority = ThreadPriority.BelowNormal
-                ElseIf scanprylev = "Lowest Priority" Then
+                ElseIf My.Settings.scanprior = "Lowest Priority" Then
                     scannerThread.Priority = ThreadPriority.Lowest
                 End If
             End If

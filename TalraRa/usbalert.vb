@@ -178,7 +178,7 @@ Public Class usbalert
             ' A new scan starts only when Form1 is not already scanning. In either case the alert
             ' closes and Form1 is shown.
             If Not Form1.isscanning Then
-                Form1.usbscan3(Label1.Text)
+                Form1.drivescan(Label1.Text)
             Else
                 MsgBox(anotherscan)
             End If
