@@ -170,20 +170,20 @@ Public Class Sysinfo
                 If placement = 1 Then
                     If line.ToLower <> "[" + Me.Name.ToLower + "_placement]" Then
                         Dim line_splitted As String() = line.Split("="c)
-                        Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
+                        Dim found As Control() = Me.Controls.Find(line_splitted(0), True)
                         Dim point_array As String() = line_splitted(1).Split(","c)
                         ' Find searches nested controls, and a value is applied only when exactly
                         ' one control matches.
-                        If control_name.Count = 1 Then
-                            control_name(0).Location = New Point(CInt(point_array(0)), CInt(point_array(1)))
+                        If found.Count = 1 Then
+                            found(0).Location = New Point(CInt(point_array(0)), CInt(point_array(1)))
                         End If
                     End If
                 End If
                 If properform = 1 Then
                     Dim line_splitted As String() = line.Split("="c)
-                    Dim control_name As Control() = Me.Controls.Find(line_splitted(0), True)
-                    If control_name.Count = 1 Then
-                        control_name(0).Text = line_splitted(1)
+                    Dim found As Control() = Me.Controls.Find(line_splitted(0), True)
+                    If found.Count = 1 Then
+                        found(0).Text = line_splitted(1)
                     End If
 
                     If line_splitted(0) = "SaveFileDialog1_Title" Then

@@ -164,12 +164,12 @@ Public Class hidalert
                     End If
                     If placement = 1 Then
                         If line.ToLower <> "[" & Name.ToLower & "_placement]" Then
-                            Dim split1() As String = line.Split("=")
-                            Dim find1() As Control = Controls.Find(split1(0), True)
-                            Dim temp As String() = split1(1).Split(",")
+                            Dim kv() As String = line.Split("=")
+                            Dim found() As Control = Controls.Find(kv(0), True)
+                            Dim xy As String() = kv(1).Split(",")
                             ' A name that matches no control, or more than one, is ignored.
-                            If find1.Count = 1 Then
-                                find1(0).Location = New Point(CInt(temp(0)), CInt(temp(1)))
+                            If found.Count = 1 Then
+                                found(0).Location = New Point(CInt(xy(0)), CInt(xy(1)))
                             End If
                         End If
                     End If

@@ -91,26 +91,26 @@ Public Class startupalert
                             ' Placement lines are "ControlName=x,y". A line without "=" or a comma
                             ' throws, and the Catch ends the whole loop, so no later lines are
                             ' applied.
-                            Dim ms() As String = l.Split(CChar("="))
-                            Dim fs() As Control = Me.Controls.Find(ms(0), True)
-                            Dim ns() As String = ms(1).Split(CChar(","))
-                            If fs.Count = 1 Then
-                                fs(0).Location = New Point(CInt((ns(0))), CInt((ns(1))))
+                            Dim kv() As String = l.Split(CChar("="))
+                            Dim found() As Control = Me.Controls.Find(kv(0), True)
+                            Dim xy() As String = kv(1).Split(CChar(","))
+                            If found.Count = 1 Then
+                                found(0).Location = New Point(CInt((xy(0))), CInt((xy(1))))
                             End If
                         End If
                     End If
                     If properform = 1 Then
                         ' Text lines are "ControlName=text". A Label5 entry also sets the window
                         ' title.
-                        Dim ms() As String = l.Split(CChar("="))
-                        Dim fs() As Control = Me.Controls.Find(ms(0), True)
-                        If fs.Count = 1 Then
-                            fs(0).Text = ms(1)
+                        Dim kv() As String = l.Split(CChar("="))
+                        Dim found() As Control = Me.Controls.Find(kv(0), True)
+                        If found.Count = 1 Then
+                            found(0).Text = kv(1)
                         End If
-                        If ms(0) = "Label5" Then
-                            Me.Text = ms(1)
+                        If kv(0) = "Label5" Then
+                            Me.Text = kv(1)
                         End If
-                        If ms(0) = "invalidreg" Then invalidregtext = ms(1)
+                        If kv(0) = "invalidreg" Then invalidregtext = kv(1)
                     End If
                 End If
             Next

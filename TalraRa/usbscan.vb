@@ -52,9 +52,9 @@ Public Class usbscan
         Dim data As String = sR.ReadToEnd()
         sR.Close()
         Dim placement, properform, line As String
-        Dim tmp() As String
+        Dim kv() As String
         Dim placementControls() As Control
-        Dim tmp2() As String
+        Dim xy() As String
         Dim textControls() As Control
         Try
             ' Split with a string argument uses only its first character here, so each piece keeps
@@ -105,25 +105,25 @@ Public Class usbscan
                 End If
                 If placement = 1 Then
                     If line.ToLower <> "[" & Name.ToLower & "_placement]" Then
-                        tmp = line.Split("=")
-                        placementControls = Controls.Find(tmp(0), True)
+                        kv = line.Split("=")
+                        placementControls = Controls.Find(kv(0), True)
                         ' Placement lines take the form Name=x,y. A line with no "=" throws, and
                         ' the outer Catch then drops the rest of the file.
-                        tmp2 = tmp(1).Split(",")
+                        xy = kv(1).Split(",")
                         If placementControls.Count = 1 Then
-                            placementControls(0).Location = New Point(CInt(tmp2(0)), CInt(tmp2(1)))
+                            placementControls(0).Location = New Point(CInt(xy(0)), CInt(xy(1)))
                         End If
                     End If
                 End If
                 If properform = 1 Then
-                    tmp = line.Split("=")
-                    textControls = Controls.Find(tmp(0), True)
+                    kv = line.Split("=")
+                    textControls = Controls.Find(kv(0), True)
                     If textControls.Count = 1 Then
-                        textControls(0).Text = tmp(1)
+                        textControls(0).Text = kv(1)
                     End If
                     ' The Label10 entry also becomes the window title.
-                    If tmp(0) = "Label10" Then
-                        Text = tmp(1)
+                    If kv(0) = "Label10" Then
+                        Text = kv(1)
                     End If
                 End If
             Next
