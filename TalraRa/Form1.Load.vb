@@ -435,10 +435,22 @@ Partial Public Class Form1
         Hide()
     End Sub
 
+    ''' <summary>Stacks the child windows of a control, and theirs, in their Controls order.</summary>
+    Private Sub restack(parent As Control)
+        For Each c As Control In parent.Controls.Cast(Of Control).Reverse.ToList
+            c.BringToFront()
+            restack(c)
+        Next
+    End Sub
+
     Private Sub Form1_Load() Handles MyBase.Load
-        ' A window recreated for a change of ShowInTaskbar raises Load again (Mono): the program
-        ' loads once.
-        If loadedonce Then Return
+        ' A window recreated for a change of ShowInTaskbar raises Load again (Mono), before its child
+        ' windows are made again, the last-added on top: the program loads once, and the children
+        ' are stacked in their Controls order again once they stand.
+        If loadedonce Then
+            BeginInvoke(New MethodInvoker(Sub() restack(Me)))
+            Return
+        End If
         loadedonce = True
 
         ' Each setting is assigned once, so a Save writes its loaded value rather than a blank.

@@ -55,12 +55,17 @@ Public Class MainWindowTests
     Public Sub BootArgumentStartsTheProgramHiddenInTheTray()
         ' A second TalraRa, as the Run value starts it with Windows, on an X display and in a home (with
         ' the Windows host stand-ins) of its own; the TalraRa windows it has made, and those of them that
-        ' show, are counted.
+        ' show, are counted. Then a folder scan is requested as the Explorer menu does, which brings the
+        ' window back: of the pages' titles, at one place in each page, the first that the window's tree
+        ' lists is the one on top.
         Dim home = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "boot-" & Guid.NewGuid.ToString("N"))).FullName
         Dim count = "$(xdotool search {0} --name '^TalraRa$' | wc -l)"
         Dim script = ". ../../../../stubs/windows-host.sh; until xdotool getdisplaygeometry > /dev/null 2>&1; do sleep 0.2; done; mono TalraRa.exe -boot & " &
             "for i in $(seq 60); do [ " & String.Format(count, "") & " -gt 0 ] && break; sleep 1; done; sleep 3; " &
-            "echo " & String.Format(count, "") & " " & String.Format(count, "--onlyvisible") & "; kill $!"
+            "echo " & String.Format(count, "") & " " & String.Format(count, "--onlyvisible") & "; " &
+            "mkdir -p ~/.config/telvevik/antivirus ~/request; printf %s ~/request > ~/.config/telvevik/antivirus/rightclickscanfol.txt; " &
+            "for i in $(seq 30); do [ " & String.Format(count, "--onlyvisible") & " -gt 0 ] && break; sleep 1; done; sleep 2; " &
+            "xwininfo -tree -id $(xdotool search --onlyvisible --name '^TalraRa$' | head -1); kill $!"
         Dim psi As New ProcessStartInfo("xvfb-run", "-a bash -c """ & script & """")
         psi.WorkingDirectory = App.SP
         psi.UseShellExecute = False
@@ -68,10 +73,14 @@ Public Class MainWindowTests
         psi.EnvironmentVariables("HOME") = home
         Try
             Using p = Process.Start(psi)
-                Dim windows = p.StandardOutput.ReadToEnd().Trim().Split(" "c)
+                Dim lines = p.StandardOutput.ReadToEnd().Trim().Split(vbLf(0))
                 p.WaitForExit()
+                Dim windows = lines(0).Split(" "c)
                 Assert.True(CInt(windows(0)) > 0, "TalraRa made no window")
                 Assert.Equal("0", windows(1))
+                Dim titles = {"Label53", "Label42", "Label51", "Label48", "Label45", "Label41", "Label21", "Label13"}.Select(Function(t) """" & Section("Form1")(t) & """: ()").ToArray()
+                Dim place = Text.RegularExpressions.Regex.Match(lines.First(Function(l) l.Contains(titles(0))), "\+\d+\+\d+ ").Value
+                Assert.Contains(titles(0), lines.First(Function(l) l.Contains(place) AndAlso titles.Any(Function(t) l.Contains(t))))
             End Using
         Finally
             Directory.Delete(home, True)
